@@ -1,0 +1,15 @@
+''' <summary>
+''' Friend limits use to this assembly. It adds nothing beyond UserControl.
+''' </summary>
+Friend Class ImageTransitionControl
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call.
+    End Sub
+
+End Class
