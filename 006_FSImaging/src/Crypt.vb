@@ -80,9 +80,9 @@ Public Class Crypt
             Next
             ms.Position = fdec.Length
             ms.Read(filedata2, fdec.Length, ms.Length - fdec.Length)
-            ' The packed file is written beside the source, whose name gains ".fsxgfx"; the source
-            ' is left unchanged.
-            Dim outfile As String = file & ".fsxgfx"
+            ' The packed file is written beside the source, whose name gains "gfx" (a.bmp -> a.bmpgfx,
+            ' which Convert_GFX_to_Native turns back into a.bmp); the source is left unchanged.
+            Dim outfile As String = file & "gfx"
             Dim fs As New System.IO.FileStream(outfile, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.Write)
             fs.Write(filedata2, 0, filedata2.Length)
             fs.Close()
@@ -97,11 +97,11 @@ Public Class Crypt
 
     ''' <summary>
     ''' Unpacking returns the produced file's path, but packing returns the input path rather than
-    ''' the new ".fsxgfx" path.
+    ''' the new "gfx" path.
     ''' </summary>
     Public Shared Function CryptFileProcess(ByVal procfile As String) As String
         Try
-            If procfile.EndsWith(".fsxgfx") = True Then
+            If procfile.EndsWith("gfx") = True Then
                 Convert_GFX_to_Native(procfile)
                 Dim newfile As String = procfile.Substring(0, procfile.Length - 3)
                 Return newfile

@@ -1,0 +1,77 @@
+Imports System.IO
+Imports FSImaging
+
+Public Class ImagingTests
+    Implements IDisposable
+
+    Private ReadOnly tempDir As String = Path.Combine(Path.GetTempPath(), "fsimaging_" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(tempDir)
+        Crypt._FSXEAppData = tempDir
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(tempDir, True)
+    End Sub
+
+    ' A smooth colour ramp with a stepped alpha mask (alpha comes from the mask's blue channel).
+    Private Shared Function Sample(side As Integer) As Manipulate.RGBAndAlpha
+        Dim s As New Manipulate.RGBAndAlpha
+        s.RGBImage = New Bitmap(side, side)
+        s.AlphaImage = New Bitmap(side, side)
+        For y = 0 To side - 1
+            For x = 0 To side - 1
+                s.RGBImage.SetPixel(x, y, Color.FromArgb(255, x * 255 \ (side - 1), y * 255 \ (side - 1), 128))
+                s.AlphaImage.SetPixel(x, y, Color.FromArgb(255, 0, 0, If(x < side \ 2, 40, 220)))
+            Next
+        Next
+        Return s
+    End Function
+
+    Private Shared Sub AssertClose(expected As Manipulate.RGBAndAlpha, actual As Bitmap, tol As Integer, withAlpha As Boolean)
+        Assert.Equal(expected.RGBImage.Width, actual.Width)
+        For y = 0 To actual.Height - 1 Step 3
+            For x = 0 To actual.Width - 1 Step 3
+                Dim e = expected.RGBImage.GetPixel(x, y), a = actual.GetPixel(x, y)
+                Assert.InRange(Math.Abs(CInt(e.R) - a.R), 0, tol)
+                Assert.InRange(Math.Abs(CInt(e.G) - a.G), 0, tol)
+                Assert.InRange(Math.Abs(CInt(e.B) - a.B), 0, tol)
+                If withAlpha Then Assert.InRange(Math.Abs(CInt(expected.AlphaImage.GetPixel(x, y).B) - a.A), 0, 4)
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Dxt5_Encode_Then_Decode_Returns_Image()
+        Dim img = Sample(64)
+        Dim blocks = DXT.Convert_To_DXT_Stream_FAST(img, DXT.DXT_Format.DXT5)
+        Assert.Equal(64L * 64, blocks.Length)
+        AssertClose(img, DXT.Convert_From_DXT_Stream(blocks, DXT.DXT_Format.DXT5), 24, True)
+    End Sub
+
+    <Fact>
+    Public Sub Dxt1_File_Written_Then_Read_Back()
+        Dim img = Sample(512)
+        Dim file = Path.Combine(tempDir, "cumulus01.bmp")
+        Assert.Equal("Completed Successfully", Output.Output_DXT_Format(Sample(512), file, DXT.DXT_Format.DXT1))
+        ' 74 header bytes, then the eight levels 512..4 at half a byte per texel.
+        Assert.InRange(New FileInfo(file).Length, 174834L, 174835L)
+        AssertClose(img, Input.Read_DXT(file, DXT.DXT_Format.DXT1), 24, False)
+    End Sub
+
+    <Fact>
+    Public Sub Fsxgfx_Pack_Then_Unpack_Returns_File()
+        Dim file = Path.Combine(tempDir, "sky_day_0.bmp")
+        Dim data(5000) As Byte
+        Dim r As New Random(3)
+        r.NextBytes(data)
+        System.IO.File.WriteAllBytes(file, data)
+        Crypt.CryptFileProcess(file)
+        Dim packed = file & "gfx"
+        Assert.True(System.IO.File.Exists(packed))
+        System.IO.File.Delete(file)
+        Assert.Equal(file, Crypt.CryptFileProcess(packed))
+        Assert.Equal(data, System.IO.File.ReadAllBytes(file))
+    End Sub
+End Class
