@@ -12,6 +12,13 @@ Imports System.IO
 Public Class DraroFen_Logging
     Public Shared MsgQueue() As String
 
+    ''' <summary>
+    ''' Log names that callers pass as a kind of message.
+    ''' </summary>
+    Public NotInheritable Class MessageType
+        Public Const Warning As String = "Warning"
+    End Class
+
 #Region "Message Display Support"
     Public Shared LastUpdateTime As Date
 
@@ -51,9 +58,9 @@ Public Class DraroFen_Logging
     ''' </summary>
     ''' <param name="path">path to file to store message</param>
     ''' <param name="message">information to add to log</param>
-    ''' <param name="logname">name of log file</param>
+    ''' <param name="logname">name of log file ("ASA", the program's main log, when left out)</param>
     ''' <remarks></remarks>
-    Public Shared Sub LogMessage(ByVal path As String, ByVal message As String, ByVal logname As String, Optional ByVal displaytoggle As Boolean = False, Optional ByVal logfiletoggle As Boolean = True)
+    Public Shared Sub LogMessage(ByVal path As String, ByVal message As String, Optional ByVal logname As String = "ASA", Optional ByVal displaytoggle As Boolean = False, Optional ByVal logfiletoggle As Boolean = True)
         Dim writeOK As Boolean = False
         Dim attempt As Integer = 0
 

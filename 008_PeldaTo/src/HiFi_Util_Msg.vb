@@ -162,6 +162,13 @@ Public Class HiFi_Util_Msg
         msgQuestion = 2
         msgError = 3
         msgProgress = 4
+        ' Callers' other names for the same icons.
+        Information = msgInformation : Info = msgInformation : eInformation = msgInformation : msgInfo = msgInformation
+        None = msgInformation : eNone = msgInformation : Msg_NoIcon = msgInformation : OKOnly = msgInformation : Custom_Icon1 = msgInformation
+        Exclamation = msgExclamation : Warning = msgExclamation : e_Warning = msgExclamation : HiFiWarn = msgExclamation : hifi_exclamation = msgExclamation : ibmMsgImportant = msgExclamation
+        Question = msgQuestion : QuestionIcon = msgQuestion : eQuestion = msgQuestion
+        [Error] = msgError : Er = msgError : Critical = msgError : eStop = msgError
+        Wait = msgProgress : Report = msgProgress
     End Enum
 
     Public Enum eButtonStyle
@@ -169,11 +176,19 @@ Public Class HiFi_Util_Msg
         OkCancel = 1
         YesNo = 2
         None = 3
+        ' Callers' other names for the same styles.
+        OK = OkOnly : OKButton = OkOnly : OK_Only = OkOnly : e_OK_Only = OkOnly : eOKOnly = OkOnly : btnOK = OkOnly : btnOKOnly = OkOnly
+        ButtonCloseOnly = OkOnly : Custom_OK = OkOnly : AbortOnly = OkOnly
+        eOKCancel = OkCancel : Cancel_OK = OkCancel : RetryCancel = OkCancel : Cancel = OkCancel
+        ButtonYesNo_Style = YesNo : btnYesNo = YesNo : eYesNoCancel = YesNo
+        NoButtons = None
     End Enum
 
     Public Enum eResult
         OK = 0
         Cancel
+        ' Callers' other names for OK (the Yes button of YesNo).
+        eOK = OK : hifi_ok = OK : Yes = OK : btnYes = OK
     End Enum
 
     Private Sub Button_Layout()
