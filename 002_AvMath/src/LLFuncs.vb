@@ -9,8 +9,8 @@ Public Class LLFuncs
         Dim LatDest, AngularDistance, LongDest As Single
         Dim tmpLat, tmpLon As Single
 
-        LatDest = PeldaTo.Conversion.LLDecimalToRadians(lat)
-        LongDest = PeldaTo.Conversion.LLDecimalToRadians(lon)
+        LatDest = Conversion.LLDecimalToRadians(lat)
+        LongDest = Conversion.LLDecimalToRadians(lon)
         ' One nautical mile is taken as one arc minute, so distance is in nautical miles: 60 gives
         ' pi/180 radians, one degree.
         AngularDistance = (Math.PI / (60 * 180)) * distance
@@ -18,7 +18,7 @@ Public Class LLFuncs
         ' tmpLon from LongDest below then moves east for bearings between 0 and 180.
         bearing = 0 - bearing
         Dim bearing_radians As Single
-        bearing_radians = PeldaTo.Conversion.LLDecimalToRadians(bearing)
+        bearing_radians = Conversion.LLDecimalToRadians(bearing)
 
         tmpLat = Math.Asin(Math.Sin(LatDest) * Math.Cos(AngularDistance) _
                      + Math.Cos(LatDest) * Math.Sin(AngularDistance) * Math.Cos(bearing_radians))
@@ -32,8 +32,8 @@ Public Class LLFuncs
         natDeg = (LongDest - tmpLon + Math.PI) Mod (2 * Math.PI) - Math.PI
 
         Dim retCoords As New LLCoords
-        retCoords.latitude = PeldaTo.Conversion.LLRadiansToDecimal(tmpLat)
-        retCoords.longitude = PeldaTo.Conversion.LLRadiansToDecimal(natDeg)
+        retCoords.latitude = Conversion.LLRadiansToDecimal(tmpLat)
+        retCoords.longitude = Conversion.LLRadiansToDecimal(natDeg)
         Return retCoords
 
     End Function
@@ -179,10 +179,10 @@ Public Class LLFuncs
     Public Shared Function Calculate_Distance(ByVal worklat As Single, ByVal worklon As Single, ByVal reflat As Single, ByVal reflon As Single) As Single
 
         Dim lat1r, lon1r, lat2r, lon2r As Double
-        lat1r = PeldaTo.Conversion.LLDecimalToRadians(worklat)
-        lon1r = PeldaTo.Conversion.LLDecimalToRadians(worklon)
-        lat2r = PeldaTo.Conversion.LLDecimalToRadians(reflat)
-        lon2r = PeldaTo.Conversion.LLDecimalToRadians(reflon)
+        lat1r = Conversion.LLDecimalToRadians(worklat)
+        lon1r = Conversion.LLDecimalToRadians(worklon)
+        lat2r = Conversion.LLDecimalToRadians(reflat)
+        lon2r = Conversion.LLDecimalToRadians(reflon)
         Try
             Dim del As Double = Math.Sqrt(Math.Pow(Math.Sin((lat1r - lat2r) / 2), 2) _
                     + Math.Cos(lat1r) * Math.Cos(lat2r) * Math.Pow(Math.Sin((lon1r - lon2r) / 2), 2))
