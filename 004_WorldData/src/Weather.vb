@@ -1,4 +1,5 @@
 Public Class Weather
+    Inherits WeatherConstants
 
 	Public Structure StringType
 		Dim METAR As String
