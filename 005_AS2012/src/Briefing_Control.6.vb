@@ -3,26 +3,6 @@ Imports AvMath.LLFuncs
 Partial Public Class Briefing_Control
     Inherits System.Windows.Forms.UserControl
 
-#Region ":: NLType"
-    Public Structure NLType
-        Dim ID As String
-        Dim TrueCourse As Integer
-        Dim MagCourse As Integer
-        Dim MagVar As Single
-        Dim WindDir As Integer
-        Dim WindSpeed As Integer
-        Dim Temp As Single
-        Dim HW As Integer
-        Dim MHTF As Integer
-        Dim ETE As Integer
-        Dim Dist As Integer
-        Dim Lat As Single
-        Dim Lon As Single
-        Dim GS As Single
-        Dim TAS As Single
-    End Structure
-#End Region
-
 #Region ":: Export_FP_Click"
     Private Sub Export_FP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim FP As User_FlightPlan.FlightPlan.FPStruct = User_FlightPlan.FlightPlan.FlightPlanData

@@ -39,24 +39,24 @@ Partial Public Class Map_Control
         Map_Range_Text.Text = ASA_Data.ASAMapImage.Range.ToString("")
         Refresh_Map()
     End Sub
-    Private Sub btn_add_waypoint(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub btn_add_waypoint_Click(ByVal e As Object, ByVal m As EventArgs) Handles btn_add_waypoint.Click
         ' The briefing control is created on first use, so each forwarded click has a target.
         If ASA_Data.mBriefing Is Nothing Then ASA_Engine.LoadBriefingControl()
         ASA_Data.mBriefing.btn_add_waypoint_Click(e, m)
     End Sub
-    Private Sub btn_ChangeFlightPlan(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub btn_ChangeFlightPlan(ByVal e As Object, ByVal m As EventArgs) Handles btn_change_flight_plan.Click
         If ASA_Data.mBriefing Is Nothing Then ASA_Engine.LoadBriefingControl()
         ASA_Data.mBriefing.btn_ChangeFlightPlan_Click(e, m)
     End Sub
     Private Sub btn_add_waypoint_popup_Click(ByVal e As Object, ByVal m As EventArgs)
         lasthoveredid = Nothing
-        btn_add_waypoint(e, m)
+        btn_add_waypoint_Click(e, m)
     End Sub
-    Private Sub btn_delete_waypoint(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub btn_delete_waypoint_Click(ByVal e As Object, ByVal m As EventArgs) Handles btn_delete_waypoint.Click
         If ASA_Data.mBriefing Is Nothing Then ASA_Engine.LoadBriefingControl()
         ASA_Data.mBriefing.btn_delete_waypoint_Click(e, m)
     End Sub
-    Private Sub btn_briefing(ByVal e As Object, ByVal m As EventArgs)
+    Private Sub btn_briefing_Click(ByVal e As Object, ByVal m As EventArgs) Handles btn_Briefing.Click
         ASA_Data.mMainUI.btn_briefing_Click(e, m)
     End Sub
 End Class

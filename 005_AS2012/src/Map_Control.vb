@@ -5,7 +5,6 @@ Imports System.Math
 Imports WorldData.SharedRecord
 Imports System.Collections.Generic
 Imports System.Drawing.Drawing2D
-Imports System.Action
 Imports System.Windows.Forms
 Imports System.Drawing
 
@@ -19,22 +18,22 @@ Partial Public Class Map_Control
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents tvw_weather As System.Windows.Forms.TreeView
     Friend WithEvents imgTreeView As System.Windows.Forms.ImageList
-    Friend WithEvents btn_north As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_south As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_east As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_west As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_north_west As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_north_east As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_south_west As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_south_east As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_center As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_zoom_in As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_zoom_out As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_winds_level_minus As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_winds_level_plus As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_north As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_south As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_east As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_west As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_north_west As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_north_east As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_south_west As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_south_east As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_center As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_zoom_in As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_zoom_out As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_winds_level_minus As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_winds_level_plus As HiFiSimControls.HiFiButton
     Friend WithEvents txt_winds_level As System.Windows.Forms.TextBox
     Friend WithEvents txt_seek_station As System.Windows.Forms.TextBox
-    Friend WithEvents btn_find_now As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_find_now As HiFiSimControls.HiFiButton
     Friend WithEvents chk_lock_to_FS_position As System.Windows.Forms.CheckBox
     Friend WithEvents chk_Stations As System.Windows.Forms.CheckBox
     Friend WithEvents chk_airports As System.Windows.Forms.CheckBox
@@ -43,28 +42,28 @@ Partial Public Class Map_Control
     Friend WithEvents chk_precipitation As System.Windows.Forms.CheckBox
     Friend WithEvents chk_visibility As System.Windows.Forms.CheckBox
     Friend WithEvents chk_winds As System.Windows.Forms.CheckBox
-    Friend WithEvents btn_Legends As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_Legends As HiFiSimControls.HiFiButton
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents chk_METREPs As System.Windows.Forms.CheckBox
     Friend WithEvents chk_VORNDBs As System.Windows.Forms.CheckBox
-    Friend WithEvents slide_gamma As DraroFenSimControls.DraroFenTrackBar
+    Friend WithEvents slide_gamma As HiFiSimControls.HiFiTrackBar
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents btn_wx_range_minus As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_wx_range_plus As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_wx_range_minus As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_wx_range_plus As HiFiSimControls.HiFiButton
     Friend WithEvents txt_wx_range As System.Windows.Forms.TextBox
     Friend WithEvents lbl_globalprogress As System.Windows.Forms.Label
-    Friend WithEvents btn_delete_waypoint As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_add_waypoint As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_delete_waypoint As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_add_waypoint As HiFiSimControls.HiFiButton
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
-    Friend WithEvents btn_change_flight_plan As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_change_flight_plan As HiFiSimControls.HiFiButton
     Friend WithEvents lbl_route As System.Windows.Forms.Label
     Friend WithEvents Label1 As Label
     Friend WithEvents Label4 As Label
-    Friend WithEvents btn_Briefing As DraroFenSimControls.DraroFenButton
-    Friend WithEvents slider_range As DraroFenSimControls.DraroFenTrackBar
+    Friend WithEvents btn_Briefing As HiFiSimControls.HiFiButton
+    Friend WithEvents slider_range As HiFiSimControls.HiFiTrackBar
     Friend WithEvents Label3 As Label
     Friend WithEvents lbl_Range As Label
 

@@ -24,8 +24,8 @@ Partial Class NewPirep
         Me.Label29 = New System.Windows.Forms.Label()
         Me.txt_Location = New System.Windows.Forms.TextBox()
         Me.txt_AircraftType = New System.Windows.Forms.TextBox()
-        Me.btn_Cancel = New ZalneNorControls.HiFiButton()
-        Me.btn_Ok = New ZalneNorControls.HiFiButton()
+        Me.btn_Cancel = New HiFiSimControls.HiFiButton()
+        Me.btn_Ok = New HiFiSimControls.HiFiButton()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -86,7 +86,7 @@ Partial Class NewPirep
         Me.btn_Cancel.ButtonColorDisabled = System.Drawing.Color.FromArgb(CType(CType(132, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(132, Byte), Integer))
         Me.btn_Cancel.ButtonColorHover = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(122, Byte), Integer), CType(CType(87, Byte), Integer))
         Me.btn_Cancel.ButtonColorNormal = System.Drawing.Color.FromArgb(CType(CType(90, Byte), Integer), CType(CType(162, Byte), Integer), CType(CType(214, Byte), Integer))
-        Me.btn_Cancel.ButtonDefaultImage = CType(0, ZalneNorControls.HiFiButton.EmbeddedStruct)
+        Me.btn_Cancel.ButtonDefaultImage = CType(0, HiFiSimControls.HiFiButton.EmbeddedStruct)
         Me.btn_Cancel.ButtonImageDisabled = CType(resources.GetObject(g.av(1018885684)), System.Drawing.Bitmap)
         Me.btn_Cancel.ButtonImageDown = CType(resources.GetObject(g.av(1018885663)), System.Drawing.Bitmap)
         Me.btn_Cancel.ButtonImageNormal = CType(resources.GetObject(g.av(1018885758)), System.Drawing.Bitmap)
@@ -98,7 +98,7 @@ Partial Class NewPirep
         Me.btn_Cancel.IconImage = Nothing
         Me.btn_Cancel.IconPaddingX = 0
         Me.btn_Cancel.IconPaddingY = 0
-        Me.btn_Cancel.IconSize = ZalneNorControls.HiFiButton.IconSizes.Medium
+        Me.btn_Cancel.IconSize = HiFiSimControls.HiFiButton.IconSizes.Medium
         Me.btn_Cancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_Cancel.ImagePaddingX = 0
         Me.btn_Cancel.ImagePaddingY = 0
@@ -124,7 +124,7 @@ Partial Class NewPirep
         Me.btn_Ok.ButtonColorDisabled = System.Drawing.Color.FromArgb(CType(CType(132, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(132, Byte), Integer))
         Me.btn_Ok.ButtonColorHover = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(122, Byte), Integer), CType(CType(87, Byte), Integer))
         Me.btn_Ok.ButtonColorNormal = System.Drawing.Color.FromArgb(CType(CType(90, Byte), Integer), CType(CType(162, Byte), Integer), CType(CType(214, Byte), Integer))
-        Me.btn_Ok.ButtonDefaultImage = CType(0, ZalneNorControls.HiFiButton.EmbeddedStruct)
+        Me.btn_Ok.ButtonDefaultImage = CType(0, HiFiSimControls.HiFiButton.EmbeddedStruct)
         Me.btn_Ok.ButtonImageDisabled = CType(resources.GetObject(g.av(1018884508)), System.Drawing.Bitmap)
         Me.btn_Ok.ButtonImageDown = CType(resources.GetObject(g.av(1018884547)), System.Drawing.Bitmap)
         Me.btn_Ok.ButtonImageNormal = CType(resources.GetObject(g.av(1018884574)), System.Drawing.Bitmap)
@@ -136,7 +136,7 @@ Partial Class NewPirep
         Me.btn_Ok.IconImage = Nothing
         Me.btn_Ok.IconPaddingX = 0
         Me.btn_Ok.IconPaddingY = 0
-        Me.btn_Ok.IconSize = ZalneNorControls.HiFiButton.IconSizes.Medium
+        Me.btn_Ok.IconSize = HiFiSimControls.HiFiButton.IconSizes.Medium
         Me.btn_Ok.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_Ok.ImagePaddingX = 0
         Me.btn_Ok.ImagePaddingY = 0
@@ -275,8 +275,8 @@ Partial Class NewPirep
     Friend WithEvents Label29 As System.Windows.Forms.Label
     Friend WithEvents txt_Location As System.Windows.Forms.TextBox
     Friend WithEvents txt_AircraftType As System.Windows.Forms.TextBox
-    Friend WithEvents btn_Cancel As ZalneNorControls.HiFiButton
-    Friend WithEvents btn_Ok As ZalneNorControls.HiFiButton
+    Friend WithEvents btn_Cancel As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_Ok As HiFiSimControls.HiFiButton
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label

@@ -31,8 +31,6 @@ Partial Public Class Wx_Config_Control
     Private loadingCurrStation As Boolean
     Private editcloudmode As Boolean
 
-    Public Property WxConfigCurrStation As String
-
     Private Sub Wx_Config_Control_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cb_percent.Items.Clear()
         ' Adds ten entries, 10 to 100, followed by one text entry. Index 0 selects 10.

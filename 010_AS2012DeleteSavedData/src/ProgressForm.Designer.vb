@@ -76,6 +76,7 @@ Partial Class ProgressForm
         '
         'ProgressForm
         '
+        Me.AcceptButton = Me.btn_OK
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(38, Byte), Integer), CType(CType(52, Byte), Integer), CType(CType(70, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(360, 120)
@@ -86,7 +87,7 @@ Partial Class ProgressForm
         Me.Controls.Add(Me.pic_Icon)
         Me.Controls.Add(Me.lbl_Title)
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "ProgressForm"

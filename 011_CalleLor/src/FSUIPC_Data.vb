@@ -20,4 +20,16 @@ Module FSUIPC_Data
     Public mStruct7 As FSUIPC_Structs.Struct7
     Public mStruct8 As FSUIPC_Structs.Struct8
     Public mStruct9 As FSUIPC_Structs.Struct9
+    Public mStruct5 As FSUIPC_Structs.Struct5
+    Public mLoggingPath As String
+    ' Link handles: simulator window, registered message, atom naming the view, mapping, view
+    ' address and the place in the view where the next request record goes.
+    Public m_hWnd, m_msg, m_atom, m_hMap, m_pView, m_pNext As Integer
+    ' Request results by token, a data-ready flag per token, and the next free token.
+    Public IPC(65568) As Byte
+    Public IPCdr(65568) As Boolean
+    Public IPCAlloc As Integer
+    Public FSUIPC_Version, FSUIPC_FS_Version, FSUIPC_Lib_Version As Integer
+    Public bReadyFly, backupConnectedFlag As Boolean
+    Public recvdlat, recvdlon As Boolean
 End Module

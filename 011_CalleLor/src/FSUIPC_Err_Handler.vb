@@ -77,4 +77,21 @@ Public Class FSUIPC_Err_Handler
         Return errContinue
 
     End Function
+
+    ' The callers' other names for procError.
+    Friend Shared Function CheckFSUIPCError(ByVal ferr As Integer, ByVal strErrMsg As String) As Boolean
+        Return procError(ferr, strErrMsg)
+    End Function
+    Friend Shared Function fsuipc_err(ByVal ferr As Integer, ByVal strErrMsg As String) As Boolean
+        Return procError(ferr, strErrMsg)
+    End Function
+    Friend Shared Function FunE_ErrorHandler(ByVal ferr As Integer, ByVal strErrMsg As String) As Boolean
+        Return procError(ferr, strErrMsg)
+    End Function
+    Friend Shared Function HandleError(ByVal ferr As Integer, ByVal strErrMsg As String) As Boolean
+        Return procError(ferr, strErrMsg)
+    End Function
+    Friend Shared Function FSUIPC_Error_Handler(ByVal ferr As Integer, ByVal strErrMsg As String) As Boolean
+        Return procError(ferr, strErrMsg)
+    End Function
 End Class

@@ -63,6 +63,13 @@ Public Class FSUIPC_Structs
         Public Byt3 As Byte
     End Structure
 
+    Public Structure Struct0
+        Public simversion As Short
+        Public simini As Integer
+        Public fsuipcversion As Integer
+        Public fsuipcDllversion As Integer
+    End Structure
+
     Public Structure StructWeather
         Dim METAR_Str As String
     End Structure
