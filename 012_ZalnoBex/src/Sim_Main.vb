@@ -839,7 +839,7 @@ Public Class Sim_Main
         data.engine3Running = value.engine3Running
         data.engine4Running = value.engine4Running
         data.hydraulic1pressure = value.hydraulic1pressure
-        data.hydraulic2pressure = value.hydraulic3pressure
+        data.hydraulic2pressure = value.hydraulic2pressure
         data.hydraulic3pressure = value.hydraulic3pressure
         data.hydraulic4pressure = value.hydraulic4pressure
         data.engineThrottleLeverPosn1 = value.engineThrottleLeverPosn1
@@ -1030,7 +1030,7 @@ Public Class Sim_Main
         data.payloadStationweight54 = value.payloadstationweight54
         data.payloadStationweight55 = value.payloadstationweight55
         data.payloadStationweight56 = value.payloadstationweight56
-        data.payloadStationweight57 = value.payloadstationweight56
+        data.payloadStationweight57 = value.payloadstationweight57
         data.payloadStationweight58 = value.payloadstationweight58
         data.payloadStationweight59 = value.payloadstationweight59
         data.payloadStationweight60 = value.payloadstationweight60
@@ -1156,7 +1156,7 @@ Public Class Sim_Main
         data.engine3Running = value.engine3Running
         data.engine4Running = value.engine4Running
         data.hydraulic1pressure = value.hydraulic1pressure
-        data.hydraulic2pressure = value.hydraulic3pressure
+        data.hydraulic2pressure = value.hydraulic2pressure
         data.hydraulic3pressure = value.hydraulic3pressure
         data.hydraulic4pressure = value.hydraulic4pressure
         data.engineThrottleLeverPosn1 = value.engineThrottleLeverPosn1
