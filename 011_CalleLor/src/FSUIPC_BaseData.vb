@@ -199,7 +199,7 @@ Public Class FSUIPC_BaseData
                     ' failed exchange therefore also takes this branch and can still set
                     ' bReadyFly.
                     If buffervalue2 = 0 Then
-                        If FSUIPC_Data.recvdlat And FSUIPC_Data.recvdlat Then
+                        If FSUIPC_Data.recvdlat And FSUIPC_Data.recvdlon Then
                             FSUIPC_Data.bReadyFly = True
                         End If
                     Else

@@ -63,7 +63,7 @@ Public Class FSUIPC_Main
         Dim dwResult As Integer
         If FSUIPC_Data.mFSUIPCFunctions Is Nothing = False Then
             Try 'receiving information from the simulation
-                dwResult = mFSUIPCBaseData.Read_Base_Data() 'fetch general information
+                dwResult = mFSUIPCBaseData.FSUIPCRead_UpdateSettingdata() 'fetch general information
                 ' The flag is cleared before throwing so the next poll does not close again. The
                 ' throw sends this case through the Catch block, which reports the link as down.
                 If mFSUIPCBaseData.killingconnect = True Then
@@ -74,15 +74,15 @@ Public Class FSUIPC_Main
                 'send flag to Form1 that sim is ready
 
                 If FSUIPC_Data.bReadyFly Or ret Then 'if sim is ready to fly, do the following
-                    dwResult = mFSUIPCBaseData.Send_All_to_CFS2()
+                    dwResult = mFSUIPCBaseData.FSUIPCTest()
                     'Adding "If dwResult = 0 Then" means that it will retry on a spurious error
 
-                    If dwResult = 0 Then dwResult = mFSUIPCEnvironment.Read_Environment()
+                    If dwResult = 0 Then dwResult = mFSUIPCEnvironment.ProcessFSUIPC()
                     'fetch environment information
-                    If dwResult = 0 Then dwResult = mFSUIPCInstruments.Read_Instrument()
+                    If dwResult = 0 Then dwResult = mFSUIPCInstruments.Process()
                     'fetch instrument information
 
-                    If dwResult = 0 Then dwResult = mFSUIPCComms.Read_Comms()
+                    If dwResult = 0 Then dwResult = mFSUIPCComms.Timer_tick()
                     If dwResult = 0 Then
                         RaiseEvent simConnected(True)
                         'retrieve communications information
@@ -367,9 +367,9 @@ Public Class FSUIPC_Main
 #Region "Function calls to simulation"
 
     Public Sub SendDynamics(ByVal dynValue As UInt16, ByVal signature As UInt32)
-        Dim lResult As Integer = mFSUIPCWx.Write_dynamicCloud(dynValue)
+        Dim lResult As Integer = mFSUIPCWx.WriteAvStep(dynValue)
 
-        If lResult = 0 Then lResult = mFSUIPCWx.Write_Enable(4)
+        If lResult = 0 Then lResult = mFSUIPCWx.WriteCommand(4)
 
         If lResult = 0 Then lResult = mFSUIPCWx.WriteSignature(signature)
 
@@ -378,13 +378,13 @@ Public Class FSUIPC_Main
     End Sub
 
     Public Sub SendThermaltoFS(ByVal fpm As Int32)
-        Dim lResult As Integer = mFSUIPCWx.Write_dynamicCloud(fpm)
+        Dim lResult As Integer = mFSUIPCWx.WriteAvStep(fpm)
 
         If lResult = 0 Then FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(lResult)
     End Sub
 
     Public Sub SendDWC(ByVal dir As Int32, ByVal speed As Int32)
-        Dim mResult As Integer = mFSUIPCWx.Write_Enable(dir)
+        Dim mResult As Integer = mFSUIPCWx.Write_WindDirection(dir)
 
         If mResult = 0 Then
             mResult = mFSUIPCWx.Write_Clouds(speed)
@@ -410,7 +410,7 @@ Public Class FSUIPC_Main
 
     Public Sub SendClearWeather(ByVal dynValue As UInt16, ByVal signature As UInt32)
         'clear function
-        Dim lResult As Integer = mFSUIPCWx.Write_Enable(3)
+        Dim lResult As Integer = mFSUIPCWx.WriteCommand(3)
 
         If lResult = 0 Then lResult = mFSUIPCWx.WriteSignature(signature)
 
@@ -434,7 +434,7 @@ Public Class FSUIPC_Main
     End Sub
 
     Public Sub SendActivate()
-        Dim lResult As Integer = mFSUIPCWx.Write_Enable(256)
+        Dim lResult As Integer = mFSUIPCWx.WriteCommand(256)
         'Enables weather settings in the Main.Display Form
         If lResult = 0 Then FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(lResult)
 
@@ -448,11 +448,11 @@ Public Class FSUIPC_Main
     End Sub
 
     Public Sub SendTime(ByVal seconds As Integer)
-        mFSUIPCBaseData.Write_Time(seconds)
+        mFSUIPCBaseData.FSUIPCSend(seconds)
     End Sub
 
     Public Sub SetPayloadData(ByVal stationArray() As Double, ByVal numStations As Integer, ByVal emptyWeight As Double)
-        mFSUIPCWritePayload.Write_Payload_Station(stationArray, numStations, emptyWeight)
+        mFSUIPCWritePayload.UpdatePayloadData(stationArray, numStations, emptyWeight)
     End Sub
 
     Public Sub RefreshPayloadData(ByVal stationArray() As Double, ByVal numStations As Integer, ByVal emptyWeight As Double)
@@ -522,7 +522,7 @@ Public Class FSUIPC_Main
 
     Public Sub Request_LocalAC()
         'Fetches information regarding local aircraft
-        mFSUIPCOtherAircraft.Send_Aircraft()
+        mFSUIPCOtherAircraft.Read()
     End Sub
 
 #End Region

@@ -1020,4 +1020,38 @@ Public Class FSUIPC_Wx_Main
         End If
         Return Nothing
     End Function
+
+    ''' <summary>
+    ''' Queues the ambient visibility at 0x0E8A in hundredths of a statute mile, from metres.
+    ''' </summary>
+    Friend Function Write_Visibility(ByVal visMeters As Double) As Int32
+        Dim token As Int32 = 0, result1 As Int32 = 0
+        Dim hundredths As UShort = CUShort(Math.Min(65535.0, Math.Max(0.0, visMeters / 1609.344 * 100.0)))
+        If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(&HE8A, hundredths, token, result1)
+        If result1 <> 0 AndAlso Not FSUIPC_Err_Handler.fsuipc_err(result1, "FSUIPC error writing visibility.- ") Then RaiseEvent connectionClosed()
+        Return result1
+    End Function
+
+    ''' <summary>
+    ''' Queues the ambient wind direction at 0x0E92 (degrees * 65536 / 360), the offset
+    ''' FSUIPC_Environment reads it from.
+    ''' </summary>
+    Friend Function Write_WindDirection(ByVal dir As Int32) As Int32
+        Dim token As Int32 = 0, result1 As Int32 = 0
+        Dim raw As UShort = CUShort((((dir Mod 360) + 360) Mod 360) * 65536.0 / 360.0 Mod 65536.0)
+        If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(&HE92, raw, token, result1)
+        If result1 <> 0 AndAlso Not FSUIPC_Err_Handler.fsuipc_err(result1, "FSUIPC error writing wind direction.- ") Then RaiseEvent connectionClosed()
+        Return result1
+    End Function
+
+    ''' <summary>
+    ''' Queues the ambient wind speed in knots at 0x0E90, the offset FSUIPC_Environment reads it
+    ''' from.
+    ''' </summary>
+    Friend Function Write_Clouds(ByVal speed As Int32) As Int32
+        Dim token As Int32 = 0, result1 As Int32 = 0
+        If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(&HE90, CUShort(Math.Max(0, speed)), token, result1)
+        If result1 <> 0 AndAlso Not FSUIPC_Err_Handler.fsuipc_err(result1, "FSUIPC error writing wind speed.- ") Then RaiseEvent connectionClosed()
+        Return result1
+    End Function
 End Class
