@@ -14,6 +14,11 @@ Public Class DraroFen_LicenseCheck
         XPax
         ASE
         AS2012
+        ' The names Verify gives this build's product: they take the AS2012 key check.
+        ASA = AS2012
+        ASO = AS2012
+        AST = AS2012
+        ASTD = AS2012
     End Enum
 
     Public Shared compcheck As Boolean = False

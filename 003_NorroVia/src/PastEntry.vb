@@ -18,4 +18,11 @@ Public Class PastEntry
     ''' Callers read this after the dialog closes; True means TextBox1 was cleared.
     ''' </summary>
     Public canceled As Boolean = False
+
+    ''' <summary>
+    ''' The box that holds the previous licence key.
+    ''' </summary>
+    Public Function GetNameBox() As TextBox
+        Return TextBox1
+    End Function
 End Class
