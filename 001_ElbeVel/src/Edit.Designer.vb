@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Edit
+Partial Class Recolor
     Inherits System.Windows.Forms.UserControl
 
     'UserControl overrides dispose to clean up the component list.
@@ -23,7 +23,7 @@ Partial Class Edit
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Edit))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Recolor))
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
         Me.Label4 = New System.Windows.Forms.Label()
@@ -37,6 +37,9 @@ Partial Class Edit
         Me.txt_Name = New System.Windows.Forms.TextBox()
         Me.btn_Save = New HiFiSimControls.HiFiButton()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.os_Hue = New System.Windows.Forms.TrackBar()
+        Me.os_Saturation = New System.Windows.Forms.TrackBar()
+        Me.os_Brightness = New System.Windows.Forms.TrackBar()
         CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -198,6 +201,30 @@ Partial Class Edit
         Me.PictureBox1.TabIndex = 205
         Me.PictureBox1.TabStop = False
         '
+        'os_Hue, os_Saturation, os_Brightness
+        '
+        Me.os_Hue.AutoSize = False
+        Me.os_Hue.Location = New System.Drawing.Point(10, 282)
+        Me.os_Hue.Maximum = 200
+        Me.os_Hue.Name = "os_Hue"
+        Me.os_Hue.Size = New System.Drawing.Size(140, 24)
+        Me.os_Hue.TickFrequency = 25
+        Me.os_Hue.Value = 100
+        Me.os_Saturation.AutoSize = False
+        Me.os_Saturation.Location = New System.Drawing.Point(10, 325)
+        Me.os_Saturation.Maximum = 200
+        Me.os_Saturation.Name = "os_Saturation"
+        Me.os_Saturation.Size = New System.Drawing.Size(140, 24)
+        Me.os_Saturation.TickFrequency = 25
+        Me.os_Saturation.Value = 100
+        Me.os_Brightness.AutoSize = False
+        Me.os_Brightness.Location = New System.Drawing.Point(10, 367)
+        Me.os_Brightness.Maximum = 200
+        Me.os_Brightness.Name = "os_Brightness"
+        Me.os_Brightness.Size = New System.Drawing.Size(140, 24)
+        Me.os_Brightness.TickFrequency = 25
+        Me.os_Brightness.Value = 100
+        '
         'Edit
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -215,6 +242,9 @@ Partial Class Edit
         Me.Controls.Add(Me.txt_Name)
         Me.Controls.Add(Me.btn_Save)
         Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.os_Hue)
+        Me.Controls.Add(Me.os_Saturation)
+        Me.Controls.Add(Me.os_Brightness)
         Me.DoubleBuffered = True
         Me.Enabled = False
         Me.ForeColor = System.Drawing.Color.Silver
@@ -240,5 +270,8 @@ Partial Class Edit
     Friend WithEvents txt_Name As System.Windows.Forms.TextBox
     Friend WithEvents btn_Save As HiFiSimControls.HiFiButton
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents os_Hue As System.Windows.Forms.TrackBar
+    Friend WithEvents os_Saturation As System.Windows.Forms.TrackBar
+    Friend WithEvents os_Brightness As System.Windows.Forms.TrackBar
 
 End Class

@@ -3,7 +3,7 @@ Imports System.Resources
 Imports System.ComponentModel
 
 
-Public Class Edit
+Public Class Recolor
     ''' <summary>
     ''' This stays True while the constructor runs, so change handlers fired during setup neither
     ''' start the timer nor enable Save.
@@ -71,14 +71,39 @@ Public Class Edit
     End Sub
 
     Private Sub Update_Items(Optional ByVal ResetPagination As Boolean = True, Optional SkipBackUpdate As Boolean = False)
-
-
+        ' Each slider runs 0 to 200 around 100, a factor of 0 to 2 on hue, saturation and value.
+        mH = os_Hue.Value / 100 : mS = os_Saturation.Value / 100 : mL = os_Brightness.Value / 100
+        Label4.Text = "Hue x" & mH.ToString("0.00") & "   Saturation x" & mS.ToString("0.00") & "   Brightness x" & mL.ToString("0.00")
+        If mSS Is Nothing Then Exit Sub
+        Dim old As Image = PictureBox1.Image
+        PictureBox1.Image = FSImaging.Manipulate.Color_Image_By_HSV(mSS, mH, mS, mL)
+        If old IsNot Nothing Then old.Dispose()
     End Sub
 
     Public Sub Extern_Init(ByVal thisVar As String, ByVal thisvarpath As String, ByVal thisSS As Bitmap)
-
-    
+        bLoading = True
+        mVariant = thisVar
+        mVarPath = thisvarpath
+        mSS = If(thisSS Is Nothing, Nothing, New Bitmap(thisSS))
+        PictureBox2.Image = mSS
+        lbl_Title.Text = "Texture Editor - " & thisVar
+        txt_Name.Text = thisVar & " Recolored"
+        mName = txt_Name.Text
+        os_Hue.Value = 100 : os_Saturation.Value = 100 : os_Brightness.Value = 100
+        Me.Enabled = True
+        btn_Save.Enabled = True
+        bLoading = False
+        Update_Items(True, False)
         Exit Sub
+    End Sub
+
+    ''' <summary>
+    ''' The editor works on the variant highlighted in the selector, loaded each time it is shown.
+    ''' </summary>
+    Private Sub Recolor_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged, Me.ParentChanged
+        If Visible AndAlso Parent IsNot Nothing AndAlso mSelector IsNot Nothing AndAlso mSelector.SelectedVariant IsNot Nothing Then
+            Extern_Init(mSelector.SelectedVariant, mSelector.SelectedVariantPath, mSelector.SelectedScreenshot)
+        End If
     End Sub
 
     Private Sub Poke_Timer()
@@ -89,25 +114,25 @@ Public Class Edit
         Timer1.Enabled = True
     End Sub
 
-    Private Sub os_Hue_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub os_Hue_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles os_Hue.ValueChanged
         If bLoading = True Then Exit Sub
         Poke_Timer()
 
     End Sub
 
-    Private Sub os_Saturation_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub os_Saturation_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles os_Saturation.ValueChanged
         If bLoading = True Then Exit Sub
         Poke_Timer()
 
     End Sub
 
-    Private Sub os_Brightness_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub os_Brightness_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles os_Brightness.ValueChanged
         If bLoading = True Then Exit Sub
         Poke_Timer()
 
     End Sub
 
-    Private Sub txt_Name_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Name_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Name.TextChanged
         If bLoading = True Then Exit Sub
 
         If txt_Name.Text.Length > 0 Then mName = txt_Name.Text
@@ -123,7 +148,7 @@ Public Class Edit
         Timer1.Enabled = False
     End Sub
 
-    Private Sub btn_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Save.Click
 
         mMsgBox = New FSXE_Msg
         mMsgBox.Title = "Recoloring Variation"

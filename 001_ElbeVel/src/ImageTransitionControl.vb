@@ -1,7 +1,15 @@
 ''' <summary>
-''' Friend limits use to this assembly. It adds nothing beyond UserControl.
+''' Public, since FSXE_Data_Class.transType (a public field) names its TransitionTypes.
 ''' </summary>
-Friend Class ImageTransitionControl
+Public Class ImageTransitionControl
+
+    ''' <summary>How one slideshow image gives way to the next.</summary>
+    Public Enum TransitionTypes
+        None = 0
+        Fade = 1
+        SlideLeft = 2
+        SlideRight = 3
+    End Enum
 
     Public Sub New()
         MyBase.New()
