@@ -67,7 +67,12 @@ Public Class Station
     Public Shared IndexedStationData(146) As IndexStationStruct
     Public Shared IndexedAirportData(146) As IndexStationStruct
     Public Shared ClosestStations As New ClosestStationStruct
-    Public Shared LastUpdate As New Date, airportdatafolder As String
+    ''' <summary>
+    ''' airportdatafolder is where AllAirports.csv, VORData.bin and NDBData.bin are read from (with a
+    ''' trailing separator). It starts as the Datafiles folder beside the program, where the part's
+    ''' data files are copied; the program may set another.
+    ''' </summary>
+    Public Shared LastUpdate As New Date, airportdatafolder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Datafiles") & IO.Path.DirectorySeparatorChar
     ''' <summary>
     ''' Maps an ID to one of 147 buckets, numbered 0 to 146, by its leading characters. Nothing or a
     ''' one-character ID goes to 0. A first letter A-M maps to 1-13, and O and Q-U map to 51 and

@@ -3,7 +3,8 @@ Imports WorldData
 
 ''' <summary>
 ''' One class, so the tests run one after another: Station and Weather keep shared state.
-''' They read the data files shipped with WorldData (copied to Datafiles\ beside the test dll).
+''' They read the data files shipped with WorldData (copied to Datafiles\ beside the test dll, where
+''' Station.airportdatafolder points by default).
 ''' </summary>
 Public Class WorldDataTests
     Implements IDisposable
@@ -13,7 +14,6 @@ Public Class WorldDataTests
 
     Public Sub New()
         Directory.CreateDirectory(logDir)
-        Station.airportdatafolder = dataDir
         Station.IndexedStationData = New Station.IndexStationStruct(146) {}
         Weather.ClearPointData()
     End Sub
