@@ -234,9 +234,9 @@ Public Class FSUIPC_Main
 
         'Tries to find the Simulator Window
         'Detects if the Simulation is running
-        FSUIPC_Data.m_hWnd = FSUIPC_Declares.FindWindowEx(0, 0, "Microsoft Flight Simulator - FS2002", Nothing)
+        FSUIPC_Data.m_hWnd = FSUIPC_Declares.FindWindowEx(0, 0, "Microsoft Flight Simulator - FS2002", "")
         If FSUIPC_Data.m_hWnd = 0 Then
-            FSUIPC_Data.m_hWnd = FSUIPC_Declares.FindWindowEx(0, 0, "Microsoft Flight Simulator", Nothing)
+            FSUIPC_Data.m_hWnd = FSUIPC_Declares.FindWindowEx(0, 0, "Microsoft Flight Simulator", "")
             Checked = True
             If FSUIPC_Data.m_hWnd = 0 Then
                 dwResult = 2 'Simulator not running

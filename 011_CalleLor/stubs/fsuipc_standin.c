@@ -183,13 +183,16 @@ static int32_t get32(int off) { int32_t v; memcpy(&v, sim + off, 4); return v; }
 #define TWO32 4294967296.0
 
 /* A Cessna on a climb-out near Seattle on a June afternoon, with two aircraft nearby. */
+#define FSUIPC_VERSION 0x39990000
+#define FS_VERSION ((int32_t)0xFADE0008)   /* FS2004; its high word sits at 0x330A */
+
 static void init_sim(void)
 {
     const double lat = 47.4490, lon = -122.3093, alt_m = 914.4, hdg = 160.0, magvar = -15.7;
     const double stations[4] = { 170.0, 160.0, 0.0, 40.0 };
     int i;
-    put32(0x3304, 0x39990000);            /* FSUIPC version */
-    put32(0x3308, (int32_t)0xFADE0008);   /* FS2004 */
+    put32(0x3304, FSUIPC_VERSION);
+    put32(0x3308, FS_VERSION);
     put64(0x0560, (int64_t)(lat * 10001750.0 * TWO32 / 90.0));
     put64(0x0568, (int64_t)(lon * TWO32 * TWO32 / 360.0));
     put64(0x0570, (int64_t)(alt_m * TWO32));
@@ -228,7 +231,7 @@ static void init_sim(void)
     /* Traffic table: entry size, count, then id, lat, lon, alt (m), call sign at +22. */
     put16(0xF000, 40); put16(0xF004, 2);
     put32(0xF080, 101); putf(0xF084, 47.4700f); putf(0xF088, -122.3000f); putf(0xF08C, 1200.0f); puts_(0xF080 + 22, "ASA512");
-    put32(0xF0A8, 102); putf(0xF0AC, 47.4300f); putf(0xF0B0, -122.3300f); putf(0xF0B4, 600.0f); puts_(0xF0A8 + 22, "N9876Q");
+    put32(0xF0A8, 102); putf(0xF0AC, 47.5660f); putf(0xF0B0, -122.3000f); putf(0xF0B4, 600.0f); puts_(0xF0A8 + 22, "N9876Q");
     sim_ready = 1;
 }
 
@@ -305,11 +308,13 @@ static void traffic_request(void)
     put32(0xD008, get32(0xD008) + 1);
 }
 
+static int32_t library_version;
 static int overlaps(int off, int n, int at) { return at >= off && at < off + n; }
 
 static void on_write(int off, int n)
 {
     log_line("write %04X %d", off, n, NULL);
+
     if (overlaps(off, n, 0xC800)) weather_command((uint16_t)(sim[0xC800] | sim[0xC801] << 8));
     if (overlaps(off, n, 0xCC04) && get32(0xCC04) == 0x217C) station_weather_request();
     if (overlaps(off, n, 0xD000) && get32(0xD000) == 0x623E) traffic_request();
@@ -348,7 +353,14 @@ static int serve(uint8_t *view, size_t size)
             if (h.nBytes < 0 || h.dwOffset < 0 || p + sizeof h + (size_t)h.nBytes > size) return FS6IPC_MESSAGE_FAILURE;
             if (h.dwOffset < 0x10000) {
                 int n = h.dwOffset + h.nBytes > 0x10000 ? 0x10000 - h.dwOffset : h.nBytes;
+                uint8_t versions[8];
+                memcpy(versions, sim + 0x3304, 8);
                 memcpy(sim + h.dwOffset, view + p + sizeof h, (size_t)n);
+                /* The client's library version goes to 0x330A; the version words read back stay. */
+                if (h.dwOffset < 0x330C && h.dwOffset + n > 0x3304) {
+                    if (overlaps(h.dwOffset, n, 0x330A)) memcpy(&library_version, sim + 0x330A, 2);
+                    memcpy(sim + 0x3304, versions, 8);
+                }
                 on_write(h.dwOffset, n);
             }
             p += sizeof h + (size_t)h.nBytes;
