@@ -72,7 +72,7 @@ Public Class FSXE_Backup
                 Dim source As String = FSXE_Data_Class.FSXPath & f.InnerText
                 If File.Exists(source) Then
                     Dim dest As String = folder & "\" & f.InnerText
-                    Directory.CreateDirectory(Path.GetDirectoryName(dest))
+                    Directory.CreateDirectory(dest.Substring(0, dest.LastIndexOfAny({"\"c, "/"c})))
                     File.Copy(source, dest, True)
                     FSXE_Logging.LogMessage("Backed up " & source, "createBackupLog.txt")
                 End If
@@ -93,7 +93,7 @@ Public Class FSXE_Backup
             FSXE_Logging.LogMessage("Restoring backup " & backupName, "restoreBackupLog.txt")
             For Each source As String In Directory.GetFiles(root, "*", SearchOption.AllDirectories)
                 Dim dest As String = FSXE_Data_Class.FSXPath & source.Substring(root.Length + 1)
-                Directory.CreateDirectory(Path.GetDirectoryName(dest))
+                Directory.CreateDirectory(dest.Substring(0, dest.LastIndexOfAny({"\"c, "/"c})))
                 File.Copy(source, dest, True)
                 FSXE_Logging.LogMessage("Restored " & dest, "restoreBackupLog.txt")
             Next

@@ -81,8 +81,8 @@ Public Class FSXE_Randomize
         mTextureVarArray = FSXE_Texture_Set_Functions.getDirNames("airport_parking_space", "Airports")
         Dim i As Integer = Randomize("Parking")
         writeToRandomizeLog("Parking Variant ", i)
-        FSXE_Texture_Set_Props.mRwyAsphalt = mTextureVarArray(i)
-        FSXE_Texture_Set_Props.mRwyAsphaltPath = FSXE_Data_Class.AppPath & "\Data\Airports\airport_parking_space\"
+        FSXE_Texture_Set_Props.mParking = mTextureVarArray(i)
+        FSXE_Texture_Set_Props.mParkingPath = FSXE_Data_Class.AppPath & "\Data\Airports\airport_parking_space\"
     End Sub
 
     Private Shared Sub popRwyAsphaltFeatures()
@@ -380,7 +380,7 @@ Public Class FSXE_Randomize
         Dim i As Integer = Randomize("Ocean")
         writeToRandomizeLog("Ocean Variant ", i)
         FSXE_Texture_Set_Props.mWaterColorOcean = mTextureVarArray(i)
-        FSXE_Texture_Set_Props.mWaterColorOceanPath = FSXE_Data_Class.AppPath & "\Data\Water\colorOceanLow\"
+        FSXE_Texture_Set_Props.mWaterColorOceanPath = FSXE_Data_Class.AppPath & "\Data\Water\colorOcean\"
     End Sub
 
     Private Shared Sub popTropical()

@@ -890,7 +890,7 @@ Public Class FSXE_Texture_Set_Functions
             Dim SourceFilename As String = FSXE_Data_Class.AppPath & "\Images\cirrus_overcast03.bmp"
             FSXE_Logging.LogMessage("Installing Cirrus_Overcast03 Transparent Texture", "InstallThemeLog.txt")
             IO.File.Copy(SourceFilename, DestFilename, True)
-            If sResult Then FSXE_Logging.LogMessage("Cirrus Creation Success:", "InstallThemeLog.txt")
+            If sResult = "Completed Successfully" Then FSXE_Logging.LogMessage("Cirrus Creation Success:", "InstallThemeLog.txt")
 
         Catch ex As Exception
             FSXE_Logging.LogMessage("Cirrus Creation Failed: " & ex.Message, "InstallThemeLog.txt")
@@ -1547,7 +1547,7 @@ Public Class FSXE_Texture_Set_Functions
                         Output = FSImaging.Output.Output_DXT_Format(cumulus01, FSXE_Data_Class.FSXPath & "Texture\cumulus01.bmp", FSImaging.DXT.DXT_Format.DXT5)
                     End If
                 End If
-                If Output <> "True" Then
+                If Output <> "Completed Successfully" Then
                     FSXE_Logging.LogMessage("Cumulus01.bmp Creation Failed: " & Output, "error_log.txt")
                     FSXE_Logging.LogMessage("Cumulus01.bmp Creation Failed: " & Output, "InstallThemeLog.txt")
                 Else
@@ -1612,7 +1612,7 @@ Public Class FSXE_Texture_Set_Functions
                     Output = FSImaging.Output.Output_DXT_Format(Cumulus01, FSXE_Data_Class.FSXPath & "Texture\cumulus01.bmp", FSImaging.DXT.DXT_Format.DXT5)
                 End If
 
-                If Output <> "True" Then
+                If Output <> "Completed Successfully" Then
                     FSXE_Logging.LogMessage("Cumulus01.bmp Creation Failed: " & Output, "error_log.txt")
                     FSXE_Logging.LogMessage("Cumulus01.bmp Creation Failed: " & Output, "InstallThemeLog.txt")
                 Else

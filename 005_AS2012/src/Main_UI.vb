@@ -821,7 +821,7 @@ Public Class Main_UI
         If Not mMap.RadioButton1.Checked Then
             ' An unknown station returns a struct with a null ICAOID, and the map then keeps its
             ' previous reference position.
-            Dim stn_struct As Station.StationStruct = Station.get_StationLookup(SeekStation, True)
+            Dim stn_struct As Station.StationStruct = Station.StationLookup(SeekStation, True)
             If Not stn_struct.ICAOID Is Nothing Then
                 ASAMapImage.RefLat = stn_struct.Latitude
                 ASAMapImage.RefLon = stn_struct.Longitude
