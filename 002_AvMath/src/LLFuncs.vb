@@ -94,9 +94,8 @@ Public Class LLFuncs
         Dim dirpart As String
         dirpart = Left(parts(0), 1)
         Dim degpart, minpart, fixminpart As String
-        ' Drops the leading direction letter and also the last character before the first degree
-        ' sign.
-        degpart = Mid(parts(0), 2, Len(parts(0)) - 2)
+        ' Drops the leading direction letter.
+        degpart = Mid(parts(0), 2, Len(parts(0)) - 1)
         fixminpart = FixRegionalDecimal(parts(1))
         If fixminpart = String.Empty Then
             ' The last character of the minutes part, such as the apostrophe, is dropped before
