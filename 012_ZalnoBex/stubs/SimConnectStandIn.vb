@@ -228,7 +228,9 @@ Namespace Global.DraroFenSimConnect1
                 env = FlightSimulator.Environment
             End SyncLock
             Dim wdir, wspd As Integer
-            If FlightSimulator.SurfaceWind(FlightSimulator.ReportAt(env.latitude, env.longitude), wdir, wspd) Then
+            If FlightSimulator.WindOverride Then
+                env.windDirection = FlightSimulator.WindOverrideDir : env.windSpeed = FlightSimulator.WindOverrideSpeed
+            ElseIf FlightSimulator.SurfaceWind(FlightSimulator.ReportAt(env.latitude, env.longitude), wdir, wspd) Then
                 env.windDirection = wdir : env.windSpeed = wspd
             End If
             If Not Double.IsNaN(mLastLat) AndAlso AvMath.LLFuncs.Calculate_Distance(CSng(mLastLat), CSng(mLastLon), CSng(env.latitude), CSng(env.longitude)) > 10 Then

@@ -31,6 +31,8 @@ Public Class UserFlightPlanTests
         Assert.Equal("KSEA", plan.Departure.AirportICAO)
         Assert.Equal("Seattle-Tacoma Intl", plan.Departure.AirportName)
         Assert.Equal("N47° 26' 57.00""", plan.Departure.AirportDMSLat)
+        Assert.Equal(47.43F, plan.Departure.AirportDecimalLat, 2)
+        Assert.Equal(-122.3F, plan.Departure.AirportDecimalLon, 2)
         Assert.Equal(433.0F, plan.Departure.AirportElev)
         Assert.Equal("KPDX", plan.Destination.AirportICAO)
         Assert.Equal("KSLE", plan.Alternate.AirportICAO)

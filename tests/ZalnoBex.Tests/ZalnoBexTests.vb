@@ -1,9 +1,18 @@
 Imports System.IO
+Imports System.Runtime.InteropServices
 Imports WorldData
 Imports ZalnoBex
 
 Public Class ZalnoBexTests
     Implements IDisposable
+
+    ' Test entry points of 011's FSUIPC simulator stand-in (its offset table).
+    <DllImport("libFSUIPCStandIn.so")>
+    Private Shared Function fsuipc_standin_peek(offset As Integer, buf As Byte(), n As Integer) As Integer
+    End Function
+    <DllImport("libFSUIPCStandIn.so")>
+    Private Shared Function fsuipc_standin_poke(offset As Integer, buf As Byte(), n As Integer) As Integer
+    End Function
 
     Private ReadOnly tmp As String = Path.Combine(Path.GetTempPath(), "zb_" & Guid.NewGuid().ToString("N"))
 
@@ -105,5 +114,30 @@ Public Class ZalnoBexTests
         Assert.Equal(43200, gen.simdatetime_time)
         Assert.Equal({47.45, -122.31}, {ac.LAC_latitude, ac.LAC_longitude})
         Assert.Equal("N123AB", ac.LAC_ATCID)
+    End Sub
+
+    <Fact>
+    Public Sub Fs9ModeSendsTheWeatherRecordAndRelaysTheAircraft()
+        ' Aircraft over Seattle (FSUIPC units of offsets 0x560/0x568).
+        fsuipc_standin_poke(&H560, BitConverter.GetBytes(CLng(47.45 * 10001750.0 * 65536.0 * 65536.0 / 90.0)), 8)
+        fsuipc_standin_poke(&H568, BitConverter.GetBytes(CLng(-122.31 * 65536.0 * 65536.0 * 65536.0 * 65536.0 / 360.0)), 8)
+        Dim sim As New Sim_Main("FS9", tmp)
+        Dim connected As Boolean, env As Sim_Structs.Struct5
+        AddHandler sim.simConnected, Sub(v) connected = v
+        AddHandler sim.sendEnvironmentData, Sub(v) env = v
+        sim.FSConnect(False, True, False)
+        Assert.True(connected)
+
+        sim.SendWeatherToFS(SampleWeather("KSEA"), 0, 200, False, False, False, "KSEA", 0)
+        sim.MaualReceive()
+        Dim rec(63) As Byte
+        fsuipc_standin_peek(&HC800, rec, rec.Length)
+        sim.FSClose()
+
+        Assert.Equal("KSEA", Text.Encoding.ASCII.GetString(rec, 8, 4))
+        Assert.Equal(1013 * 16, BitConverter.ToUInt16(rec, &H28))
+        Assert.Equal(1000, BitConverter.ToUInt16(rec, &H30))
+        Assert.Equal(47.45, env.latitude, 3)
+        Assert.Equal(-122.31, env.longitude, 3)
     End Sub
 End Class
