@@ -77,7 +77,7 @@ Public Class FSXE_Texture_Set_Functions
         Dim sbmp As Bitmap
         Dim nProgress As Integer
         For Each sfile As IO.FileInfo In dirInfo.GetFiles
-            sbmp = New Bitmap(sfile.FullName)
+            sbmp = New Bitmap(FSImaging.FilePath.Local(sfile.FullName))
             ' At an autoScaleSize of 1.25 this is CInt(293.0) × CInt(166.0) = 293 × 166. Each call
             ' puts a new bitmap into the shared ssimage.
             ssimage = New Bitmap(CInt(234.4 * FSXE_Data_Class.autoScaleSize), CInt(132.8 * FSXE_Data_Class.autoScaleSize))
@@ -618,6 +618,8 @@ Public Class FSXE_Texture_Set_Functions
     ''' </summary>
     Private Shared Sub Process_Color(ByVal thisfile As String, ByVal H As Double, ByVal S As Double, ByVal V As Double, ByVal destfile As String)
         Dim DXT_type As String = "DXT1"
+        ' The tests below look for "\"; a FileInfo path under Mono comes with "/".
+        thisfile = thisfile.Replace(IO.Path.DirectorySeparatorChar, "\"c)
 
         ' The tests run in order and the last match wins, so a .flag file under Data\Clouds still
         ' ends up as None.
@@ -646,7 +648,7 @@ Public Class FSXE_Texture_Set_Functions
                 Dim bmp As Bitmap = FSImaging.Input.ImageTool_Read_DXT1_or_32(thisfile, FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe")
                 ' Alpha masks keep their values; only colour images are shifted by H, S and V.
                 If thisfile.ToUpper.Contains("_ALPHA") = False Then bmp = FSImaging.Manipulate.Color_Image_By_HSV(bmp, H, S, V)
-                bmp.Save(destfile, Imaging.ImageFormat.Bmp)
+                bmp.Save(FSImaging.FilePath.Local(destfile), Imaging.ImageFormat.Bmp)
                 bmp.Dispose()
                 bmp = Nothing
             Case "DXT5"
@@ -660,7 +662,7 @@ Public Class FSXE_Texture_Set_Functions
                 ' conversions, so these conversions must not run at the same time.
                 Dim convImage As String = Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\DraroFen\AS2012\temp_conv.bmp"
                 If IO.File.Exists(convImage) Then IO.File.Delete(convImage)
-                bmp.Save(convImage, Imaging.ImageFormat.Bmp)
+                bmp.Save(FSImaging.FilePath.Local(convImage), Imaging.ImageFormat.Bmp)
                 bmp.Dispose()
                 bmp = Nothing
 
@@ -831,7 +833,7 @@ Public Class FSXE_Texture_Set_Functions
                         FSImaging.Crypt.CryptFileProcess(currPath)
                     End If
                 End If
-                cirrusImage = New Bitmap(CirrusLocation & cirruslist(x))
+                cirrusImage = New Bitmap(FSImaging.FilePath.Local(CirrusLocation & cirruslist(x)))
                 ' The size only shrinks. Once an image narrower than the current size is met, that
                 ' image and every later one use that width. Height is not checked, so the output
                 ' is always square.
@@ -857,7 +859,7 @@ Public Class FSXE_Texture_Set_Functions
                         FSImaging.Crypt.CryptFileProcess(alphaPath)
                     End If
                 End If
-                imageAlpha = New Bitmap(CirrusLocation & alphaFile)
+                imageAlpha = New Bitmap(FSImaging.FilePath.Local(CirrusLocation & alphaFile))
                 g = Graphics.FromImage(cirrus.AlphaImage)
                 g.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
                 g.DrawImage(imageAlpha, 0, 0, nCirrusSize, nCirrusSize)
@@ -936,7 +938,7 @@ Public Class FSXE_Texture_Set_Functions
                     waveImage = FSImaging.Manipulate.Resize_Image(waveImage, FSXE_Data_Class.wavesSize, FSXE_Data_Class.wavesSize)
                     Dim convImage As String = Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\DraroFen\AS2012\temp_conv.bmp"
                     If IO.File.Exists(convImage) Then IO.File.Delete(convImage)
-                    waveImage.Save(convImage, Imaging.ImageFormat.Bmp)
+                    waveImage.Save(FSImaging.FilePath.Local(convImage), Imaging.ImageFormat.Bmp)
                     waveImage.Dispose()
                     waveImage = Nothing
 
@@ -997,7 +999,7 @@ Public Class FSXE_Texture_Set_Functions
                     waveImage = FSImaging.Manipulate.Resize_Image(waveImage, FSXE_Data_Class.wavesSize, FSXE_Data_Class.wavesSize)
                     Dim convImage As String = Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\DraroFen\AS2012\temp_conv.bmp"
                     If IO.File.Exists(convImage) Then IO.File.Delete(convImage)
-                    waveImage.Save(convImage, Imaging.ImageFormat.Bmp)
+                    waveImage.Save(FSImaging.FilePath.Local(convImage), Imaging.ImageFormat.Bmp)
                     waveImage.Dispose()
                     waveImage = Nothing
 
@@ -1264,7 +1266,7 @@ Public Class FSXE_Texture_Set_Functions
         bmp = FSImaging.Manipulate.Resize_Image(bmp, FSXE_Data_Class.watercolorSize, FSXE_Data_Class.watercolorSize)
         Dim convImage As String = Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\DraroFen\AS2012\temp_conv.bmp"
         If IO.File.Exists(convImage) Then IO.File.Delete(convImage)
-        bmp.Save(convImage, Imaging.ImageFormat.Bmp)
+        bmp.Save(FSImaging.FilePath.Local(convImage), Imaging.ImageFormat.Bmp)
         bmp.Dispose()
         bmp = Nothing
 
@@ -1588,12 +1590,12 @@ Public Class FSXE_Texture_Set_Functions
             FSXE_Logging.LogMessage("Creating Cumulus01.bmp", "InstallThemeLog.txt")
             ' Bitmap.FromFile keeps each source file locked until its bitmap is disposed, which
             ' here happens only after the output is written.
-            Dim CumulusImg As Bitmap = Bitmap.FromFile(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\texture.bmp")
-            Dim CumulusAlpha As Bitmap = Bitmap.FromFile(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\texture_alpha.bmp")
-            Dim StratusImg As Bitmap = Bitmap.FromFile(FSXE_Texture_Set_Props.mStratusPath & FSXE_Texture_Set_Props.mStratus & "\texture.bmp")
-            Dim StratusAlpha As Bitmap = Bitmap.FromFile(FSXE_Texture_Set_Props.mStratusPath & FSXE_Texture_Set_Props.mStratus & "\texture_alpha.bmp")
-            Dim WispyImg As Bitmap = Bitmap.FromFile(FSXE_Texture_Set_Props.mWispyPath & FSXE_Texture_Set_Props.mWispy & "\texture.bmp")
-            Dim WispyAlpha As Bitmap = Bitmap.FromFile(FSXE_Texture_Set_Props.mWispyPath & FSXE_Texture_Set_Props.mWispy & "\texture_alpha.bmp")
+            Dim CumulusImg As Bitmap = Bitmap.FromFile(FSImaging.FilePath.Local(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\texture.bmp"))
+            Dim CumulusAlpha As Bitmap = Bitmap.FromFile(FSImaging.FilePath.Local(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\texture_alpha.bmp"))
+            Dim StratusImg As Bitmap = Bitmap.FromFile(FSImaging.FilePath.Local(FSXE_Texture_Set_Props.mStratusPath & FSXE_Texture_Set_Props.mStratus & "\texture.bmp"))
+            Dim StratusAlpha As Bitmap = Bitmap.FromFile(FSImaging.FilePath.Local(FSXE_Texture_Set_Props.mStratusPath & FSXE_Texture_Set_Props.mStratus & "\texture_alpha.bmp"))
+            Dim WispyImg As Bitmap = Bitmap.FromFile(FSImaging.FilePath.Local(FSXE_Texture_Set_Props.mWispyPath & FSXE_Texture_Set_Props.mWispy & "\texture.bmp"))
+            Dim WispyAlpha As Bitmap = Bitmap.FromFile(FSImaging.FilePath.Local(FSXE_Texture_Set_Props.mWispyPath & FSXE_Texture_Set_Props.mWispy & "\texture_alpha.bmp"))
             FSXE_Logging.LogMessage("Building Cumulus01.bmp", "InstallThemeLog.txt")
             Cumulus01 = FSImaging.Manipulate.Build_Cumulus01(CumulusImg, CumulusAlpha, StratusImg, StratusAlpha, WispyImg, WispyAlpha)
             bg.ReportProgress(4)
@@ -1662,13 +1664,13 @@ Public Class FSXE_Texture_Set_Functions
                 ' Right(sfile, 3) is ".db" for names such as Thumbs.db; the compare is
                 ' case-sensitive.
                 If Right(sfile, 3) <> ".db" Then
-                    Dim i As Bitmap = Bitmap.FromFile(sfile)
+                    Dim i As Bitmap = Bitmap.FromFile(FSImaging.FilePath.Local(sfile))
                     Dim p As Bitmap = FSImaging.sky_Colorize.processSkyTexture(i)
                     Dim splitarray() As String = sfile.Split("\"c)
                     If Not splitarray Is Nothing Then
                         tName = splitarray(splitarray.Length - 1)
                         If Not IO.Directory.Exists(FSXE_Data_Class.FSXEAppData & "\Temp") Then IO.Directory.CreateDirectory(FSXE_Data_Class.FSXEAppData & "\Temp")
-                        p.Save(FSXE_Data_Class.FSXEAppData & "\Temp\" & tName, Imaging.ImageFormat.Bmp)
+                        p.Save(FSImaging.FilePath.Local(FSXE_Data_Class.FSXEAppData & "\Temp\" & tName), Imaging.ImageFormat.Bmp)
                     End If
                 End If
             Next
@@ -1737,7 +1739,7 @@ Public Class FSXE_Texture_Set_Functions
         Try
             For Each sfile As String In IO.Directory.GetFiles(tFolder)
                 If Right(sfile, 3) = "jpg" Then
-                    thumbImage = Bitmap.FromFile(sfile)
+                    thumbImage = Bitmap.FromFile(FSImaging.FilePath.Local(sfile))
                     Exit For
                 End If
             Next
@@ -1746,7 +1748,7 @@ Public Class FSXE_Texture_Set_Functions
         End Try
         If thumbImage Is Nothing Then
             sPathFile = FSXE_Data_Class.AppPath & "\Data\NoScreenSmall.jpg"
-            thumbImage = Image.FromFile(sPathFile)
+            thumbImage = Image.FromFile(FSImaging.FilePath.Local(sPathFile))
         End If
         Return thumbImage
     End Function
@@ -1766,7 +1768,7 @@ Public Class FSXE_Texture_Set_Functions
                     ' Grows by one slot per image; shots stays Nothing until the first image
                     ' loads.
                     ReDim Preserve shots(nShots)
-                    shots(nShots) = Bitmap.FromFile(sfile)
+                    shots(nShots) = Bitmap.FromFile(FSImaging.FilePath.Local(sfile))
                     nShots += 1
                 End If
             Next
@@ -1775,7 +1777,7 @@ Public Class FSXE_Texture_Set_Functions
         End Try
         If shots Is Nothing Then
             ReDim shots(0)
-            shots(0) = Image.FromFile(FSXE_Data_Class.AppPath & "\Data\NoScreenLarge.jpg")
+            shots(0) = Image.FromFile(FSImaging.FilePath.Local(FSXE_Data_Class.AppPath & "\Data\NoScreenLarge.jpg"))
         End If
         Return shots
     End Function

@@ -28,7 +28,7 @@ Public Class sky_edit
         Try
             For Each f As String In IO.Directory.GetFiles(FSXE_Texture_Set_Props.mSkyDayPath & FSXE_Texture_Set_Props.mSkyDay)
                 If f.ToLower.EndsWith(".bmp") Then
-                    Using img As New Bitmap(f)
+                    Using img As New Bitmap(FSImaging.FilePath.Local(f))
                         mSource = New Bitmap(img)
                     End Using
                     Exit For

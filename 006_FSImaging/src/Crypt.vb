@@ -121,7 +121,9 @@ Public Class Crypt
         If _FSXEAppData Is Nothing Then
             _FSXEAppData = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\FSXEditor"
         End If
-        ' logname is used as the file name as given, and messages are appended.
+        ' logname is used as the file name as given, and messages are appended; the folder is made
+        ' on first use, since this also runs from the error handlers above.
+        IO.Directory.CreateDirectory(_FSXEAppData)
         Using Str As System.IO.StreamWriter = System.IO.File.AppendText(_FSXEAppData & "\" & logname)
             Log(message, Str)
             Str.Close()

@@ -99,7 +99,7 @@ Public Class Input
         Loop
         ' recover image by composing out of components. Image tool returns PNG as it writes. system.drawing representation is the alpha channel, but imagetool writes color channels plus alpha
 
-        Dim tempbitmap As Bitmap = Image.FromFile(filename, True)
+        Dim tempbitmap As Bitmap = Image.FromFile(FilePath.Local(filename), True)
 
         myRGBAndAlpha.RGBImage = New Bitmap(tempbitmap.Width, tempbitmap.Height, Imaging.PixelFormat.Format32bppArgb)
         Dim color_graphics As Drawing.Graphics = Drawing.Graphics.FromImage(myRGBAndAlpha.RGBImage)
@@ -127,7 +127,7 @@ Public Class Input
         ' checks are substring matches on the upper-cased path, so ".PNG" in a folder name also
         ' matches.
         If sourcefile.ToUpper.Contains(".PNG") Or sourcefile.ToUpper.Contains(".BMP") And Not sourcefile.ToUpper.Contains("_ALPHA") Or sourcefile.ToUpper.Contains(".JPG") Or sourcefile.ToUpper.EndsWith("JPEG") Then
-            Dim tempbitmap As New Bitmap(sourcefile)
+            Dim tempbitmap As New Bitmap(FilePath.Local(sourcefile))
             Dim returnbitmap As New Bitmap(tempbitmap.Width, tempbitmap.Height, Imaging.PixelFormat.Format32bppArgb)
             Dim color_graphics As Drawing.Graphics = Drawing.Graphics.FromImage(returnbitmap)
             color_graphics.DrawImage(tempbitmap, 0, 0, tempbitmap.Width, tempbitmap.Height)
@@ -136,7 +136,7 @@ Public Class Input
             Return returnbitmap
         End If
         If sourcefile.ToUpper.Contains(".TGA") Then
-            Dim tempbitmap As New Bitmap(sourcefile)
+            Dim tempbitmap As New Bitmap(FilePath.Local(sourcefile))
             ' The result is 16-bit 5-6-5 with no alpha channel.
             Dim returnbitmap As New Bitmap(tempbitmap.Width, tempbitmap.Height, Imaging.PixelFormat.Format16bppRgb565)
             Dim color_graphics As Drawing.Graphics = Drawing.Graphics.FromImage(returnbitmap)
@@ -172,7 +172,7 @@ Public Class Input
 
         ' New Bitmap(filename) holds the file open until it is disposed, so the delete below must
         ' stay after Dispose.
-        Dim tempbitmap2 As New Bitmap(filename)
+        Dim tempbitmap2 As New Bitmap(FilePath.Local(filename))
         Dim returnbitmap2 As New Bitmap(tempbitmap2.Width, tempbitmap2.Height, Imaging.PixelFormat.Format32bppArgb)
         Dim color_graphics2 As Drawing.Graphics = Drawing.Graphics.FromImage(returnbitmap2)
         color_graphics2.DrawImage(tempbitmap2, 0, 0, tempbitmap2.Width, tempbitmap2.Height)

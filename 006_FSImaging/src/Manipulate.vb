@@ -140,7 +140,7 @@ Public Class Manipulate
             'RGB Layer
             For tempLoop = 0 To 15
 
-                tempPart = New Bitmap(tileList(tempLoop))
+                tempPart = New Bitmap(FilePath.Local(tileList(tempLoop)))
 
                 If partSize = 0 Then partSize = tempPart.Width
 
@@ -186,7 +186,7 @@ Public Class Manipulate
             tileY = 0
             For tempLoop = 16 To 31
 
-                tempPart = New Bitmap(tileList(tempLoop))
+                tempPart = New Bitmap(FilePath.Local(tileList(tempLoop)))
 
                 If partSize = 0 Then partSize = tempPart.Width
 

@@ -308,7 +308,7 @@ Public Class Output
 
 
             If IO.File.Exists(InputFile) Then IO.File.Delete(InputFile)
-            RGBA.Save(InputFile, System.Drawing.Imaging.ImageFormat.Bmp)
+            RGBA.Save(FilePath.Local(InputFile), System.Drawing.Imaging.ImageFormat.Bmp)
             RGBA.Dispose()
             RGBA = Nothing
             WaitTime = 100

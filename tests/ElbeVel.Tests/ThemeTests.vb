@@ -1,0 +1,134 @@
+Imports System.IO
+Imports ElbeVel
+
+''' <summary>
+''' Jobs of the theme manager run against a sample library and simulator made in a temp folder.
+''' The library keeps its state in shared fields, so these tests run one at a time.
+''' </summary>
+<Collection("ElbeVel shared state")>
+Public Class ThemeTests
+    Implements IDisposable
+
+    Private ReadOnly root As String = Path.Combine(Path.GetTempPath(), "elbevel_" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        SampleTheme.Build(root)
+        FSXE_Data_Class.DisableGFX = False
+        FSXE_Data_Class.CurrSelName = "Default"
+        FSXE_Texture_Set_Functions.PopCurrSetDetails()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(root, True)
+    End Sub
+
+    Private Function Sim(rel As String) As String
+        Return (FSXE_Data_Class.FSXPath & rel).Replace("\", "/")
+    End Function
+
+    Private Shared Function CenterColor(file As String) As Color
+        Using bmp As New Bitmap(file)
+            Return bmp.GetPixel(bmp.Width - 1, bmp.Height - 1)
+        End Using
+    End Function
+
+    ''' <summary>Runs an install the way the Install button does and pumps messages until it reports.</summary>
+    Private Shared Function RunInstall() As String
+        Dim result As String = Nothing
+        Dim t As New Threading.Thread(
+            Sub()
+                Using host As New Form
+                    host.CreateControl()
+                    FSXE_Data_Class.fResult = Nothing
+                    FSXE_Texture_Set_Functions.CopyTexturesToFSX()
+                    Dim until As Date = Now.AddSeconds(120)
+                    While FSXE_Data_Class.fResult Is Nothing And Now < until
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(10)
+                    End While
+                    result = FSXE_Data_Class.fResult
+                End Using
+            End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        t.Join()
+        Return result
+    End Function
+
+    <Fact>
+    Public Sub New_Theme_Installs_Its_Variants_Into_The_Simulator()
+        For Each p In GetType(FSXE_Install_Props).GetProperties()
+            p.SetValue(Nothing, False, Nothing)
+        Next
+        FSXE_Install_Props.InstallParking = True
+        FSXE_Install_Props.InstallAirportSigns = True
+        FSXE_Install_Props.InstallSkyDay = True
+        FSXE_Install_Props.InstallClouds3D = True
+        FSXE_Data_Class.cloudSize = 512
+        FSXE_Data_Class.cloudOutput = eFSXEOutput.DXT5
+        FSXE_Texture_Set_Props.mParking = "Grey"
+        FSXE_Texture_Set_Functions.CreateNewSet("Mine", True)
+        FSXE_Data_Class.CurrSelName = "Mine"
+
+        Dim r = RunInstall()
+        Assert.True(r = "True", r)
+
+        Assert.Equal(SampleTheme.VariantColor("Grey").ToArgb(), CenterColor(Sim("Texture\AirportParkingSpace.dds")).ToArgb())
+        Assert.Equal(SampleTheme.VariantColor("Default").ToArgb(), CenterColor(Sim("Texture\aptsign.bmp")).ToArgb())
+        Assert.True(File.Exists(Sim("Texture\sky_afternoon_0.bmp")))
+        Assert.True(File.Exists(Sim("Scenery\Global\Texture\AIR_Jetway2_lm.dds")))
+        Assert.False(File.Exists(Sim("Texture\halo.bmp")))
+        ' 512 DXT5 with its mip chain: 74 header bytes and 349520 bytes of blocks.
+        Assert.InRange(New FileInfo(Sim("Texture\cumulus01.bmp")).Length, 349594L, 349595L)
+        ' The library keeps its files packed once installed from.
+        Assert.True(File.Exists((FSXE_Data_Class.AppPath & "\Data\Airports\airport_parking_space\Grey\AirportParkingSpace.ddsgfx").Replace("\", "/")))
+        Assert.Contains("Theme Mine installed successfully", File.ReadAllText((FSXE_Data_Class.FSXEAppData & "\InstallThemeLog.txt").Replace("\", "/")))
+    End Sub
+
+    <Fact>
+    Public Sub Backup_Then_Restore_Brings_Back_The_Simulator_Files()
+        Dim target As String = Sim("Texture\aptsign.bmp")
+        File.WriteAllText(target, "original")
+        FSXE_Backup.CreateXML()
+        Assert.Equal("True", FSXE_Backup.createBackup(False))
+        File.WriteAllText(target, "theme")
+        Dim name As String = New DirectoryInfo((FSXE_Data_Class.FSXEBackupAppData & "\backups").Replace("\", "/")).GetDirectories()(0).Name
+        Assert.Equal("True", FSXE_Backup.restoreBackup(name))
+        Assert.Equal("original", File.ReadAllText(target))
+        Assert.NotEqual("True", FSXE_Backup.restoreBackup("no_such_backup"))
+    End Sub
+
+    <Fact>
+    Public Sub Randomize_Picks_One_Variant_Per_Texture_And_Logs_It()
+        Dim names = GetType(FSXE_Texture_Set_Props).GetProperties().Where(Function(p) p.PropertyType Is GetType(String)).ToList()
+        For Each p In names
+            p.SetValue(Nothing, Nothing, Nothing)
+        Next
+        FSXE_Randomize.RandomizeTextures()
+        Dim dataRoot As String = FSXE_Data_Class.AppPath & "\Data\"
+        Dim choices As Integer = 0
+        For Each p In names.Where(Function(n) Not n.Name.EndsWith("Path"))
+            Dim v = CStr(p.GetValue(Nothing, Nothing))
+            Dim folder = CStr(GetType(FSXE_Texture_Set_Props).GetProperty(p.Name & "Path").GetValue(Nothing, Nothing))
+            Assert.Contains(v, SampleTheme.Variants)
+            Assert.True(Directory.Exists((folder & v).Replace("\", "/")), p.Name & " -> " & folder & v)
+            choices += 1
+        Next
+        Assert.True(FSXE_Texture_Set_Props.IsDirty)
+        Dim log = File.ReadAllLines((FSXE_Data_Class.FSXEAppData & "\RandomizeLog.txt").Replace("\", "/"))
+        Assert.Equal(choices, log.Count(Function(l) l.EndsWith(") selected")))
+    End Sub
+
+    <Fact>
+    Public Sub Recolour_Makes_A_New_Variant_From_An_Existing_One()
+        Dim skyDay As String = FSXE_Data_Class.AppPath & "\Data\Sky\Day\"
+        FSXE_Texture_Set_Functions.Generate_Color_Variant("Default", skyDay, 1.0, 0.0, 1.0, "Mono")
+        Dim packed As String = (skyDay & "Mono\sky_afternoon_0.bmpgfx").Replace("\", "/")
+        Assert.True(File.Exists(packed))
+        Assert.True(File.Exists((skyDay & "Mono\custom.flag").Replace("\", "/")))
+        Dim plain As String = FSImaging.Crypt.CryptFileProcess(packed)
+        Dim c As Color = CenterColor(plain)
+        Assert.True(c.R = c.G And c.G = c.B, "saturation 0 gives grey, got " & c.ToString)
+        Assert.Contains("Mono", FSXE_Texture_Set_Functions.getDirNames("Day", "Sky"))
+    End Sub
+End Class
