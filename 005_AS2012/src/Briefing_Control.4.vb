@@ -154,7 +154,7 @@ Partial Public Class Briefing_Control
         ' maximised or hidden.
         If ASA_Data.mMainUI.Visible = True And ASA_Data.mMainUI.WindowState = FormWindowState.Normal And (Me.Visible = True Or Not ASA_Data.mMap Is Nothing) Then
 
-            PopulateMapWithFlightplan()
+            PopulateMapWithFlightplan(sender, e)
 
         End If
 

@@ -11,6 +11,11 @@ Partial Public Class LegendsForm
     End Sub
 
 
+    ''' <summary>Starts a drag: the offset keeps the window where it was grabbed (MouseMove follows it).</summary>
+    Private Sub LegendsForm_MouseDown(sender As Object, e As MouseEventArgs)
+        mouse_offset = New Point(-e.X, -e.Y)
+    End Sub
+
     Private Sub LegendsForm_MouseMove(sender As Object, e As MouseEventArgs) Handles Me.MouseMove
         ' Drags only while the left button is held and mouse_offset.Y is above -75.
         If e.Button = Windows.Forms.MouseButtons.Left And Not 0 - mouse_offset.Y >= 75 Then

@@ -139,9 +139,8 @@ Partial Public Class Map_Control
 
             Dim Coords As AvMath.LLFuncs.LLCoords
 
-            ' nv and nw are passed as the drop position, together with the current map box size,
-            ' to get the coordinates.
-            Coords = ASA_Data.ASAMapImage.Get_Coords_From_Clickspot(nv, nw, Me.PictureBox_Map.Width, Me.PictureBox_Map.Height)
+            ' The drop position, together with the current map box size, gives the coordinates.
+            Coords = ASA_Data.ASAMapImage.Get_Coords_From_Clickspot(lastmousex, lastmousey, Me.PictureBox_Map.Width, Me.PictureBox_Map.Height)
             Lat = Coords.latitude
             Lon = Coords.longitude
 

@@ -221,11 +221,11 @@ Partial Public Class Map_Control
         If ASAAirportFavDragFlag Then
             Dim droppedItem As String = e.Data.GetData(DataFormats.StringFormat)
             ' Shifts the drop point, given in screen coordinates, by the summed Location offsets
-            ' of mMainUI, mMap and MapImage. The result is stored for the right-click waypoint
-            ' insert in MapImage_MouseUp.
+            ' of mMainUI, mMap and MapImage. The dropped weather file is applied there, and the
+            ' point stays stored for the right-click waypoint insert in MapImage_MouseUp.
             lastmousex = e.X - (mMap.Location.X + MapImage.Location.X + mMainUI.Location.X)
             lastmousey = e.Y - (mMap.Location.Y + MapImage.Location.Y + mMainUI.Location.Y)
-            DGVDep_DragEnter(droppedItem, e)
+            ProcessDroppedWxFile(droppedItem, e)
         End If
     End Sub
     Private Sub DGVDep_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)

@@ -243,7 +243,7 @@ Partial Public Class Wx_Config_Control
             Next
           End If
         Next
-        LastUpdate = ctime
+        WorldData.Weather.LastUpdate = ctime
         lbl_closest2.Text = "Download Process Complete."
       End If
     End If

@@ -126,7 +126,7 @@ Partial Public Class Wx_Config_Control
             End If
         Next
         ' Day(Now) reads the local clock.
-        today = Day(Now)
+        today = Microsoft.VisualBasic.DateAndTime.Day(Now)
         Dim dayStr As String
         For i = 0 To cb_day.Items.Count - 1
             ' CInt on each item requires every day entry to be numeric. A match always exists
