@@ -51,6 +51,7 @@ Partial Class Recolor
         'PictureBox2
         '
         Me.PictureBox2.Location = New System.Drawing.Point(13, 40)
+        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.PictureBox2.Margin = New System.Windows.Forms.Padding(2)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(131, 126)
@@ -195,6 +196,7 @@ Partial Class Recolor
         'PictureBox1
         '
         Me.PictureBox1.Location = New System.Drawing.Point(160, 40)
+        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.PictureBox1.Margin = New System.Windows.Forms.Padding(2)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(480, 390)

@@ -195,6 +195,16 @@ Public Class FSXE_Engine
             End If
         End If
 
+        ' The install below reports through mainForm's buttons and sizes its progress dialog by the
+        ' screen scale, so both exist here too, though the form is never shown.
+        mainForm = New frmMain
+        GetScaleValue()
+
+        ' As at a normal start, the selection begins from the installed theme; the weather picks
+        ' below replace only the textures they cover.
+        CurrSelName = CurrName
+        PopCurrSetDetails()
+
         GetWeatherData()
 
         InstallASXWxInfluenced()

@@ -50,7 +50,7 @@ Imports System.Xml
 
     Public Shared Sub GetWeatherData()
 
-        If File.Exists(FSXE_Data_Class.FSXAppData & "asx-wx-info.dat") = True Then
+        If File.Exists(FSXE_Data_Class.FSXAppData & "as2012-wx-info.dat") = True Then
             LoadASXConfig()
         End If
 
@@ -246,8 +246,8 @@ Imports System.Xml
         textureWeightedStr = popTextureProp("Airports", "parking")
         writeToRandomizeLog("Parking Variant ", textureWeightedStr)
         'set the texture with calculated random value
-        FSXE_Texture_Set_Props.mRwyAsphalt = textureWeightedStr
-        FSXE_Texture_Set_Props.mRwyAsphaltPath = FSXE_Data_Class.AppPath & "\Data\Airports\airport_parking_space\"
+        FSXE_Texture_Set_Props.mParking = textureWeightedStr
+        FSXE_Texture_Set_Props.mParkingPath = FSXE_Data_Class.AppPath & "\Data\Airports\airport_parking_space\"
 
         '------------------------------------------------
         'textures\asphalt
@@ -256,7 +256,7 @@ Imports System.Xml
         writeToRandomizeLog("Asphalt Runway Variant ", textureWeightedStr)
         'set the texture with calculated random value
         FSXE_Texture_Set_Props.mRwyAsphalt = textureWeightedStr
-        FSXE_Texture_Set_Props.mRwyAsphaltPath = FSXE_Data_Class.AppPath & "\Data\Airports\runway12\"
+        FSXE_Texture_Set_Props.mRwyAsphaltPath = FSXE_Data_Class.AppPath & "\Data\Airports\runway_detail02\"
 
         '------------------------------------------------
         'textures\asphalthw
@@ -274,7 +274,7 @@ Imports System.Xml
         writeToRandomizeLog("Concrete Runway Variant ", textureWeightedStr)
         'set the texture with calculated random value
         FSXE_Texture_Set_Props.mRwyConcrete = textureWeightedStr
-        FSXE_Texture_Set_Props.mRwyConcretePath = FSXE_Data_Class.AppPath & "\Data\Airports\runway11\"
+        FSXE_Texture_Set_Props.mRwyConcretePath = FSXE_Data_Class.AppPath & "\Data\Airports\runway_detail\"
 
         '------------------------------------------------
         'textures\concretehw
@@ -520,7 +520,7 @@ Imports System.Xml
         writeToRandomizeLog("Road Variant ", textureWeightedStr)
         'set the texture with calculated random value
         FSXE_Texture_Set_Props.mRoads = textureWeightedStr
-        FSXE_Texture_Set_Props.mRoadsHw = FSXE_Data_Class.AppPath & "\Data\Road_And_Rail\Road\"
+        FSXE_Texture_Set_Props.mRoadsPath = FSXE_Data_Class.AppPath & "\Data\Road_And_Rail\Road\"
 
         '------------------------------------------------
         'Road_Hw - select random road hw texture
