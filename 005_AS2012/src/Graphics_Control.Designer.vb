@@ -318,6 +318,10 @@ Partial Class Graphics_Control
         'imgTreeView
         '
         Me.imgTreeView.ImageStream = CType(resources.GetObject("imgTreeView.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' No art in the repository: nine blank placeholders stand for the images named below.
+        For i As Integer = Me.imgTreeView.Images.Count To 8
+            Me.imgTreeView.Images.Add(New System.Drawing.Bitmap(16, 16))
+        Next
         Me.imgTreeView.TransparentColor = System.Drawing.Color.Transparent
         Me.imgTreeView.Images.SetKeyName(0, "1255")
         Me.imgTreeView.Images.SetKeyName(1, "hibiscus_16.ico")

@@ -523,7 +523,7 @@ Partial Public Class Wx_Config_Control
     Private Sub cbo_Desc_SelectedIndexChanged(sender As Object, e As EventArgs)
         Call UpdateDescString()
     End Sub
-    Private Sub txt_NumericOnly_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.Load
+    Private Sub txt_NumericOnly_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
         If Not IsNumeric(e.KeyChar) And Not e.KeyChar = "" Then
             e.KeyChar = ChrW(0)
             Beep()

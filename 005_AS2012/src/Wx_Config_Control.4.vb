@@ -496,8 +496,7 @@ Partial Public Class Wx_Config_Control
 
 
   Private Sub WxControl_DrawItem(ByVal sender As Object, _
-                               ByVal e As System.Windows.Forms.DrawToolTipEventArgs) _
-                      Handles MyBase.Load
+                               ByVal e As System.Windows.Forms.DrawToolTipEventArgs)
     e.DrawBackground()
     e.DrawBorder()
     e.DrawText()

@@ -460,14 +460,14 @@ Partial Public Class Wx_Config_Control
 
     ''' <summary>
     ''' Builds the METAR of the weather on the panel into the METAR box (and the stored report yg):
-    ''' station, day and time, surface wind (layer 0), visibility, cloud layers (coverage in eighths:
+    ''' station, day and time (when numeric), surface wind (layer 0), visibility, cloud layers (coverage in eighths:
     ''' 1-2 FEW, 3-4 SCT, 5-7 BKN, 8 OVC; base in hundreds of feet), temperature/dewpoint, altimeter
     ''' and the remark.
     ''' </summary>
     Private Sub ReassembleCloudString()
         Dim parts As New List(Of String)
         parts.Add(UCase(WxConfigCurrStation))
-        If Not String.IsNullOrEmpty(CurrGridTime) Then parts.Add(CurrGridTime & "Z")
+        If IsNumeric(CurrGridTime) Then parts.Add(CurrGridTime & "Z")
         Dim surface As WorldData.Weather.LayerType = Nothing
         Dim hasSurface As Boolean = myWorldWeather.Layers IsNot Nothing AndAlso myWorldWeather.Layers.Length > 0
         If hasSurface Then
