@@ -454,7 +454,7 @@ Partial Public Class Wx_Config_Control
     mMap.txt_Code.Text = txt_StationID.Text
     mMap.Go_ID()
     ' HideControls and EnableButtons take the same screen index.
-    HideControls(2)
+    ASA_Engine.HideControls(2)
     mMainUI.EnableButtons(2)
 
   End Sub
@@ -462,7 +462,7 @@ Partial Public Class Wx_Config_Control
                                  ByVal e As System.EventArgs) _
                               Handles cmd_gotodwld.Click
     LoadDownloadControl()
-    HideControls(7)
+    ASA_Engine.HideControls(7)
     mMainUI.EnableButtons(7)
   End Sub
   Private Sub cmd_get_cur_wx_Click(ByVal sender As System.Object, _
