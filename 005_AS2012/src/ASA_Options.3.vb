@@ -234,7 +234,7 @@ Public Class ASA_Options
     ''' This is the default property, so options("Name") works. It returns Nothing for a Nothing
     ''' name, an empty list or an unknown name.
     ''' </summary>
-    Default Public ReadOnly Property GetOption(ByVal optname As String) As Object
+    Default Public ReadOnly Property Item(ByVal optname As String) As Object
         Get
             If optname Is Nothing Then Return Nothing
             If pOptions Is Nothing Then Return Nothing

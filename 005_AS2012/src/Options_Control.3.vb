@@ -378,12 +378,12 @@ Partial Public Class Options_Control
             For i As Integer = 0 To ASA_DataFilesWorker.airportsStructArray.Length - 1
                 ' Six values in the same order as the six columns made in SetUpAirportsGrid.
                 ' Changing one list without the other shifts cells into the wrong columns.
-                Dim cCode As String = ASA_DataFilesWorker.airportsStructArray(i).cb
-                Dim lat As Single = ASA_DataFilesWorker.airportsStructArray(i).cc
-                Dim lon As Single = ASA_DataFilesWorker.airportsStructArray(i).cd
-                Dim alt As Single = ASA_DataFilesWorker.airportsStructArray(i).ce
-                Dim GTUpdate As Boolean = ASA_DataFilesWorker.airportsStructArray(i).cf
-                Dim modified As Boolean = ASA_DataFilesWorker.airportsStructArray(i).cg
+                Dim cCode As String = ASA_DataFilesWorker.airportsStructArray(i).ICAOID
+                Dim lat As Single = ASA_DataFilesWorker.airportsStructArray(i).Latitude
+                Dim lon As Single = ASA_DataFilesWorker.airportsStructArray(i).Longitude
+                Dim alt As Single = ASA_DataFilesWorker.airportsStructArray(i).ElevationFT
+                Dim GTUpdate As Boolean = ASA_DataFilesWorker.airportsStructArray(i).wasOriginal
+                Dim modified As Boolean = ASA_DataFilesWorker.airportsStructArray(i).Disabled
 
                 ' Add values to grid row
                 dg_station_edit.Rows.Add(New Object() {cCode, lat, lon, alt, GTUpdate, modified})
@@ -451,13 +451,13 @@ Partial Public Class Options_Control
             ' Loop through array and add data to grid.
             For i As Integer = 0 To ASA_DataFilesWorker.downloadedStationsStructArray.Length - 1
                 ' Seven values in column order; the last one fills the checkbox column.
-                Dim id As String = ASA_DataFilesWorker.downloadedStationsStructArray(i).ch
-                Dim lat As Single = ASA_DataFilesWorker.downloadedStationsStructArray(i).ci
-                Dim lon As Single = ASA_DataFilesWorker.downloadedStationsStructArray(i).cj
-                Dim alt As Single = ASA_DataFilesWorker.downloadedStationsStructArray(i).ck
-                Dim stationName As String = ASA_DataFilesWorker.downloadedStationsStructArray(i).cl
-                Dim GTUpdate As Boolean = ASA_DataFilesWorker.downloadedStationsStructArray(i).cm
-                Dim download As Boolean = ASA_DataFilesWorker.downloadedStationsStructArray(i).cn
+                Dim id As String = ASA_DataFilesWorker.downloadedStationsStructArray(i).ICAOID
+                Dim lat As Single = ASA_DataFilesWorker.downloadedStationsStructArray(i).Latitude
+                Dim lon As Single = ASA_DataFilesWorker.downloadedStationsStructArray(i).Longitude
+                Dim alt As Single = ASA_DataFilesWorker.downloadedStationsStructArray(i).ElevationFt
+                Dim stationName As String = ASA_DataFilesWorker.downloadedStationsStructArray(i).Name
+                Dim GTUpdate As Boolean = ASA_DataFilesWorker.downloadedStationsStructArray(i).wasOriginal
+                Dim download As Boolean = ASA_DataFilesWorker.downloadedStationsStructArray(i).Disabled
 
                 ' Add values to grid row
                 dg_station_edit.Rows.Add(New Object() {id, lat, lon, alt, stationName, GTUpdate, download})
@@ -540,16 +540,16 @@ Partial Public Class Options_Control
                 ' rows still load. Each bad record adds its own log entry.
                 Try
 
-                    Dim id As String = ASA_DataFilesWorker.ndbStationsStructArray(i).co
-                    Dim lat As Single = ASA_DataFilesWorker.ndbStationsStructArray(i).cp
-                    Dim lon As Single = ASA_DataFilesWorker.ndbStationsStructArray(i).cq
-                    Dim alt As Single = ASA_DataFilesWorker.ndbStationsStructArray(i).cr
-                    Dim freq As Single = ASA_DataFilesWorker.ndbStationsStructArray(i).ct
-                    Dim stationName As String = ASA_DataFilesWorker.ndbStationsStructArray(i).cs
-                    Dim GTUpdate As Boolean = ASA_DataFilesWorker.ndbStationsStructArray(i).cw
-                    Dim download As Boolean = ASA_DataFilesWorker.ndbStationsStructArray(i).cx
-                    Dim regionCode As String = ASA_DataFilesWorker.ndbStationsStructArray(i).cu
-                    Dim stationType As Byte = ASA_DataFilesWorker.ndbStationsStructArray(i).cv
+                    Dim id As String = ASA_DataFilesWorker.ndbStationsStructArray(i).ICAOID
+                    Dim lat As Single = ASA_DataFilesWorker.ndbStationsStructArray(i).Latitude
+                    Dim lon As Single = ASA_DataFilesWorker.ndbStationsStructArray(i).Longitude
+                    Dim alt As Single = ASA_DataFilesWorker.ndbStationsStructArray(i).ElevationFt
+                    Dim freq As Single = ASA_DataFilesWorker.ndbStationsStructArray(i).Frequency
+                    Dim stationName As String = ASA_DataFilesWorker.ndbStationsStructArray(i).Name
+                    Dim GTUpdate As Boolean = ASA_DataFilesWorker.ndbStationsStructArray(i).TACANMagic
+                    Dim download As Boolean = ASA_DataFilesWorker.ndbStationsStructArray(i).Disabled
+                    Dim regionCode As String = ASA_DataFilesWorker.ndbStationsStructArray(i).Type
+                    Dim stationType As Byte = ASA_DataFilesWorker.ndbStationsStructArray(i).TACAN
 
                     ' Add values to grid row
                     dg_station_edit.Rows.Add(New Object() {id, lat, lon, alt, freq, stationName, GTUpdate, download, regionCode, stationType})
@@ -636,19 +636,19 @@ Partial Public Class Options_Control
                 ' rest.
                 Try
 
-                    Dim id As String = ASA_DataFilesWorker.vorStationsStructArray(i).co
-                    Dim lat As Single = ASA_DataFilesWorker.vorStationsStructArray(i).cp
-                    Dim lon As Single = ASA_DataFilesWorker.vorStationsStructArray(i).cq
+                    Dim id As String = ASA_DataFilesWorker.vorStationsStructArray(i).ICAOID
+                    Dim lat As Single = ASA_DataFilesWorker.vorStationsStructArray(i).Latitude
+                    Dim lon As Single = ASA_DataFilesWorker.vorStationsStructArray(i).Longitude
                     ' Only the VOR altitude goes through MetersToFeet; the NDB grid shows the
                     ' stored altitude as is. CInt rounds half to even before conversion, so 12.5
                     ' becomes 12 and 13.5 becomes 14.
-                    Dim alt As Single = AvMath.Conversion.MetersToFeet(CInt(ASA_DataFilesWorker.vorStationsStructArray(i).cr))
-                    Dim freq As Single = ASA_DataFilesWorker.vorStationsStructArray(i).ct
-                    Dim stationName As String = ASA_DataFilesWorker.vorStationsStructArray(i).cs
-                    Dim GTUpdate As Boolean = ASA_DataFilesWorker.vorStationsStructArray(i).cw
-                    Dim download As Boolean = ASA_DataFilesWorker.vorStationsStructArray(i).cx
-                    Dim regionCode As String = ASA_DataFilesWorker.vorStationsStructArray(i).cu
-                    Dim stationType As Byte = ASA_DataFilesWorker.vorStationsStructArray(i).cv
+                    Dim alt As Single = AvMath.Conversion.MetersToFeet(CInt(ASA_DataFilesWorker.vorStationsStructArray(i).ElevationFt))
+                    Dim freq As Single = ASA_DataFilesWorker.vorStationsStructArray(i).Frequency
+                    Dim stationName As String = ASA_DataFilesWorker.vorStationsStructArray(i).Name
+                    Dim GTUpdate As Boolean = ASA_DataFilesWorker.vorStationsStructArray(i).TACANMagic
+                    Dim download As Boolean = ASA_DataFilesWorker.vorStationsStructArray(i).Disabled
+                    Dim regionCode As String = ASA_DataFilesWorker.vorStationsStructArray(i).Type
+                    Dim stationType As Byte = ASA_DataFilesWorker.vorStationsStructArray(i).TACAN
 
                     ' Add values to grid row
                     dg_station_edit.Rows.Add(New Object() {id, lat, lon, alt, freq, stationName, GTUpdate, download, regionCode, stationType})

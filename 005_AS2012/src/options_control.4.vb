@@ -19,14 +19,14 @@ Partial Public Class Options_Control
             'Load File into Array
 
             For i As Integer = 0 To wxMappingStructArray.Length - 1
-                Dim mId As String = wxMappingStructArray(i).IcaoId
+                Dim mId As String = wxMappingStructArray(i).ICAOID
                 Dim mLatitude As Single = wxMappingStructArray(i).Latitude
                 Dim mLongitude As Single = wxMappingStructArray(i).Longitude
-                Dim mElevation As Single = wxMappingStructArray(i).Elevation
-                Dim mText As String = wxMappingStructArray(i).stationString
+                Dim mElevation As Single = wxMappingStructArray(i).ElevationM
+                Dim mText As String = wxMappingStructArray(i).Name
                 ' CBool turns any nonzero value into True and zero into False, so a stored 2 shows
                 ' as a ticked box.
-                Dim mUseMetar As Boolean = CBool(wxMappingStructArray(i).UseMetars)
+                Dim mUseMetar As Boolean = CBool(wxMappingStructArray(i).bIsTaxiwayPoint)
                 Dim mDisabled As Boolean = CBool(wxMappingStructArray(i).Disabled)
 
                 ' Values are placed by position: id, latitude, longitude, elevation, text,
@@ -204,14 +204,14 @@ Partial Public Class Options_Control
                 'Redim array to i + 1
                 ReDim Preserve downloadedStationsStructArray(i)
                 'Assign datagrid row data to array
-                downloadedStationsStructArray(i).Downloaded_Station_ID = dg_station_edit.Rows(i).Cells("mStationID").Value
-                downloadedStationsStructArray(i).Downloaded_Station_Latitude = dg_station_edit.Rows(i).Cells("mLatitude").Value
-                downloadedStationsStructArray(i).Downloaded_Station_Longitude = dg_station_edit.Rows(i).Cells("mLongitude").Value
-                downloadedStationsStructArray(i).Downloaded_Station_Elevation = dg_station_edit.Rows(i).Cells("mElevation").Value
-                downloadedStationsStructArray(i).Downloaded_Station_Name = dg_station_edit.Rows(i).Cells("mText").Value
-                downloadedStationsStructArray(i).Downloaded_Station_LastRadarUpdate = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
-                downloadedStationsStructArray(i).Downloaded_Station_LastMetar = dg_station_edit.Rows(i).Cells("mLastMetar").Value
-                lbl_wait_msg.Text = "Updating " & downloadedStationsStructArray(i).Downloaded_Station_ID & " data now..."
+                downloadedStationsStructArray(i).ICAOID = dg_station_edit.Rows(i).Cells("mStationID").Value
+                downloadedStationsStructArray(i).Latitude = dg_station_edit.Rows(i).Cells("mLatitude").Value
+                downloadedStationsStructArray(i).Longitude = dg_station_edit.Rows(i).Cells("mLongitude").Value
+                downloadedStationsStructArray(i).ElevationFt = dg_station_edit.Rows(i).Cells("mElevation").Value
+                downloadedStationsStructArray(i).Name = dg_station_edit.Rows(i).Cells("mText").Value
+                downloadedStationsStructArray(i).wasOriginal = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
+                downloadedStationsStructArray(i).Disabled = dg_station_edit.Rows(i).Cells("mLastMetar").Value
+                lbl_wait_msg.Text = "Updating " & downloadedStationsStructArray(i).ICAOID & " data now..."
                 lbl_wait_msg.Refresh()
             Next
             lbl_wait_msg.Text = String.Empty
@@ -253,17 +253,17 @@ Partial Public Class Options_Control
                 'Redim array to i + 1
                 ReDim Preserve vorStationsStructArray(i)
                 'Assign datagrid row data to array
-                vorStationsStructArray(i).mNavAidLevel = dg_station_edit.Rows(i).Cells("mVORNDBStationNavLevel").Value
-                vorStationsStructArray(i).mBaseType = dg_station_edit.Rows(i).Cells("mVORNDBStationType").Value
-                vorStationsStructArray(i).mStationID = dg_station_edit.Rows(i).Cells("mStationID").Value
-                vorStationsStructArray(i).mLatitude = dg_station_edit.Rows(i).Cells("mLatitude").Value
-                vorStationsStructArray(i).mLongitude = dg_station_edit.Rows(i).Cells("mLongitude").Value
-                vorStationsStructArray(i).mElevation = dg_station_edit.Rows(i).Cells("mElevation").Value
-                vorStationsStructArray(i).mFrequency = dg_station_edit.Rows(i).Cells("mFrequency").Value
-                vorStationsStructArray(i).mStationName = dg_station_edit.Rows(i).Cells("mText").Value
-                vorStationsStructArray(i).mStationLastRadarUpdate = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
-                vorStationsStructArray(i).mStationLastMetar = dg_station_edit.Rows(i).Cells("mLastMetar").Value
-                lbl_wait_msg.Text = "Updating " & vorStationsStructArray(i).mStationID & " data now..."
+                vorStationsStructArray(i).Type = dg_station_edit.Rows(i).Cells("mVORNDBStationNavLevel").Value
+                vorStationsStructArray(i).TACAN = dg_station_edit.Rows(i).Cells("mVORNDBStationType").Value
+                vorStationsStructArray(i).ICAOID = dg_station_edit.Rows(i).Cells("mStationID").Value
+                vorStationsStructArray(i).Latitude = dg_station_edit.Rows(i).Cells("mLatitude").Value
+                vorStationsStructArray(i).Longitude = dg_station_edit.Rows(i).Cells("mLongitude").Value
+                vorStationsStructArray(i).ElevationFt = dg_station_edit.Rows(i).Cells("mElevation").Value
+                vorStationsStructArray(i).Frequency = dg_station_edit.Rows(i).Cells("mFrequency").Value
+                vorStationsStructArray(i).Name = dg_station_edit.Rows(i).Cells("mText").Value
+                vorStationsStructArray(i).TACANMagic = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
+                vorStationsStructArray(i).Disabled = dg_station_edit.Rows(i).Cells("mLastMetar").Value
+                lbl_wait_msg.Text = "Updating " & vorStationsStructArray(i).ICAOID & " data now..."
                 lbl_wait_msg.Refresh()
             Next
             lbl_wait_msg.Text = String.Empty
@@ -305,17 +305,17 @@ Partial Public Class Options_Control
                 'Redim array to i + 1
                 ReDim Preserve ndbStationsStructArray(i)
                 'Assign datagrid row data to array
-                ndbStationsStructArray(i).mNavAidLevel = dg_station_edit.Rows(i).Cells("mVORNDBStationNavLevel").Value
-                ndbStationsStructArray(i).mBaseType = dg_station_edit.Rows(i).Cells("mVORNDBStationType").Value
-                ndbStationsStructArray(i).mStationID = dg_station_edit.Rows(i).Cells("mStationID").Value
-                ndbStationsStructArray(i).mLatitude = dg_station_edit.Rows(i).Cells("mLatitude").Value
-                ndbStationsStructArray(i).mLongitude = dg_station_edit.Rows(i).Cells("mLongitude").Value
-                ndbStationsStructArray(i).mElevation = dg_station_edit.Rows(i).Cells("mElevation").Value
-                ndbStationsStructArray(i).mFrequency = dg_station_edit.Rows(i).Cells("mFrequency").Value
-                ndbStationsStructArray(i).mStationName = dg_station_edit.Rows(i).Cells("mText").Value
-                ndbStationsStructArray(i).mStationLastRadarUpdate = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
-                ndbStationsStructArray(i).mStationLastMetar = dg_station_edit.Rows(i).Cells("mLastMetar").Value
-                lbl_wait_msg.Text = "Updating " & ndbStationsStructArray(i).mStationID & " data now..."
+                ndbStationsStructArray(i).Type = dg_station_edit.Rows(i).Cells("mVORNDBStationNavLevel").Value
+                ndbStationsStructArray(i).TACAN = dg_station_edit.Rows(i).Cells("mVORNDBStationType").Value
+                ndbStationsStructArray(i).ICAOID = dg_station_edit.Rows(i).Cells("mStationID").Value
+                ndbStationsStructArray(i).Latitude = dg_station_edit.Rows(i).Cells("mLatitude").Value
+                ndbStationsStructArray(i).Longitude = dg_station_edit.Rows(i).Cells("mLongitude").Value
+                ndbStationsStructArray(i).ElevationFt = dg_station_edit.Rows(i).Cells("mElevation").Value
+                ndbStationsStructArray(i).Frequency = dg_station_edit.Rows(i).Cells("mFrequency").Value
+                ndbStationsStructArray(i).Name = dg_station_edit.Rows(i).Cells("mText").Value
+                ndbStationsStructArray(i).TACANMagic = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
+                ndbStationsStructArray(i).Disabled = dg_station_edit.Rows(i).Cells("mLastMetar").Value
+                lbl_wait_msg.Text = "Updating " & ndbStationsStructArray(i).ICAOID & " data now..."
                 lbl_wait_msg.Refresh()
             Next
             lbl_wait_msg.Text = String.Empty
@@ -356,18 +356,18 @@ Partial Public Class Options_Control
                 'Redim array to i + 1
                 ReDim Preserve wxMappingStructArray(i)
                 'Assign datagrid row data to array
-                wxMappingStructArray(i).IcaoId = dg_station_edit.Rows(i).Cells("mStationID").Value
+                wxMappingStructArray(i).ICAOID = dg_station_edit.Rows(i).Cells("mStationID").Value
                 wxMappingStructArray(i).Latitude = dg_station_edit.Rows(i).Cells("mLatitude").Value
                 wxMappingStructArray(i).Longitude = dg_station_edit.Rows(i).Cells("mLongitude").Value
-                wxMappingStructArray(i).Elevation = dg_station_edit.Rows(i).Cells("mElevation").Value
-                wxMappingStructArray(i).stationString = dg_station_edit.Rows(i).Cells("mText").Value
+                wxMappingStructArray(i).ElevationM = dg_station_edit.Rows(i).Cells("mElevation").Value
+                wxMappingStructArray(i).Name = dg_station_edit.Rows(i).Cells("mText").Value
                 ' UseMetars and Disabled come from the columns named mLastRadarMapUpdate and
                 ' mLastMetar. These hold the sixth and seventh values added by
                 ' PopWxMappingEditGrid.
-                wxMappingStructArray(i).UseMetars = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
+                wxMappingStructArray(i).bIsTaxiwayPoint = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
                 wxMappingStructArray(i).Disabled = dg_station_edit.Rows(i).Cells("mLastMetar").Value
 
-                lbl_wait_msg.Text = "Updating " & wxMappingStructArray(i).IcaoId & " data now..."
+                lbl_wait_msg.Text = "Updating " & wxMappingStructArray(i).ICAOID & " data now..."
                 lbl_wait_msg.Refresh()
             Next
 
