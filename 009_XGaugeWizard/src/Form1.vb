@@ -1025,10 +1025,10 @@ Public Class Form1
 
                                 OutLine = Nothing
                                 For Each OutLine In Lines
-                                    PrintLine(FileNumber, OutLine)
+                                    PrintLine(OutFileNumber, OutLine)
                                 Next
 
-                                FileClose(FileNumber)
+                                FileClose(OutFileNumber)
 
                                 ' The current file is copied to the backup before the temp file
                                 ' replaces it. FileCopy overwrites an existing backup, so the
@@ -1118,6 +1118,12 @@ Public Class Form1
 #End Region
 
 #Region "Execution Button Overide"
+
+    ' Hooked up in New. The offset is where the press was, so the form keeps that point under the
+    ' mouse; only presses in the top 75 pixels start a drag (see MouseMove).
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mOffset = New Point(-e.X, -e.Y)
+    End Sub
 
     Private Sub Form1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         ' Setting Y to -100 makes -mOffset.Y 100, which is past the 75 limit, so moving stops
