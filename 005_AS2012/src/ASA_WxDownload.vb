@@ -953,8 +953,8 @@ Public Class ASA_WxDownload
                             charpending += 1
                         End If
                         If Len(tempstr2) > 1 And Not tempstr2.StartsWith("TAF") Then
-                            tempstr3 = Right(tempstr2, Len(tempstr2) - 6)
-                            tempstr3 = Left(tempstr3, InStr(tempstr3, "|") - 1)
+                            tempstr3 = Strings.Right(tempstr2, Len(tempstr2) - 6)
+                            tempstr3 = Strings.Left(tempstr3, InStr(tempstr3, "|") - 1)
                             If tempstr3 <> "METAR" Then
                                 PrintLine(hifidobjwrite, tempstr3)
                             End If
@@ -1892,7 +1892,7 @@ Public Class ASA_WxDownload
                         If InStr(serverstr, ";", CompareMethod.Binary) > 0 Then
                             serverstr = serverstr.Substring(0, InStr(serverstr, ";", CompareMethod.Binary) - 1)
                         Else
-                            serverstr = serverstr.Substring(0, InStr(serverstr, "0" + 3, CompareMethod.Binary))
+                            serverstr = serverstr.Substring(0, InStr(serverstr, "0", CompareMethod.Binary) + 3)
                         End If
                         If serverstr IsNot Nothing And serverstr.StartsWith("http") Then
                             vatsimmetarserver = serverstr

@@ -156,9 +156,9 @@ Partial Public Class Options_Control
                 ' the Catch.
                 ASA_DataFilesWorker.airportsStructArray(i).Latitude = dg_station_edit.Rows(i).Cells("mLatitude").Value
                 ASA_DataFilesWorker.airportsStructArray(i).Longitude = dg_station_edit.Rows(i).Cells("mLongitude").Value
-                ASA_DataFilesWorker.airportsStructArray(i).Elevation = dg_station_edit.Rows(i).Cells("mElevation").Value
-                ASA_DataFilesWorker.airportsStructArray(i).LastRadarMapUpdate = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
-                ASA_DataFilesWorker.airportsStructArray(i).LastMetar = dg_station_edit.Rows(i).Cells("mLastMetar").Value
+                ASA_DataFilesWorker.airportsStructArray(i).ElevationFT = dg_station_edit.Rows(i).Cells("mElevation").Value
+                ASA_DataFilesWorker.airportsStructArray(i).wasOriginal = dg_station_edit.Rows(i).Cells("mLastRadarMapUpdate").Value
+                ASA_DataFilesWorker.airportsStructArray(i).Disabled = dg_station_edit.Rows(i).Cells("mLastMetar").Value
                 lbl_wait_msg.Text = "Updating " & ASA_DataFilesWorker.airportsStructArray(i).ICAOID & " data now..."
                 ' Refresh repaints the label at once. Without it, the label would not update while
                 ' this loop holds the UI thread.
