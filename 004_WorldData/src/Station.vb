@@ -58,6 +58,12 @@ Public Class Station
         Airport = 0
         WeatherReportingStation = 1
         DynamicStation = 2
+        Virtual = 3
+        Weather_Avoid = 4
+        GPS = 5
+        StationTypeFSCode = 6
+        NA = 7
+        Unknown = 8
     End Enum
 
     ''' <summary>
