@@ -672,7 +672,7 @@ Public Class FSXE_Texture_Set_Functions
                 If IO.File.Exists(Outputfile) Then IO.File.Delete(Outputfile)
                 Dim args As String = "-o """ & Outputfile & """ -" & DXT_type & " -batch -mip -e bmp -nobeep -nowarning -nogui """ & convImage & """"
                 Dim exeProcess As New Process()
-                exeProcess.StartInfo.FileName = """" & FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe" & """"
+                exeProcess.StartInfo.FileName = FSImaging.FilePath.Local(FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe")
                 exeProcess.StartInfo.Arguments = args
                 If Environment.OSVersion.Version.Major >= 6 Then exeProcess.StartInfo.Verb = "runas"
                 exeProcess.StartInfo.UseShellExecute = False
@@ -946,7 +946,7 @@ Public Class FSXE_Texture_Set_Functions
                     If IO.File.Exists(Outputfile) Then Kill(Outputfile)
                     Dim args As String = "-o """ & Outputfile & """ -32 -lm -dds -batch -mip -e dds -nobeep -nowarning -nogui """ & convImage & """"
                     Dim exeImageProcess As New Process()
-                    exeImageProcess.StartInfo.FileName = """" & FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe" & """"
+                    exeImageProcess.StartInfo.FileName = FSImaging.FilePath.Local(FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe")
                     exeImageProcess.StartInfo.Arguments = args
                     If Environment.OSVersion.Version.Major >= 6 Then exeImageProcess.StartInfo.Verb = "runas"
                     exeImageProcess.StartInfo.UseShellExecute = False
@@ -1007,7 +1007,7 @@ Public Class FSXE_Texture_Set_Functions
                     If IO.File.Exists(Outputfile) Then IO.File.Delete(Outputfile)
                     Dim args As String = "-o """ & Outputfile & """ -DXT1 -dds -batch -mip -e dds -nobeep -nowarning -nogui """ & convImage & """"
                     Dim exeImageProcess As New Process()
-                    exeImageProcess.StartInfo.FileName = """" & FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe" & """"
+                    exeImageProcess.StartInfo.FileName = FSImaging.FilePath.Local(FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe")
                     exeImageProcess.StartInfo.Arguments = args
                     If Environment.OSVersion.Version.Major >= 6 Then exeImageProcess.StartInfo.Verb = "runas"
                     exeImageProcess.StartInfo.UseShellExecute = False
@@ -1120,7 +1120,7 @@ Public Class FSXE_Texture_Set_Functions
                     If IO.File.Exists(Outputfile) Then IO.File.Delete(Outputfile)
                     Dim args As String = "-o """ & Outputfile & """ -DXT1 -dds -batch -mip -e dds -nobeep -nowarning -nogui """ & currFile & """"
                     Dim exeImageProcess As New Process()
-                    exeImageProcess.StartInfo.FileName = """" & FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe" & """"
+                    exeImageProcess.StartInfo.FileName = FSImaging.FilePath.Local(FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe")
                     exeImageProcess.StartInfo.Arguments = args
                     If Environment.OSVersion.Version.Major >= 6 Then exeImageProcess.StartInfo.Verb = "runas"
                     exeImageProcess.StartInfo.UseShellExecute = False
@@ -1224,7 +1224,7 @@ Public Class FSXE_Texture_Set_Functions
                     If IO.File.Exists(Outputfile) Then IO.File.Delete(Outputfile)
                     Dim args As String = "-o """ & Outputfile & """ -DXT1 -dds -batch -mip -e dds -nobeep -nowarning -nogui """ & currFile & """"
                     Dim exeImageProcess As New Process()
-                    exeImageProcess.StartInfo.FileName = """" & FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe" & """"
+                    exeImageProcess.StartInfo.FileName = FSImaging.FilePath.Local(FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe")
                     exeImageProcess.StartInfo.Arguments = args
                     If Environment.OSVersion.Version.Major >= 6 Then exeImageProcess.StartInfo.Verb = "runas"
                     exeImageProcess.StartInfo.UseShellExecute = False
@@ -1274,7 +1274,7 @@ Public Class FSXE_Texture_Set_Functions
         If IO.File.Exists(Outputfile) Then IO.File.Delete(Outputfile)
         Dim args As String = "-o """ & Outputfile & """ -DXT1 -batch -mip -e bmp -nobeep -nowarning -nogui """ & convImage & """"
         Dim tProcess As New Process()
-        tProcess.StartInfo.FileName = """" & FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe" & """"
+        tProcess.StartInfo.FileName = FSImaging.FilePath.Local(FSXE_Data_Class.AppPath & "\Data\Sky\Night\ImageTool.exe")
         tProcess.StartInfo.Arguments = args
         If Environment.OSVersion.Version.Major >= 6 Then tProcess.StartInfo.Verb = "runas"
         tProcess.StartInfo.UseShellExecute = False

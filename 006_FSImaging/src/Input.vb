@@ -76,7 +76,7 @@ Public Class Input
 
         param = "-t 5 -i " & """" & filename & """ " & """" & sourcefile & """"
         Dim myImageToolObject As Process = New Process()
-        myImageToolObject.StartInfo.FileName = """" & imagetoolpath & """"
+        myImageToolObject.StartInfo.FileName = FilePath.Local(imagetoolpath)
         myImageToolObject.StartInfo.Arguments = param
         If Environment.OSVersion.Version.Major >= 6 Then myImageToolObject.StartInfo.Verb = "runas"
 
@@ -151,7 +151,7 @@ Public Class Input
 
         param = "-t 5 -i " & """" & filename & """ " & """" & sourcefile & """"
         Dim myImageToolObject As Process = New Process()
-        myImageToolObject.StartInfo.FileName = """" & imagetoolpath & """"
+        myImageToolObject.StartInfo.FileName = FilePath.Local(imagetoolpath)
         myImageToolObject.StartInfo.Arguments = param
         If Environment.OSVersion.Version.Major >= 6 Then myImageToolObject.StartInfo.Verb = "runas"
 

@@ -326,7 +326,7 @@ Public Class Output
             OutputArguments = "-file """ & TempOutput & """ -nomips -dxt5 """ & InputFile & """" ' Set up the output parameters
 
             p = New Process()
-            p.StartInfo.FileName = """" & ImageToolPath & """"
+            p.StartInfo.FileName = FilePath.Local(ImageToolPath)
             p.StartInfo.Arguments = OutputArguments
             If Environment.OSVersion.Version.Major >= 6 Then p.StartInfo.Verb = "runas" 'Run as administrator if the system is Vista or higher
             p.StartInfo.UseShellExecute = False

@@ -32,27 +32,40 @@ Public Class ThemeTests
         End Using
     End Function
 
-    ''' <summary>Runs an install the way the Install button does and pumps messages until it reports.</summary>
+    ' Forms under Mono keep to the first thread that makes one, so every install of the run goes
+    ' through one message-loop thread.
+    Private Shared ui As Control
+    Private Shared ReadOnly uiLock As New Object
+
+    Private Shared Function UiThread() As Control
+        SyncLock uiLock
+            If ui Is Nothing Then
+                Dim ready As New Threading.ManualResetEvent(False)
+                Dim t As New Threading.Thread(
+                    Sub()
+                        ui = New Control()
+                        ui.CreateControl()
+                        ready.Set()
+                        Application.Run()
+                    End Sub)
+                t.IsBackground = True
+                t.SetApartmentState(Threading.ApartmentState.STA)
+                t.Start()
+                ready.WaitOne()
+            End If
+            Return ui
+        End SyncLock
+    End Function
+
+    ''' <summary>Starts an install the way the Install button does and waits until it reports.</summary>
     Private Shared Function RunInstall() As String
-        Dim result As String = Nothing
-        Dim t As New Threading.Thread(
-            Sub()
-                Using host As New Form
-                    host.CreateControl()
-                    FSXE_Data_Class.fResult = Nothing
-                    FSXE_Texture_Set_Functions.CopyTexturesToFSX()
-                    Dim until As Date = Now.AddSeconds(120)
-                    While FSXE_Data_Class.fResult Is Nothing And Now < until
-                        Application.DoEvents()
-                        Threading.Thread.Sleep(10)
-                    End While
-                    result = FSXE_Data_Class.fResult
-                End Using
-            End Sub)
-        t.SetApartmentState(Threading.ApartmentState.STA)
-        t.Start()
-        t.Join()
-        Return result
+        FSXE_Data_Class.fResult = Nothing
+        UiThread().Invoke(New Action(AddressOf FSXE_Texture_Set_Functions.CopyTexturesToFSX))
+        Dim until As Date = Now.AddSeconds(120)
+        While FSXE_Data_Class.fResult Is Nothing And Now < until
+            Threading.Thread.Sleep(20)
+        End While
+        Return FSXE_Data_Class.fResult
     End Function
 
     <Fact>
@@ -83,6 +96,34 @@ Public Class ThemeTests
         ' The library keeps its files packed once installed from.
         Assert.True(File.Exists((FSXE_Data_Class.AppPath & "\Data\Airports\airport_parking_space\Grey\AirportParkingSpace.ddsgfx").Replace("\", "/")))
         Assert.Contains("Theme Mine installed successfully", File.ReadAllText((FSXE_Data_Class.FSXEAppData & "\InstallThemeLog.txt").Replace("\", "/")))
+    End Sub
+
+    <Fact>
+    Public Sub Install_Builds_Water_Waves_Through_ImageTool()
+        ' The converter the install runs lives in the library's Data\Sky\Night folder.
+        Dim toolDir As String = (FSXE_Data_Class.AppPath & "\Data\Sky\Night\").Replace("\", "/")
+        ' CodeBase is the build folder even when the runner shadow-copies the test assembly.
+        Dim binDir As String = Path.GetDirectoryName(New Uri(GetType(ThemeTests).Assembly.CodeBase).LocalPath)
+        For Each f In Directory.GetFiles(binDir).Where(Function(n) n.EndsWith("ImageTool.exe") Or (n.EndsWith(".dll") And Not Path.GetFileName(n).StartsWith("xunit")))
+            File.Copy(f, toolDir & Path.GetFileName(f), True)
+        Next
+        ' The conversions use the host program's data folder for their temp files.
+        Dim hostData As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DraroFen", "AS2012")
+        Dim madeHostData As Boolean = Not Directory.Exists(hostData)
+        Directory.CreateDirectory(hostData)
+        For Each p In GetType(FSXE_Install_Props).GetProperties()
+            p.SetValue(Nothing, False, Nothing)
+        Next
+        FSXE_Install_Props.InstallWaterWaves = True
+        FSXE_Data_Class.wavesOutput = eFSXEOutput.DXT5
+        FSXE_Data_Class.wavesSize = 64
+        Dim r = RunInstall()
+        Assert.True(r = "True", r)
+        Dim wave As Byte() = File.ReadAllBytes(Sim("Texture\OceanHeight20FieldLayer4.dds"))
+        Assert.Equal("DDS DXT1", Text.Encoding.ASCII.GetString(wave, 0, 4) & Text.Encoding.ASCII.GetString(wave, 84, 4))
+        ' 64 x 64 DXT1 with mips down to 1 x 1: 128 header bytes and 2744 bytes of blocks.
+        Assert.Equal(128 + 2744, wave.Length)
+        If madeHostData Then Directory.Delete(hostData)
     End Sub
 
     <Fact>
