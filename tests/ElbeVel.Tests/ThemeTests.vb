@@ -127,6 +127,40 @@ Public Class ThemeTests
     End Sub
 
     <Fact>
+    Public Sub Validate_Files_Counts_And_Logs_A_Missing_Texture()
+        ' The library ships packed: every texture file as <name>gfx, screenshots as they are.
+        For Each f In Directory.GetFiles((FSXE_Data_Class.AppPath & "\Data").Replace("\", "/"), "*", SearchOption.AllDirectories)
+            If Not f.ToLower.Contains("screenshots") And Not f.Contains("NoScreen") Then
+                FSImaging.Crypt.CryptFileProcess(f)
+                File.Delete(f)
+            End If
+        Next
+        Assert.Equal(0, FSXE_File_Variations_Check.CheckFiles())
+        File.Delete((FSXE_Data_Class.AppPath & "\Data\Sun_And_Moon\Moon\Grey\moon3.bmpgfx").Replace("\", "/"))
+        Assert.Equal(1, FSXE_File_Variations_Check.CheckFiles())
+        Assert.Contains("moon3.bmp", File.ReadAllText((FSXE_Data_Class.FSXEAppData & "\missingFileListLog.txt").Replace("\", "/")))
+    End Sub
+
+    <Fact>
+    Public Sub First_Start_Writes_Catalogue_Default_Theme_And_Initial_Backup()
+        Dim appData As String = FSXE_Data_Class.FSXEAppData.Replace("\", "/")
+        Directory.Delete(appData & "/sets", True)
+        File.WriteAllText(Sim("Texture\moon1.bmp"), "sim's own moon")
+        Dim keyName As String = "Software\DraroFen\AS2012"
+        Dim madeKey As Boolean = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(keyName) Is Nothing
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey(keyName).Close()
+        Try
+            FSXE_Startup_Checks.StartupChecks()
+        Finally
+            If madeKey Then Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(keyName)
+        End Try
+        Assert.Contains("<varName>Grey</varName>", File.ReadAllText(appData & "/WxVariants.xml"))
+        Assert.Contains("<variant>Default</variant>", File.ReadAllText(appData & "/sets/Default/data.xml"))
+        Assert.Contains("Texture\moon1.bmp", File.ReadAllText(appData & "/backup.xml"))
+        Assert.Equal("sim's own moon", File.ReadAllText((FSXE_Data_Class.FSXEBackupAppData & "\backups\initial_backup\Texture\moon1.bmp").Replace("\", "/")))
+    End Sub
+
+    <Fact>
     Public Sub Backup_Then_Restore_Brings_Back_The_Simulator_Files()
         Dim target As String = Sim("Texture\aptsign.bmp")
         File.WriteAllText(target, "original")
