@@ -53,6 +53,7 @@ Partial Class Selector
         '
         'btn_PlaySound
         '
+        Me.btn_PlaySound.BackColor = System.Drawing.Color.FromArgb(40, 70, 110)
         Me.btn_PlaySound.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btn_PlaySound.ForeColor = System.Drawing.Color.WhiteSmoke
         Me.btn_PlaySound.Location = New System.Drawing.Point(730, 42)

@@ -134,6 +134,7 @@ Partial Class sky_edit
         '
         'btn_Save
         '
+        Me.btn_Save.BackColor = System.Drawing.Color.FromArgb(40, 70, 110)
         Me.btn_Save.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btn_Save.ForeColor = System.Drawing.Color.WhiteSmoke
         Me.btn_Save.Location = New System.Drawing.Point(95, 400)

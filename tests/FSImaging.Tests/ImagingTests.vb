@@ -61,6 +61,18 @@ Public Class ImagingTests
     End Sub
 
     <Fact>
+    Public Sub Bitmap32_File_Holds_Every_Level_With_Alpha()
+        Dim file = Path.Combine(tempDir, "cumulus01.bmp")
+        Assert.Equal("Completed Successfully", Output.Output_32BitBMP_FS_Format(Sample(512), file))
+        Dim bytes = System.IO.File.ReadAllBytes(file)
+        ' 74 header bytes, then 4 bytes a texel over the levels 512 down to 1.
+        Assert.InRange(bytes.Length, 1398174, 1398175)
+        Assert.Equal(1398174, BitConverter.ToInt32(bytes, 2))
+        ' Level 0 is stored bottom row first: its first texel is the bottom-left one, alpha 40.
+        Assert.Equal(40, CInt(bytes(74 + 3)))
+    End Sub
+
+    <Fact>
     Public Sub Fsxgfx_Pack_Then_Unpack_Returns_File()
         Dim file = Path.Combine(tempDir, "sky_day_0.bmp")
         Dim data(5000) As Byte
