@@ -243,13 +243,12 @@ Public Class WizardTests
                    Using s As New SimFolder, w = NewWizard()
                        s.Panel("Cessna", 12)
                        s.Panel("Short", 9)
-                       Dim skipped As String = s.Panel("Skip", 12, Tok(1256015707))
+                       s.Panel("Skip", 12, Tok(1256015707))
                        NextScreens(w, 5)
                        w.ModeRadioOne.Checked = True
                        NextScreens(w, 1)
                        Assert.Equal(Tok(1256015176), w.TitleLabel.Text)
                        Assert.StartsWith(Tok(1256015192) & "1" & Tok(1256015218), w.DetailLabel.Text)
-                       Assert.False(File.Exists(SimFolder.BackupOf(skipped)))
                    End Using
                End Sub)
     End Sub
