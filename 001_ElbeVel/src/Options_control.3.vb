@@ -130,7 +130,7 @@ Partial Public Class options_control
 		Dim logToShow As String = CType(cbo_logs.Items(cbo_logs.SelectedIndex), String)
 		' Process.Start opens the file with whatever program Windows associates with it. Trim
 		' drops padding around the combo item text before it is joined to the path.
-		Process.Start(FSXEAppData & "\" & logToShow.Trim)
+		Process.Start(FSImaging.FilePath.Local(FSXEAppData & "\" & logToShow.Trim))
 	End Sub
 
 	Private Sub btn_ValidateFiles_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_ValidateFiles.Click
