@@ -190,7 +190,8 @@ Public Class ASA_Paths
     Public Shared Sub LoadASAPathInfo()
         ' Must run before the other startup steps, which all build paths from ASAAppData.
         ASA_Data.HiFiAppData = GetFolderPath(SpecialFolder.ApplicationData) & g.av(1018847266)
-        ASA_Data.ASAAppPath = Application.StartupPath
+        ' With its closing separator: most callers append file names directly ("CurrentWind.png").
+        ASA_Data.ASAAppPath = Application.StartupPath & IO.Path.DirectorySeparatorChar
         ASA_Data.ASAAppData = GetFolderPath(SpecialFolder.ApplicationData) & g.av(1018847278)
         ASA_Data.ASAWxFilesPath = ASA_Data.ASAAppData & g.av(1018847235)
         ' The folder must exist before the log calls below write into it.
