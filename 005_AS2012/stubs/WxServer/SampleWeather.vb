@@ -115,7 +115,7 @@ Imports System.Text.RegularExpressions
                     If r IsNot Nothing Then sb.Append(r) : count += 1
                 Next
             Next
-            Return sb.ToString()
+            Return sb.Append(vbLf).ToString()    ' the file ends with a line feed after its last "<=<="
         End Function
 
         ''' <summary>Historical weather: the reports of hour t, of the stations asked for (all when none).</summary>
@@ -129,7 +129,7 @@ Imports System.Text.RegularExpressions
                 Dim r As String = Record(st(0), idx, delta)
                 If r IsNot Nothing Then sb.Append(r) : count += 1
             Next
-            Return sb.ToString()
+            Return sb.Append(vbLf).ToString()
         End Function
 
         Public Function CurrentMetar(ByVal icao As String, ByVal now As DateTime) As String
