@@ -43,6 +43,8 @@ Public Class FlightPlan
         NDB = 2
         Intersection = 3
         User = 4
+        IntCityROUTEWPT = Intersection
+        NAV = VOR
     End Enum
 
     Public Enum WPRouteTypes As Integer
@@ -50,6 +52,11 @@ Public Class FlightPlan
         Destination = 1
         Alternate = 2
         Enroute = 3
+        Direct = Enroute
+        Custom = Enroute
+        High_Airway = Enroute
+        AIRWAY = 4
+        SUARTE_RNAV = 5
     End Enum
 
     Public Structure Waypoint
