@@ -1,0 +1,217 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports AS2012
+Imports Microsoft.Win32
+
+''' <summary>
+''' The program's start (ASA_Engine): the licence check in force, and the steps after it bring up
+''' Main_UI. One class, so the tests run one after another: the program keeps its state in shared
+''' fields. Each runs on an STA thread with its own message loop and a time limit; dialogs the
+''' start opens (messages, folder browser, welcome) are closed from a timer.
+''' </summary>
+Public Class StartTests
+    Implements IDisposable
+
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+    Private ReadOnly tmp As String = Path.Combine(Path.GetTempPath(), "start_" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly createdKeys As New List(Of String)
+    Private createdMachineKey As Boolean
+    Private ReadOnly placedInProgramFolder As New List(Of String)
+    Private ReadOnly programFolderBefore As New HashSet(Of String)(Directory.GetFileSystemEntries(Application.StartupPath))
+
+    Public Sub New()
+        ' No request leaves the machine: web requests go to a closed local port and fail at once.
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:9")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each k In createdKeys
+            Try
+                Registry.CurrentUser.DeleteSubKeyTree(k, False)
+            Catch ex As Exception
+            End Try
+        Next
+        If createdMachineKey Then Registry.LocalMachine.DeleteSubKeyTree("Software\Microsoft\Microsoft Games\Flight Simulator\10.0", False)
+        If Directory.Exists(tmp) Then Directory.Delete(tmp, True)
+        ' what the program wrote into its folder (the runner's) goes too
+        For Each p In Directory.GetFileSystemEntries(Application.StartupPath)
+            If Not programFolderBefore.Contains(p) AndAlso Not placedInProgramFolder.Contains(p) Then placedInProgramFolder.Add(p)
+        Next
+        For Each p In placedInProgramFolder
+            If Directory.Exists(p) Then
+                Directory.Delete(p, True)
+            ElseIf File.Exists(p) Then
+                File.Delete(p)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The program reads its shipped files from Application.StartupPath, which under a test runner
+    ''' is the runner's folder: the files are put there for the test (only those missing) and removed
+    ''' afterwards.
+    ''' </summary>
+    Private Sub ProvideInProgramFolder(ByVal ParamArray names() As String)
+        For Each name In names
+            Dim src As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+            Dim dst As String = Path.Combine(Application.StartupPath, name)
+            If File.Exists(dst) OrElse Directory.Exists(dst) Then Continue For
+            If Directory.Exists(src) Then
+                For Each f In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
+                    Dim target As String = Path.Combine(dst, f.Substring(src.Length + 1))
+                    Directory.CreateDirectory(Path.GetDirectoryName(target))
+                    File.Copy(f, target)
+                Next
+            Else
+                File.Copy(src, dst)
+            End If
+            placedInProgramFolder.Add(dst)
+        Next
+    End Sub
+
+    ''' <summary>Runs body on an STA thread with a message loop; fails if it takes longer than the limit.</summary>
+    Private Shared Sub OnUiThread(ByVal seconds As Integer, ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    body()
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        Assert.True(t.Join(seconds * 1000), "the start did not finish in time")
+        If failure IsNot Nothing Then Throw New Exception("on the UI thread", failure)
+    End Sub
+
+    ''' <summary>Closes every open modal form on this thread, every interval.</summary>
+    Private Shared Function DialogCloser(ByVal log As List(Of String)) As Windows.Forms.Timer
+        Dim closer As New Windows.Forms.Timer With {.Interval = 500}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                        If f.Modal Then
+                                            log.Add(f.GetType().Name)
+                                            f.Close()
+                                        End If
+                                    Next
+                                End Sub
+        closer.Start()
+        Return closer
+    End Function
+
+    <Fact>
+    Public Sub WithoutKeyTheLicenceEntryShowsAndCancelShutsDown()
+        ProvideInProgramFolder("images")
+        ASA_Data.mMainUI = Nothing
+        Dim closed As New List(Of String)
+        OnUiThread(120, Sub()
+                            Dim closer = DialogCloser(closed)
+                            Dim engine As New ASA_Engine(96, False, False, 96)
+                            closer.Stop()
+                            ASA_Data.mSplash.Close()
+                            ' The shutdown that follows the refusal stops what little has started.
+                            ASA_Engine.CleanUp()
+                        End Sub)
+        Assert.Contains("LicenseEntry", closed)
+        Assert.True(ASA_Data.ASA_ShuttingDown)
+        Assert.Null(ASA_Data.mMainUI)
+        ASA_Data.ASA_ShuttingDown = False
+        ASA_Data.ForceShutDown = False
+    End Sub
+
+    ''' <summary>
+    ''' What an installed program finds: the simulator's folder (registry and files), the folder of
+    ''' the graphics part with its default settings. Application data goes to a temp folder.
+    ''' </summary>
+    Private Sub MakeInstalledEnvironment()
+        ProvideInProgramFolder("images", "Data", "Datafiles", "CurrentWind.png", "Airports.dat", "VORStations.dat", "NDBStations.dat")
+        Dim sim As String = Path.Combine(tmp, "FSX") & "/"
+        Dim simData As String = Path.Combine(tmp, "FSXAppData") & "/"
+        Directory.CreateDirectory(sim)
+        Directory.CreateDirectory(simData)
+        File.WriteAllText(sim & "_cfg.xml", "<cfg/>")
+        File.WriteAllText(sim & "fsx.exe", "")
+        File.WriteAllText(simData & "fsx.CFG", "[MAIN]")
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(tmp, "config"))
+        Dim hifi As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/HiFi/AS2012"
+        Directory.CreateDirectory(hifi)
+        File.WriteAllText(hifi & "/default_config.xml", "<configuration><appSettings><add key=""CurrInstalledSet"" value=""Default"" /><add key=""IgnoreSave"" value=""True"" /></appSettings></configuration>")
+        Dim k = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files")
+        k.SetValue("SAFSX", sim) : k.Close()
+        createdKeys.Add("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave")
+        k = Registry.CurrentUser.CreateSubKey("Software\DraroFen\AS2012")
+        k.SetValue("SimPathInUse", sim) : k.SetValue("SimAppDataPathInUse", simData) : k.Close()
+        createdKeys.Add("Software\DraroFen\AS2012")
+        If Registry.LocalMachine.OpenSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\10.0") Is Nothing Then createdMachineKey = True
+        k = Registry.LocalMachine.CreateSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\10.0")
+        k.SetValue("SetupPath", sim) : k.Close()
+    End Sub
+
+    Private Shared Sub CollectButtons(ByVal parent As Control, ByVal names As List(Of String))
+        For Each c As Control In parent.Controls
+            If TypeOf c Is HiFiSimControls.HiFiButton AndAlso c.Visible Then names.Add(c.Name)
+            CollectButtons(c, names)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BehindTheCheckTheStartShowsMainUIWithItsPanelButtons()
+        MakeInstalledEnvironment()
+        Dim closed As New List(Of String)
+        Dim buttons As New List(Of String)
+        OnUiThread(240, Sub()
+                            Dim closer = DialogCloser(closed)
+                            ' ASA_Engine.New up to the check: splash and scale.
+                            ASA_Data.mSplash = New ASASplash
+                            ASA_Data.mSplash.Show()
+                            ASA_Data.currDPIValue = 96
+                            ASA_Data.autoScaleSize = 1
+                            ' ... and the steps after the check, as ASA_Engine.New runs them.
+                            ASA_Paths.LoadASAPathInfo()
+                            ASA_Paths.PopFSVersion()
+                            ASA_Paths.PopCurrOptionsFileName()
+                            ASA_Paths.PopFSPaths()
+                            ASA_Data.ASAOptions = New ASA_Options(ASA_Data.ASAAppData & "\ASA.ini", ASA_Data.ASAAppData & "\ASA.xmlcfg")
+                            ' online downloads, as an options file would say
+                            ASA_Data.ASAOptions.SetOption(g.av(1018831407), True)
+                            ASA_Data.mGraphicsApp = New ElbeVel.FSXE_Engine(96)
+                            ASA_DataFilesWorker.CheckFS9WxMapping()
+                            ' Init_Thread runs the engine's own Init_Thread_Code.
+                            Dim engine = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine))
+                            Dim init = GetType(ASA_Engine).GetMethod("Init_Thread_Code", Flags)
+                            Dim initThread As New Thread(Sub() init.Invoke(engine, Nothing))
+                            initThread.Start()
+                            ASA_Data.mMainUI = New Main_UI
+                            ASA_Data.mMainUI.Timer1.Enabled = True
+                            ' The splash timer calls New_Part_2 once Init_Thread is done; then Main_UI
+                            ' shows. The loop ends a few seconds after that.
+                            Dim ticks As Integer = 0, shownAt As Integer = -1
+                            Dim watch As New Windows.Forms.Timer With {.Interval = 1000}
+                            AddHandler watch.Tick, Sub()
+                                                       ticks += 1
+                                                       If shownAt < 0 AndAlso ASA_Data.mMainUI.Visible Then shownAt = ticks
+                                                       If (shownAt >= 0 AndAlso ticks >= shownAt + 3) OrElse ticks > 180 Then
+                                                           watch.Stop()
+                                                           CollectButtons(ASA_Data.mMainUI, buttons)
+                                                           Application.ExitThread()
+                                                       End If
+                                                   End Sub
+                            watch.Start()
+                            Application.Run()
+                            closer.Stop()
+                            Assert.True(shownAt > 0, "Main_UI is not shown")
+                            Assert.NotNull(ASA_Data.mMain)
+                            ' exit: the threads stop
+                            ASA_Data.ASA_ShuttingDown = True
+                            ASA_Data.ForceShutDown = True
+                            ASA_Engine.CleanUp()
+                            Assert.False(ASA_Threading.wxt IsNot Nothing AndAlso ASA_Threading.wxt.IsAlive, "the weather engine thread still runs")
+                        End Sub)
+        Assert.Contains("btn_map", buttons)
+        Assert.Contains("btn_options", buttons)
+        Assert.Contains("Welcome", closed)
+    End Sub
+End Class
