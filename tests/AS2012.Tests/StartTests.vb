@@ -142,6 +142,10 @@ Public Class StartTests
         Dim k = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files")
         k.SetValue("SAFSX", sim) : k.Close()
         createdKeys.Add("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave")
+        k = Registry.CurrentUser.CreateSubKey("Software\DraroFen\ASA FS10")
+        k.SetValue("HideOptionsProfileAtStartup", 0) : k.Close()
+        createdKeys.Add("Software\DraroFen\ASA FS10")
+        createdKeys.Add("Software\HiFiSim\ASA2012")
         k = Registry.CurrentUser.CreateSubKey("Software\DraroFen\AS2012")
         k.SetValue("SimPathInUse", sim) : k.SetValue("SimAppDataPathInUse", simData) : k.Close()
         createdKeys.Add("Software\DraroFen\AS2012")
@@ -162,6 +166,7 @@ Public Class StartTests
         MakeInstalledEnvironment()
         Dim closed As New List(Of String)
         Dim buttons As New List(Of String)
+        Dim graphicsShown As Boolean = False
         OnUiThread(240, Sub()
                             Dim closer = DialogCloser(closed)
                             ' ASA_Engine.New up to the check: splash and scale.
@@ -174,6 +179,13 @@ Public Class StartTests
                             ASA_Paths.PopFSVersion()
                             ASA_Paths.PopCurrOptionsFileName()
                             ASA_Paths.PopFSPaths()
+                            Dim reg As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\" & "\DraroFen\ASA FS10", False)
+                            If Not CBool(reg.GetValue("HideOptionsProfileAtStartup", 0)) Then
+                                Dim ops As New OptionProfile
+                                ops.ShowDialog()
+                                ops.Dispose()
+                            End If
+                            reg.Close()
                             ASA_Data.ASAOptions = New ASA_Options(ASA_Data.ASAAppData & "\ASA.ini", ASA_Data.ASAAppData & "\ASA.xmlcfg")
                             ' online downloads, as an options file would say
                             ASA_Data.ASAOptions.SetOption(g.av(1018831407), True)
@@ -192,10 +204,17 @@ Public Class StartTests
                             Dim watch As New Windows.Forms.Timer With {.Interval = 1000}
                             AddHandler watch.Tick, Sub()
                                                        ticks += 1
-                                                       If shownAt < 0 AndAlso ASA_Data.mMainUI.Visible Then shownAt = ticks
+                                                       If shownAt < 0 AndAlso ASA_Data.mMainUI.Visible Then
+                                                           shownAt = ticks
+                                                           CollectButtons(ASA_Data.mMainUI, buttons)
+                                                           ' the Graphics button brings up the theme manager of 001
+                                                           GetType(Main_UI).GetMethod("btn_Graphics_Click", Flags).Invoke(ASA_Data.mMainUI, New Object() {Nothing, EventArgs.Empty})
+                                                       End If
+                                                       If shownAt >= 0 AndAlso ticks = shownAt + 2 Then graphicsShown = ElbeVel.FSXE_Engine.mainForm.Visible
                                                        If (shownAt >= 0 AndAlso ticks >= shownAt + 3) OrElse ticks > 180 Then
                                                            watch.Stop()
-                                                           CollectButtons(ASA_Data.mMainUI, buttons)
+                                                           ' exit as the main window does it: threads told to stop, the window closes
+                                                           If shownAt >= 0 Then GetType(Main_UI).GetMethod("ShutDownASX", Flags).Invoke(ASA_Data.mMainUI, New Object() {True})
                                                            Application.ExitThread()
                                                        End If
                                                    End Sub
@@ -204,14 +223,14 @@ Public Class StartTests
                             closer.Stop()
                             Assert.True(shownAt > 0, "Main_UI is not shown")
                             Assert.NotNull(ASA_Data.mMain)
-                            ' exit: the threads stop
-                            ASA_Data.ASA_ShuttingDown = True
-                            ASA_Data.ForceShutDown = True
+                            Assert.True(ASA_Data.ASA_ShuttingDown)
                             ASA_Engine.CleanUp()
                             Assert.False(ASA_Threading.wxt IsNot Nothing AndAlso ASA_Threading.wxt.IsAlive, "the weather engine thread still runs")
                         End Sub)
         Assert.Contains("btn_map", buttons)
         Assert.Contains("btn_options", buttons)
         Assert.Contains("Welcome", closed)
+        Assert.Contains("OptionProfile", closed)
+        Assert.True(graphicsShown, "the Graphics button did not show the theme manager")
     End Sub
 End Class
