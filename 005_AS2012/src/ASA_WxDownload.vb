@@ -194,7 +194,7 @@ Public Class ASA_WxDownload
                     longReadLengthActual = GzipStream1.Read(partarraybuffer, 0, intBufferSize)
 
                     If text Is Nothing Then
-                        ReDim text(longReadLengthActual)
+                        ReDim text(longReadLengthActual - 1)
                     Else
                         ReDim Preserve text(UBound(text) + longReadLengthActual)
                     End If
@@ -439,7 +439,7 @@ Public Class ASA_WxDownload
                         longReadLengthActual = dlfDecompressStream.Read(partarraybuffer, 0, intBufferSize)
 
                         If decompressedbytearr Is Nothing Then
-                            ReDim decompressedbytearr(longReadLengthActual)
+                            ReDim decompressedbytearr(longReadLengthActual - 1)
                         Else
                             ReDim Preserve decompressedbytearr(UBound(decompressedbytearr) + longReadLengthActual)
                         End If
@@ -495,7 +495,7 @@ Public Class ASA_WxDownload
                     charpending += 1
                 End If
 
-                If bytecount + 4 <= UBound(byteArr) Then
+                If bytecount + 3 <= UBound(byteArr) Then
                     Dim Astring1 As String = Chr(byteArr(bytecount)) & Chr(byteArr(bytecount + 1)) & Chr(byteArr(bytecount + 2)) & Chr(byteArr(bytecount + 3))
                     If Astring1 = "<=<=" Then ' Found record separator, add substring to array and skip the separator
 
@@ -542,7 +542,7 @@ Public Class ASA_WxDownload
                     charpending += 1
                 End If
 
-                If bytecount + 4 <= UBound(inbytearr) Then
+                If bytecount + 3 <= UBound(inbytearr) Then
                     Dim Astring1 As String = Chr(inbytearr(bytecount)) & Chr(inbytearr(bytecount + 1)) & Chr(inbytearr(bytecount + 2)) & Chr(inbytearr(bytecount + 3))
                     If Astring1 = "<=<=" Then ' Found record separator, add substring to array and skip the separator
 
@@ -676,12 +676,12 @@ Public Class ASA_WxDownload
 
                     curid = tempname
 
-                    sourceline = sourceline.Substring(InStr(sourceline, "|") + 1)
+                    sourceline = sourceline.Substring(InStr(sourceline, "|"))
                     Dim metarstr As String = sourceline.Substring(0, InStr(sourceline, "|") - 1)
-                    sourceline = sourceline.Substring(InStr(sourceline, "|") + 1)
+                    sourceline = sourceline.Substring(InStr(sourceline, "|"))
 
                     Dim tafstr As String = sourceline.Substring(0, InStr(sourceline, "|") - 1)
-                    sourceline = sourceline.Substring(InStr(sourceline, "|") + 1)
+                    sourceline = sourceline.Substring(InStr(sourceline, "|"))
 
                     Dim alofstr As String = sourceline
 
@@ -839,14 +839,14 @@ Public Class ASA_WxDownload
 
                         curid = tempname
 
-                        sourceline = sourceline.Substring(InStr(sourceline, "|") + 1)
+                        sourceline = sourceline.Substring(InStr(sourceline, "|"))
                         Dim metarstr_saved As String = sourceline.Substring(0, InStr(sourceline, "|") - 1)
 
-                        sourceline = sourceline.Substring(InStr(sourceline, "|") + 1)
+                        sourceline = sourceline.Substring(InStr(sourceline, "|"))
 
                         Dim tafstr_saved As String = sourceline.Substring(0, InStr(sourceline, "|") - 1)
 
-                        sourceline = sourceline.Substring(InStr(sourceline, "|") + 1)
+                        sourceline = sourceline.Substring(InStr(sourceline, "|"))
 
                         Dim alofstr_saved As String = sourceline
 
@@ -1401,22 +1401,22 @@ Public Class ASA_WxDownload
                         End If
 
                         sigmetID = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         sigmetTimeStart = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         sigmetTimeEnd = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         sigmetType = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         sigmetName = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         sigmetPoly = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         sigmettext = seperaterec
 
@@ -1516,19 +1516,19 @@ Public Class ASA_WxDownload
                         End If
 
                         pirepsLatitude = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         pirepslongitude = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         pirepsLocationText = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         pirepAircraftType = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         pirepPirepstring = seperaterec.Substring(0, InStr(seperaterec, "|") - 1)
-                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|") + 1)
+                        seperaterec = seperaterec.Substring(InStr(seperaterec, "|"))
 
                         pirepTimeStamp = seperaterec
 
@@ -1663,18 +1663,18 @@ Public Class ASA_WxDownload
 
                         name1 = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
                         stationname = name1
-                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
 
                         lat1 = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
-                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
 
                         lon1 = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
-                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
 
                         elev = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
 
                         Try
-                            sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                            sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
                             metartext = sourceline1
                         Catch ex As Exception
                         End Try
@@ -1813,21 +1813,21 @@ Public Class ASA_WxDownload
 
                         name1 = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
                         stationname = name1
-                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
 
                         lat1 = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
-                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
 
                         lon1 = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
-                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
 
                         elev = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
-                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                        sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
 
                         Dim freq As String = sourceline1.Substring(0, InStr(sourceline1, "|") - 1)
 
                         Try
-                            sourceline1 = sourceline1.Substring(InStr(sourceline1, "|") + 1)
+                            sourceline1 = sourceline1.Substring(InStr(sourceline1, "|"))
                             metartext = sourceline1
                         Catch ex As Exception
                         End Try
@@ -1976,7 +1976,7 @@ Public Class ASA_WxDownload
                 Do
                     longReadLengthActual = GzipStream1.Read(partarraybuffer, 0, BufferSize)
                     If uncompressbuffer Is Nothing Then
-                        ReDim uncompressbuffer(longReadLengthActual)
+                        ReDim uncompressbuffer(longReadLengthActual - 1)
                     Else
                         ReDim Preserve uncompressbuffer(UBound(uncompressbuffer) + longReadLengthActual)
                     End If
