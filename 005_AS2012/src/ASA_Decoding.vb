@@ -234,7 +234,7 @@ Partial Public Class ASA_Decoding
                             Return ElementType.SkyConditions
                         Case "VVO"
                             Return ElementType.SkyConditions
-                        Case "OVC"
+                        Case "OVC", "FEW", "SCT", "BKN"
                             Return ElementType.SkyConditions
                         Case Else
                             'no need.

@@ -83,12 +83,12 @@ Public Class ASA_SCAccess
         While AddLock = True Or RemoveLock = True Or ReadLock = True
             Thread.Sleep(1)
             ' With receiveflag True, simulator messages are pumped after every 200 one-millisecond
-            ' waits, so a waiting thread keeps receiving; for 2004 this happens only when
+            ' waits, so a waiting thread keeps receiving; for FS9 this happens only when
             ' connected. With False, the counter only grows and nothing is pumped.
             If WaitCounter >= 200 And receiveflag = True Then
                 WaitCounter = 0
                 If ASA_SimEvents.mConnect IsNot Nothing Then
-                    If ASA_Data.fsVersion = "2004" Then
+                    If ASA_Data.fsVersion = "FS9" Then
                         If ASA_Data.FS_Connected = True Then ASA_SimEvents.mConnect.MaualReceive()
                     Else
                         ASA_SimEvents.mConnect.MaualReceive()
@@ -166,7 +166,7 @@ Public Class ASA_SCAccess
         InsertBack = False
         ' QueueCounter is a snapshot taken at the start and is not updated as items are processed.
         QueueCounter = SCQueue.Count
-        If ASA_Data.fsVersion = "2004" And ASA_Data.ASAOptions(55) = "True" Then QCounterB = 10 'Changes pump rate for multi client setup
+        If ASA_Data.fsVersion = "FS9" And ASA_Data.ASAOptions(55) = "True" Then QCounterB = 10 'Changes pump rate for multi client setup
         If QueueCounter > 20 Then PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Queue Length:" & ASA_Data.fsVersion, "_DebugMessageBox.txt", True)
         LastPumpMessagetime = Now
         Do Until SCQueue.Count = 0
@@ -177,23 +177,23 @@ Public Class ASA_SCAccess
                 Select Case SCQueue(0).QType
                     Case Qtypes.SendThermal
                         Select Case ASA_Data.fsVersion
-                            Case "2009"
+                            Case "FSX"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then ASA_SimEvents.mConnect.SendThermaltoFS(SCQueue(0).IntData1, SCQueue(0).IntData2, SCQueue(0).IntData3, SCQueue(0).SingleData1, SCQueue(0).SingleData2, SCQueue(0).SingleData3, SCQueue(0).SingleData4)
-                            Case "2004"
+                            Case "FS9"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then ASA_SimEvents.mConnect.SendThermaltoFS(SCQueue(0).IntData1, SCQueue(0).IntData2, SCQueue(0).IntData3, SCQueue(0).SingleData1, SCQueue(0).SingleData2, SCQueue(0).SingleData3, SCQueue(0).SingleData4)
                         End Select
                     Case Qtypes.SendDWC
                         Select Case ASA_Data.fsVersion
-                            Case "2009"
+                            Case "FSX"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then ASA_SimEvents.mConnect.SendDWC(SCQueue(0).IntData1, SCQueue(0).IntData2)
-                            Case "2004"
+                            Case "FS9"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then ASA_SimEvents.mConnect.SendDWC(SCQueue(0).IntData1, SCQueue(0).IntData2)
                         End Select
                     Case Qtypes.SendDVC
                         Select Case ASA_Data.fsVersion
-                            Case "2009"
-                            ' On 2009, a queued SendDVC does nothing.
-                            Case "2004"
+                            Case "FSX"
+                            ' On FSX, a queued SendDVC does nothing.
+                            Case "FS9"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then ASA_SimEvents.mConnect.SendDVC(SCQueue(0).SingleData2)
                         End Select
                     Case Qtypes.SendTime
@@ -202,15 +202,15 @@ Public Class ASA_SCAccess
                             PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Sent Time to Flight Sim:" & SCQueue(0).IntData1.ToString, "_DebugMessageBox.txt", True)
                         End If
                     Case Qtypes.Open
-                        ' On 2009, FSConnect is called on every Open. On 2004, it is called only
+                        ' On FSX, FSConnect is called on every Open. On FS9, it is called only
                         ' when not yet connected.
                         Select Case ASA_Data.fsVersion
-                            Case "2009"
+                            Case "FSX"
                                 PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Connect: FS appears to be running?:" & ASA_Data.FS_Connected.ToString, "_Connect.txt")
                                 ASA_SimEvents.mConnect.FSConnect(True, True, False, ASA_Data.ForceSimConnectSP1Mode)
                                 PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Connected to FS", "_Connect.txt")
                                 PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "At connect: FS appears to be running?:" & ASA_Data.FS_Connected.ToString, "_Connect.txt")
-                            Case "2004"
+                            Case "FS9"
                                 If ASA_Data.FS_Connected = False Then
                                     ASA_SimEvents.mConnect.FSConnect(False, True, False, False)
                                 End If
@@ -222,10 +222,10 @@ Public Class ASA_SCAccess
                         Dim DisableRepeatFS9Wx As Boolean = CBool(ASA_Data.ASAOptions(61))
                         Dim DisableRepeatFS9Wx_Prestation As Boolean = CBool(ASA_Data.ASAOptions(62))
                         Select Case ASA_Data.fsVersion
-                            Case "2009"
+                            Case "FSX"
                                 Dim DisableWindsAloft As Boolean = CBool(ASA_Data.ASAOptions(60))
-                                ' The 2009 write has no FS_SimIsRunning check and is never
-                                ' re-queued, unlike 2004. Both the entry's DisableWindsAloft and
+                                ' The FSX write has no FS_SimIsRunning check and is never
+                                ' re-queued, unlike FS9. Both the entry's DisableWindsAloft and
                                 ' the option 60 value are passed.
                                 If ASA_Data.FS_Connected = True Then _
                                     ASA_SimEvents.mConnect.SendWeatherToFS(SCQueue(0).WxData, SCQueue(0).IntData1, SCQueue(0).IntData3, SCQueue(0).DisableWindsAloft, SCQueue(0).ICAOCloseToEye, SCQueue(0).WriteGlobal, SCQueue(0).StringData1, SCQueue(0).IntData2, SCQueue(0).IntData4, SCQueue(0).SingleData1, DisableWindsAloft, ASA_Data.FS_Altitude, SCQueue(0).SingleData4, ASA_Data.ASAAppData, DisableRepeatFS9Wx_Prestation, ASA_WeatherOutput.LockWindDir, ASA_WeatherOutput.LockWindSpeed)
@@ -239,7 +239,7 @@ Public Class ASA_SCAccess
                                         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Send closest weather station for timer block purposes:" & Station.ClosestStations.Closest.ICAOID, "_Seconds30.txt", False)
                                     End If
                                 End If
-                            Case "2004"
+                            Case "FS9"
                                 If ASA_Data.FS_Connected = True Then
                                     Dim Waited As Integer = 0
                                     ' ReadLock stays set during this wait, so Add_To_Queue callers
@@ -252,8 +252,8 @@ Public Class ASA_SCAccess
                                     End While
                                     If ASA_Data.FS_SimIsRunning = True Then
                                         Dim EffectNearStations As Boolean = CBool(ASA_Data.ASAOptions(60))
-                                        ' Option 60 goes in the same argument position as on 2009.
-                                        ' Nothing is passed where 2009 gives SingleData4.
+                                        ' Option 60 goes in the same argument position as on FSX.
+                                        ' Nothing is passed where FSX gives SingleData4.
                                         ASA_SimEvents.mConnect.SendWeatherToFS(SCQueue(0).WxData, SCQueue(0).IntData1, SCQueue(0).IntData3, SCQueue(0).DisableWindsAloft, SCQueue(0).ICAOCloseToEye, SCQueue(0).WriteGlobal, SCQueue(0).StringData1, SCQueue(0).IntData2, SCQueue(0).IntData4, SCQueue(0).SingleData1, EffectNearStations, ASA_Data.FS_Altitude, Nothing, ASA_Data.ASAAppData, DisableRepeatFS9Wx_Prestation, ASA_WeatherOutput.LockWindDir, ASA_WeatherOutput.LockWindSpeed)
                                         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Sent:" & SCQueue(0).WxData.TAF_Station.METAR.ToString, "_DebugMessageBox.txt")
                                     Else
@@ -322,13 +322,13 @@ Public Class ASA_SCAccess
                         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Set Dymanic Wx Rate:" & RateForDynamic.ToString, "_DebugMessageBox.txt", False)
                     Case Qtypes.SendRotation
                         Select Case ASA_Data.fsVersion
-                            Case "2009"
-                                ' Rotation is sent only on 2009, with SingleData1 widened to
+                            Case "FSX"
+                                ' Rotation is sent only on FSX, with SingleData1 widened to
                                 ' Double.
                                 If ASA_Data.FS_Connected = True Then ASA_SimEvents.mConnect.SendRotation(CDbl(SCQueue(0).SingleData1))
                         End Select
                     Case Qtypes.SendActivate
-                        If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True And ASA_Data.fsVersion = "2004" Then
+                        If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True And ASA_Data.fsVersion = "FS9" Then
                             ASA_SimEvents.mConnect.SendActivate()
                             PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Activate Flight Sim", "_DebugMessageBox.txt", False)
                             ' The 500 ms pause after activating holds up the next item.
@@ -336,7 +336,7 @@ Public Class ASA_SCAccess
                         End If
                     Case Qtypes.SendClear
                         If ASA_Data.FS_Connected = True Then
-                            If ASA_Data.fsVersion = "2004" Then
+                            If ASA_Data.fsVersion = "FS9" Then
                                 ' This uses the same rounding as SetDynamicRate, but with no lower
                                 ' bound of 1.
                                 Dim RateForDynamic As Integer = CInt(SCQueue(0).IntData1 / 20)
@@ -373,10 +373,10 @@ Public Class ASA_SCAccess
                 ' not retried.
                 SCQueue.RemoveAt(0)
             End Try
-            ' DisableRepeatingWeather is only ever set True in this method, so for 2004 this
+            ' DisableRepeatingWeather is only ever set True in this method, so for FS9 this
             ' branch is always taken. The simulator is then pumped at most once every 5 seconds,
             ' and only while connected. Other versions pause 200 ms and pump after every item.
-            If ASA_Data.fsVersion = "2004" And DisableRepeatingWeather = True Then
+            If ASA_Data.fsVersion = "FS9" And DisableRepeatingWeather = True Then
                 Dim NowTime As TimeSpan = Now.Subtract(LastPumpMessagetime)
                 If NowTime.TotalSeconds >= 5 Then
                     LastPumpMessagetime = Date.Now
@@ -385,7 +385,7 @@ Public Class ASA_SCAccess
                     End If
                 End If
             Else
-                If ASA_Data.fsVersion <> "2004" Or ASA_Data.bASASwitchtoGlobal = True Then
+                If ASA_Data.fsVersion <> "FS9" Or ASA_Data.bASASwitchtoGlobal = True Then
                     Thread.Sleep(200)
                 End If
                 If ASA_SimEvents.mConnect IsNot Nothing Then
@@ -393,8 +393,8 @@ Public Class ASA_SCAccess
                 End If
             End If
 
-            ' The multi-client setup on 2004 adds 130 ms after each item.
-            If ASA_Data.fsVersion = "2004" And ASA_Data.ASAOptions(55) = "True" Then
+            ' The multi-client setup on FS9 adds 130 ms after each item.
+            If ASA_Data.fsVersion = "FS9" And ASA_Data.ASAOptions(55) = "True" Then
                 Thread.Sleep(130)
             End If
 
@@ -419,15 +419,15 @@ Public Class ASA_SCAccess
             If EnableDWC = True Then
                 Try
                     ' With DFWCounterMax 1, the wind hold is sent on every second item, and only
-                    ' on 2004. With S2_Counter_Max 20, SendDWCData goes on every 21st item, for
+                    ' on FS9. With S2_Counter_Max 20, SendDWCData goes on every 21st item, for
                     ' any version and without a connection check.
                     If DFWCounter >= DFWCounterMax Then
                         DFWCounter = 0
                         Select Case ASA_Data.fsVersion
-                            Case "2009"
+                            Case "FSX"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then
                                 End If
-                            Case "2004"
+                            Case "FS9"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then
                                     ASA_SimEvents.mConnect.SendDWC(DWC_Dir, DWC_Speed)
                                     PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "DWC:" & DWC_Dir.ToString & "/" & DWC_Speed.ToString, "_DebugMessageBox.txt", False)
@@ -449,14 +449,14 @@ Public Class ASA_SCAccess
             'Send pulse for DVC
             If EnableDVC = True Then
                 Try
-                    ' The visibility hold is sent on every second item, and only on 2004.
+                    ' The visibility hold is sent on every second item, and only on FS9.
                     If S0Counter >= S0Counter_Max Then
                         S0Counter = 0
                         Select Case ASA_Data.fsVersion
-                            Case "2009"
+                            Case "FSX"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then
                                 End If
-                            Case "2004"
+                            Case "FS9"
                                 If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then
                                     ASA_SimEvents.mConnect.SendDVC(DVC_Vis)
                                     PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "DVC:" & DVC_Vis.ToString, "_DebugMessageBox.txt", False)
@@ -474,7 +474,7 @@ Public Class ASA_SCAccess
     Public Shared Sub S3Handling()
     End Sub
     ''' <summary>
-    ''' Queues a top-priority SendTime close to the current simulator time. On 2009 it adds 300, or
+    ''' Queues a top-priority SendTime close to the current simulator time. On FSX it adds 300, or
     ''' subtracts 300 when the sum would pass 86400: 86200 gives 85900, and 1000 gives 1300.
     ''' </summary>
     Public Shared Sub Refresh_AI_Code()
@@ -484,14 +484,14 @@ Public Class ASA_SCAccess
 
         Dim NewTimeToUse As Integer = 0
         NewTimeToUse = ASA_Data.FS_Time
-        If ASA_Data.fsVersion = "2009" Then
+        If ASA_Data.fsVersion = "FSX" Then
             If NewTimeToUse + 300 > 86400 Then
                 NewTimeToUse = NewTimeToUse - 300
             Else
                 NewTimeToUse = NewTimeToUse + 300
             End If
         Else
-            ' On 2004, successive calls alternate between +600 and −600. A result over 85000 or
+            ' On FS9, successive calls alternate between +600 and −600. A result over 85000 or
             ' under 1000 is reverted to FS_Time, but the toggle still flips. For example, FS_Time
             ' 84800 with the toggle True sends 84800.
             If FS9TimeToggle = True Then
@@ -511,7 +511,7 @@ Public Class ASA_SCAccess
     End Sub
     ''' <summary>
     ''' Worker loop that runs until ForceShutDown. Each cycle scans, pulses and drains the queue
-    ''' only while mConnect exists, then waits 300 ms. On 2004 it waits a further 600 ms before
+    ''' only while mConnect exists, then waits 300 ms. On FS9 it waits a further 600 ms before
     ''' pumping, and pumps only when connected.
     ''' </summary>
     Public Shared Sub ThreadCode()
@@ -525,7 +525,7 @@ Public Class ASA_SCAccess
         Dim S2_Counter_Max As Integer = 20
         ' The multi-client setup runs above normal priority. QCounterB stays 4 here; the value 10
         ' in Process_Queue applies only there.
-        If ASA_Data.fsVersion = "2004" And ASA_Data.ASAOptions(55) = "True" Then
+        If ASA_Data.fsVersion = "FS9" And ASA_Data.ASAOptions(55) = "True" Then
             Thread.CurrentThread.Priority = ThreadPriority.AboveNormal
         Else
             Thread.CurrentThread.Priority = ThreadPriority.Normal
@@ -552,10 +552,10 @@ Public Class ASA_SCAccess
                         If DFWCounter >= DFWCounterMax Then
                             DFWCounter = 0
                             Select Case ASA_Data.fsVersion
-                                Case "2009"
+                                Case "FSX"
                                     If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then
                                     End If
-                                Case "2004"
+                                Case "FS9"
                                     If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then
                                         ASA_SimEvents.mConnect.SendDWC(DWC_Dir, DWC_Speed)
                                         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "DWC:" & DWC_Dir.ToString & "/" & DWC_Speed.ToString, "_DebugMessageBox.txt", False)
@@ -580,10 +580,10 @@ Public Class ASA_SCAccess
                         If S0Counter >= S0Counter_Max Then
                             S0Counter = 0
                             Select Case ASA_Data.fsVersion
-                                Case "2009"
+                                Case "FSX"
                                     If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then
                                     End If
-                                Case "2004"
+                                Case "FS9"
                                     If ASA_Data.FS_Connected = True And ASA_Data.FS_SimIsRunning = True Then
                                         ASA_SimEvents.mConnect.SendDVC(DVC_Vis)
                                         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "DVC:" & DVC_Vis.ToString, "_DebugMessageBox.txt", False)
@@ -603,9 +603,9 @@ Public Class ASA_SCAccess
             Try
                 If ASA_SimEvents.mConnect IsNot Nothing Then
                     Select Case ASA_Data.fsVersion
-                        Case "2009"
+                        Case "FSX"
                             ASA_SimEvents.mConnect.MaualReceive()
-                        Case "2004"
+                        Case "FS9"
                             Thread.Sleep(600)
                             If ASA_Data.FS_Connected = True Then
                                 ASA_SimEvents.mConnect.MaualReceive()
