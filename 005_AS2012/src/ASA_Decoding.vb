@@ -177,7 +177,7 @@ Partial Public Class ASA_Decoding
             ElseIf ElementPosition > 0 And Element = "COR" Then
                 Return ElementType.COR
             ElseIf ElementPosition > 0 And ElementPosition < 4 And Not AlreadyFound(AlreadyFoundList, ElementType.ValidTime) Then
-                If Element.EndsWith("z") And IsNumeric(Element.Substring(0, Element.Length - 1)) Then
+                If Element.ToUpper.EndsWith("Z") And IsNumeric(Element.Substring(0, Element.Length - 1)) Then
                     If Element.Length = 5 Or Element.Length = 7 Then
                         Return ElementType.ValidTime
                     End If

@@ -435,10 +435,10 @@ Public Class ASA_Interpolation
                 Dim avgu As Double = summationu / layerindex
                 Dim avgv As Double = summationv / layerindex
 
-                ' UV_to_DirSpeedString returns text that is split on My.Resources.period into
+                ' UV_to_DirSpeedString returns "direction/speed", which is split on "/" into
                 ' direction (token 0) and speed (token 1). Val reads only the leading number of
                 ' each token.
-                Dim tokens() As String = Split(DirectionFuncs.UV_to_DirSpeedString(avgu, avgv), My.Resources.period)
+                Dim tokens() As String = Split(DirectionFuncs.UV_to_DirSpeedString(avgu, avgv), "/")
                 newwx.Layers(ulayer).DirectionT = CInt(Val(Trim(tokens(0))))
                 ' This runs on every pass but only touches layer 0, rounding its direction to
                 ' tens: 274 becomes 2.7 * 100 = 270, and 276 becomes 280. Later passes re-round an
@@ -458,11 +458,11 @@ Public Class ASA_Interpolation
                 Else
                     avgu = summationuhigh / layerindex
                     avgv = summationvhigh / layerindex
-                    tokens = Split(DirectionFuncs.UV_to_DirSpeedString(avgu, avgv), My.Resources.period)
+                    tokens = Split(DirectionFuncs.UV_to_DirSpeedString(avgu, avgv), "/")
                     newwx.Layers(ulayer).VariableTHigh = CInt(Val(Trim(tokens(0))))
                     avgu = summationulow / layerindex
                     avgv = summationvlow / layerindex
-                    tokens = Split(DirectionFuncs.UV_to_DirSpeedString(avgu, avgv), My.Resources.period)
+                    tokens = Split(DirectionFuncs.UV_to_DirSpeedString(avgu, avgv), "/")
                     newwx.Layers(ulayer).VariableTLow = CInt(Val(Trim(tokens(0))))
                     newwx.Layers(ulayer).IsVariable = True
                 End If
