@@ -34,10 +34,9 @@ Public Class StartTests
         Next
         If createdMachineKey Then Registry.LocalMachine.DeleteSubKeyTree("Software\Microsoft\Microsoft Games\Flight Simulator\10.0", False)
         If Directory.Exists(tmp) Then Directory.Delete(tmp, True)
-        ' what the program wrote into its folder (the runner's) goes too
-        For Each p In Directory.GetFileSystemEntries(Application.StartupPath)
-            If Not programFolderBefore.Contains(p) AndAlso Not placedInProgramFolder.Contains(p) Then placedInProgramFolder.Add(p)
-        Next
+        ' a file the program writes into its folder (the runner's) goes too
+        Dim written As String = Path.Combine(Application.StartupPath, "wxmapping.gen")
+        If Not programFolderBefore.Contains(written) AndAlso File.Exists(written) Then placedInProgramFolder.Add(written)
         For Each p In placedInProgramFolder
             If Directory.Exists(p) Then
                 Directory.Delete(p, True)
@@ -166,7 +165,7 @@ Public Class StartTests
         MakeInstalledEnvironment()
         Dim closed As New List(Of String)
         Dim buttons As New List(Of String)
-        Dim graphicsShown As Boolean = False
+        Dim graphicsShown As Boolean = False, toTray As Boolean = False, backFromTray As Boolean = False
         OnUiThread(240, Sub()
                             Dim closer = DialogCloser(closed)
                             ' ASA_Engine.New up to the check: splash and scale.
@@ -210,7 +209,15 @@ Public Class StartTests
                                                            ' the Graphics button brings up the theme manager of 001
                                                            GetType(Main_UI).GetMethod("btn_Graphics_Click", Flags).Invoke(ASA_Data.mMainUI, New Object() {Nothing, EventArgs.Empty})
                                                        End If
-                                                       If shownAt >= 0 AndAlso ticks = shownAt + 2 Then graphicsShown = ElbeVel.FSXE_Engine.mainForm.Visible
+                                                       If shownAt >= 0 AndAlso ticks = shownAt + 2 Then
+                                                           graphicsShown = ElbeVel.FSXE_Engine.mainForm.Visible
+                                                           ' to the tray and back through the tray menu's Open
+                                                           Dim ui As Main_UI = ASA_Data.mMainUI
+                                                           GetType(Main_UI).GetMethod("btn_Send_To_Tooltray_Click", Flags).Invoke(ui, New Object() {Nothing, EventArgs.Empty})
+                                                           toTray = Not ui.Visible AndAlso ui.ASANotify.Visible
+                                                           GetType(Main_UI).GetMethod("OpenToolStripMenuItem_Click", Flags).Invoke(ui, New Object() {Nothing, EventArgs.Empty})
+                                                           backFromTray = ui.Visible AndAlso Not ui.ASANotify.Visible
+                                                       End If
                                                        If (shownAt >= 0 AndAlso ticks >= shownAt + 3) OrElse ticks > 180 Then
                                                            watch.Stop()
                                                            ' exit as the main window does it: threads told to stop, the window closes
@@ -223,6 +230,8 @@ Public Class StartTests
                             closer.Stop()
                             Assert.True(shownAt > 0, "Main_UI is not shown")
                             Assert.NotNull(ASA_Data.mMain)
+                            ' Init_Thread loaded the magnetic model from the shipped data
+                            Assert.NotEmpty(ASA_Data.WMMObject.LineArray)
                             Assert.True(ASA_Data.ASA_ShuttingDown)
                             ASA_Engine.CleanUp()
                             Assert.False(ASA_Threading.wxt IsNot Nothing AndAlso ASA_Threading.wxt.IsAlive, "the weather engine thread still runs")
@@ -232,5 +241,7 @@ Public Class StartTests
         Assert.Contains("Welcome", closed)
         Assert.Contains("OptionProfile", closed)
         Assert.True(graphicsShown, "the Graphics button did not show the theme manager")
+        Assert.True(toTray, "the window did not go to the tray")
+        Assert.True(backFromTray, "the tray menu's Open did not bring the window back")
     End Sub
 End Class
