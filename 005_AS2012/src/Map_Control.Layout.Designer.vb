@@ -100,7 +100,7 @@ Partial Public Class Map_Control
         Me.chk_precipitation = AddCheckBox(730, 292, "Precipitation")
         Me.chk_visibility = AddCheckBox(610, 312, "Visibility")
         Me.chk_winds = AddCheckBox(730, 312, "Winds")
-        Me.chk_METREPs = AddCheckBox(610, 332, "AIRMET/SIGMET/PIREP")
+        Me.chk_METREPs = AddCheckBox(610, 332, "Met reports")
         Me.Label2 = AddLabel(610, 356, 80, "Intensity")
         Me.slide_gamma = AddTrackBar(690, 352, 155, 0, 20)
         Me.btn_Legends = AddButton(610, 386, 110, "Legend")
@@ -223,7 +223,7 @@ Partial Public Class Map_Control
     End Function
     Private Function AddCheckBox(x As Integer, y As Integer, text As String) As System.Windows.Forms.CheckBox
         Dim c As New System.Windows.Forms.CheckBox()
-        c.Location = New System.Drawing.Point(x, y) : c.Size = New System.Drawing.Size(180, 20) : c.Text = text
+        c.Location = New System.Drawing.Point(x, y) : c.Size = New System.Drawing.Size(If(x < 700, 118, 120), 20) : c.Text = text
         Me.Controls.Add(c)
         Return c
     End Function

@@ -170,9 +170,12 @@ Partial Public Class Wx_Config_Control
         Me.cb_InCloudTurbulance = Me.cb_preciptype : Me.cb_ClearTurbulance = Me.cb_preciprate
         Me.cb_dir = Me.cb_day : Me.cb_closeststations = Me.cb_percent : Me.SIDLabel = Me.lbl_station
 
-        ' The list items the code reads (precipitation, days) and the first unit of each choice.
+        ' The list items the code reads (precipitation, days of the month) and the first unit of
+        ' each choice.
         LoadPrecipItems()
-        LoadDays()
+        For d As Integer = 1 To 31
+            Me.cb_day.Items.Add(d.ToString("00"))
+        Next
         Me.cb_visunits.SelectedIndex = 0 : Me.cb_pressunits.SelectedIndex = 0
         Me.Wind_DirectionBox.SelectedIndex = 0 : Me.Temp_UnitBox.SelectedIndex = 1 : Me.cbo_Desc.SelectedIndex = 0
 
@@ -466,7 +469,7 @@ Partial Public Class Wx_Config_Control
     ''' </summary>
     Private Sub ReassembleCloudString()
         Dim parts As New List(Of String)
-        parts.Add(UCase(WxConfigCurrStation))
+        If Not String.IsNullOrEmpty(WxConfigCurrStation) Then parts.Add(UCase(WxConfigCurrStation))
         If IsNumeric(CurrGridTime) Then parts.Add(CurrGridTime & "Z")
         Dim surface As WorldData.Weather.LayerType = Nothing
         Dim hasSurface As Boolean = myWorldWeather.Layers IsNot Nothing AndAlso myWorldWeather.Layers.Length > 0
