@@ -1,0 +1,186 @@
+Imports System.IO
+Imports System.Reflection
+Imports AS2012
+Imports User_FlightPlan
+Imports WorldData
+
+''' <summary>
+''' Jobs of the main window's panels, run through the panels' own code behind the licence check.
+''' One class, so the tests run one after another: the program keeps its state in shared fields.
+''' </summary>
+Public Class PanelTests
+    Implements IDisposable
+
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+    Private ReadOnly tmp As String = Path.Combine(Path.GetTempPath(), "panels_" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly dataDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Datafiles") & Path.DirectorySeparatorChar
+    Private ReadOnly closer As New Timer With {.Interval = 200}
+
+    Public Sub New()
+        Directory.CreateDirectory(tmp)
+        ASA_Data.autoScaleSize = 1
+        SetField(GetType(ASA_Data), Nothing, "ASAAppData", tmp & Path.DirectorySeparatorChar)
+        Station.IndexedStationData = New Station.IndexStationStruct(146) {}
+        Weather.ClearPointData()
+        ' The options as the start loads them: the program's defaults, written to the temp folder.
+        ASA_Data.currOptionsFile = "PanelTests"
+        ASA_Data.ASAOptions = New ASA_Options(tmp, Path.Combine(tmp, "ASA.xmlcfg"))
+        ' A message box that a failing job opens is closed, so no test waits on a modal dialog.
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                        If f.Modal Then f.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        closer.Dispose()
+        Directory.Delete(tmp, True)
+    End Sub
+
+    Private Shared Sub SetField(t As Type, target As Object, name As String, value As Object)
+        Dim f = t.GetField(name, Flags)
+        If f IsNot Nothing Then f.SetValue(target, value) Else t.GetProperty(name, Flags).SetValue(target, value)
+    End Sub
+    Private Shared Function Ctl(Of T)(owner As Object, name As String) As T
+        Return CType(owner.GetType().GetProperty(name, Flags).GetValue(owner), T)
+    End Function
+    Private Shared Function Run(owner As Object, name As String, ParamArray args() As Object) As Object
+        Return owner.GetType().GetMethod(name, Flags, Nothing, args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(owner, args)
+    End Function
+
+    ''' <summary>Winds and temperatures aloft (direction, knots, C) at the program's eleven upper levels.</summary>
+    Private Const Aloft As String = "280,20,5/280,25,0/280,30,-6/280,35,-12/280,45,-24/280,55,-36/280,65,-48/280,70,-54/280,70,-56/280,60,-56/280,50,-56"
+
+    ''' <summary>Stations from the shipped airport file, each with the weather its METAR decodes to.</summary>
+    Private Shared Sub AddStationWithMetar(id As String, metar As String)
+        Dim st = Station.AirportLookup(id)
+        st.StationType = Station.StationTypes.WeatherReportingStation
+        Station.AddStation(st)
+        Dim wx As New Weather.WeatherType With {.ICAOID = id}
+        wx.SourceStrings.METAR = metar
+        wx.SourceStrings.Aloft = Aloft
+        wx = ASA_Decoding.DecodeFromSourceStrings(wx)
+        wx = ASA_Synthesis.PostDecodeSynthesis(wx, True)
+        Weather.SetPointData(wx)
+    End Sub
+
+    ''' <summary>
+    ''' The program counts weather as loaded once bucket 104 of the point data (IDs starting "aL")
+    ''' holds a record; interpolation takes its layer heights from that record. A generated point far
+    ''' from the test stations fills it.
+    ''' </summary>
+    Private Shared Sub MarkWeatherLoaded()
+        Dim st As New Station.StationStruct With {.ICAOID = "aLTST", .Latitude = -60, .Longitude = 0, .StationType = Station.StationTypes.Virtual}
+        Station.AddStation(st)
+        Dim wx As New Weather.WeatherType With {.ICAOID = "aLTST"}
+        wx.SourceStrings.METAR = "aLTST 151200Z 00000KT 10SM CLR 00/M05 A2992"
+        wx.SourceStrings.Aloft = Aloft
+        wx = ASA_Decoding.DecodeFromSourceStrings(wx)
+        wx = ASA_Synthesis.PostDecodeSynthesis(wx, True)
+        Weather.SetPointData(wx)
+    End Sub
+
+    <Fact>
+    Public Sub WxConfig_BuildsMetarFromCloudAndWindLayer_AndDecodesItBack()
+        Using panel As New Wx_Config_Control()
+            panel.WxConfigCurrStation = "KBOS"
+            ' One cloud layer (base, thickness, turbulence, coverage, type, shear, icing) and the
+            ' surface wind layer (altitude, direction, speed, temperature, dewpoint, turbulence, shear).
+            Run(panel, "addNewCloudLayer", New Object() {New String() {"3000", "2000", "NIL", "io2", "9", "NONE", "NIL"}})
+            Run(panel, "Set_Control_ValuesSD", New Object() {New String() {"0", "270", "15", "10", "5", "NIL", "NONE"}})
+            Ctl(Of TextBox)(panel, "tb_visibility").Text = "10"
+            Ctl(Of TextBox)(panel, "tb_pressure").Text = "29.92"
+            Run(panel, "ReassembleCloudString")
+            Dim metar = Ctl(Of TextBox)(panel, "Metar_TextBox").Text
+            Assert.Equal("KBOS 27015KT 10SM OVC030 10/05 A2992", metar)
+
+            ' Decoding the text back fills the layer lists and fields from the decoded weather.
+            Run(panel, "ClearCloudLayers")
+            Run(panel, "ClearWindLayers")
+            Ctl(Of TextBox)(panel, "Metar_TextBox").Text = metar
+            Run(panel, "Metar_Decode")
+            Assert.Equal("3000", CStr(Ctl(Of ListBox)(panel, "lb_cloudlayers").Items(0)))
+            Assert.Equal("270", Ctl(Of TextBox)(panel, "tb_winddir").Text)
+            Assert.Equal("15", Ctl(Of TextBox)(panel, "tb_windspeed").Text)
+            Assert.Equal("10", Ctl(Of TextBox)(panel, "tb_visibility").Text)
+            ' The panel keeps the altimeter in whole millibars: 29.92 inHg is 1013 mb, shown as 29.91.
+            Assert.Equal("29.91", Ctl(Of TextBox)(panel, "tb_pressure").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Briefing_NavLogOfTwoPointRoute_HasDistanceAndCourse()
+        ASA_Data.WMMObject = New WMM(dataDir & "DS_WMM.DAT", tmp)
+        ' Reporting stations around both airports come first: interpolation blends the upper winds
+        ' of the stations it meets before the airport's own report.
+        For Each id In {"KPWM", "KACK", "KPVD", "KMHT", "KHPN", "KISP", "KEWR", "KTTN"}
+            AddStationWithMetar(id, id & " 151254Z 28010KT 10SM SCT050 09/01 A2991")
+        Next
+        AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
+        AddStationWithMetar("KJFK", "KJFK 151251Z 31012KT 10SM SCT040 12/01 A2990")
+        MarkWeatherLoaded()
+        Dim bos = Station.AirportLookup("KBOS"), jfk = Station.AirportLookup("KJFK")
+        Dim plan As New FlightPlan.FPStruct With {.FPAlt = 8000, .FPSpd = 150}
+        plan.Departure = New FlightPlan.GenericStruct With {.AirportICAO = "KBOS", .AirportDecimalLat = bos.Latitude, .AirportDecimalLon = bos.Longitude}
+        plan.Destination = New FlightPlan.GenericStruct With {.AirportICAO = "KJFK", .AirportDecimalLat = jfk.Latitude, .AirportDecimalLon = jfk.Longitude}
+        plan.Waypoints = {New FlightPlan.Waypoint With {.ICAO = "KBOS", .DecLat = bos.Latitude, .DecLon = bos.Longitude},
+                          New FlightPlan.Waypoint With {.ICAO = "KJFK", .DecLat = jfk.Latitude, .DecLon = jfk.Longitude}}
+        FlightPlan.FlightPlanData = plan
+
+        Using panel As New Briefing_Control()
+            Ctl(Of CheckBox)(panel, "chkAverageTotalWindandTemp").Checked = True
+            panel.Process_Route_Data()
+            Dim grid = Ctl(Of DataGridView)(panel, "FP_Route_Data_Grid")
+            Dim rows = grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)).ToArray()).ToArray()
+            Assert.Equal("DEP", rows(0)(0))
+            Assert.Equal("DES", rows(2)(0))
+            Assert.Equal("KJFK", rows(2)(1))
+            ' The leg row between them: Boston to New York Kennedy is about 161 NM on an initial true course of about 230.
+            Assert.InRange(CInt(rows(1)(2)), 158, 166)
+            Assert.InRange(CInt(rows(1)(3)), 228, 233)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Map_GoToId_CentresTheMapOnTheStation()
+        ASA_Data.ASAMapImage = New ASA_Imagery()
+        Using map As New Map_Control()
+            Ctl(Of TextBox)(map, "txt_seek_station").Text = "KJFK"
+            map.Go_ID()
+            Dim jfk = Station.StationLookup("KJFK", True)
+            Assert.Equal(jfk.Latitude, ASA_Data.ASAMapImage.RefLat, 3)
+            Assert.Equal(jfk.Longitude, ASA_Data.ASAMapImage.RefLon, 3)
+            Assert.Equal("KJFK", ASA_Data.SeekStation)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WxFinder_RainButton_FindsTheStationWithRain()
+        AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 3SM -RA BKN030 10/08 A2992")
+        AddStationWithMetar("KJFK", "KJFK 151251Z 31012KT 10SM SCT040 12/01 A2990")
+        Using finder As New Wx_Finder_Control()
+            finder.PopWxFinder()
+            Ctl(Of TextBox)(finder, "txt_max_results").Text = "50"
+            Run(finder, "btn_find_rain_Click", finder, EventArgs.Empty)
+            Dim found = Ctl(Of ListBox)(finder, "lst_Results").Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray()
+            Assert.Contains(found, Function(s) s.Contains("KBOS"))
+            Assert.DoesNotContain(found, Function(s) s.Contains("KJFK"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Report_ForAStationWithAStoredMetar_ShowsItsReport()
+        ASA_Data.WMMObject = New WMM(dataDir & "DS_WMM.DAT", tmp)
+        Const metar As String = "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992"
+        AddStationWithMetar("KBOS", metar)
+        MarkWeatherLoaded()
+        Using report As New Report_Control()
+            report.Trigger_Lookup("KBOS")
+            Assert.Equal(metar, Ctl(Of Label)(report, "Label_METAR").Text)
+            Assert.Equal(Station.StationLookup("KBOS", True).Name, Ctl(Of Label)(report, "Label_Name").Text)
+            Assert.Contains("BKN", Ctl(Of Label)(report, "Label_Decoded").Text)
+        End Using
+    End Sub
+End Class
