@@ -522,6 +522,8 @@ Public Class Main_UI
         '   Start up IPC Engine for Debugger
         IPC_Instance = New ASE_WMIPC
         IPC_Instance.Init_IPC()
+        '   The main loop that connects to the simulator once start-up is complete
+        ASA_Initialization()
         ' A failure to install the haze texture is ignored so the form can still load.
         Try
             ASA_Graphics_Capture.InstallFSXDisableHazeLayerTexture()
