@@ -3,6 +3,7 @@ Imports System.Reflection
 Imports AS2012
 Imports User_FlightPlan
 Imports WorldData
+Imports Microsoft.Win32
 
 ''' <summary>
 ''' Jobs of the main window's panels, run through the panels' own code behind the licence check.
@@ -24,7 +25,7 @@ Public Class PanelTests
         Weather.ClearPointData()
         ' The options as the start loads them: the program's defaults, written to the temp folder.
         ASA_Data.currOptionsFile = "PanelTests"
-        ASA_Data.ASAOptions = New ASA_Options(tmp, Path.Combine(tmp, "ASA.xmlcfg"))
+        ASA_Data.ASAOptions = New ASA_Options(tmp & Path.DirectorySeparatorChar, Path.Combine(tmp, "ASA.xmlcfg"))
         ' A message box that a failing job opens is closed, so no test waits on a modal dialog.
         AddHandler closer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
@@ -182,5 +183,45 @@ Public Class PanelTests
             Assert.Equal(Station.StationLookup("KBOS", True).Name, Ctl(Of Label)(report, "Label_Name").Text)
             Assert.Contains("BKN", Ctl(Of Label)(report, "Label_Decoded").Text)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub WeatherFile_SavedThenOpened_GivesBackTheSameWeather()
+        Const metar As String = "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992"
+        AddStationWithMetar("KBOS", metar)
+        MarkWeatherLoaded()
+        Dim before = Weather.GetPointData("KBOS")
+        Dim file = Path.Combine(tmp, "test.weather")
+        ' The load reports its progress on the My Flight panel, which the program always holds.
+        ASA_Data.mMain = New Main_Control()
+        ' The load records its folder under HKLM (Mono: ~/.mono/registry); a key it makes goes again.
+        Dim hadKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\WxDistribution") IsNot Nothing
+        Try
+            ' What Main_UI's Save and Open buttons run once their file dialogs return the name.
+            ASA_FilesDB.Save_Weather_File(file)
+            Weather.ClearPointData()
+            Assert.Null(Weather.GetPointData("KBOS").SourceStrings.METAR)
+            Assert.True(ASA_FilesDB.Load_Weather_File(file))
+        Finally
+            If Not hadKey Then Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\WxDistribution", False)
+            ASA_Data.mMain.Dispose()
+            ASA_Data.mMain = Nothing
+        End Try
+        Dim after = Weather.GetPointData("KBOS")
+        ' The file carries the station's reports; decoding them again gives the same weather.
+        Assert.Equal(metar, after.SourceStrings.METAR)
+        Assert.Equal(Aloft, after.SourceStrings.Aloft)
+        after = ASA_Decoding.DecodeFromSourceStrings(after)
+        Assert.Equal(before.AltimeterQNH, after.AltimeterQNH)
+        Assert.Equal(before.Layers(0).DirectionT, after.Layers(0).DirectionT)
+        Assert.Equal(before.Clouds(0).BaseAltitudeFT, after.Clouds(0).BaseAltitudeFT)
+    End Sub
+
+    <Fact>
+    Public Sub Option_SavedIsReadBack()
+        ASA_Data.ASAOptions.SetOption("Map_MaxZoom", "250")
+        ASA_Data.ASAOptions.SaveOptions()
+        Dim reread As New ASA_Options(tmp & Path.DirectorySeparatorChar, Path.Combine(tmp, "ASA.xmlcfg"))
+        Assert.Equal("250", CStr(reread("Map_MaxZoom")))
     End Sub
 End Class
