@@ -736,38 +736,41 @@ Public Class ASA_Engine
     End Sub
 
     ''' <summary>
-    ''' Unknown names do nothing.
+    ''' Takes the panel key or the description Main_UI.LoadControls passes for it. Unknown names
+    ''' do nothing.
     ''' </summary>
     Public Shared Sub popControls(ByVal ctlName As String)
         Select Case ctlName
-            Case "MainUI"
+            Case "MainUI", "Initialization"
                 LoadMainControl()
-            Case "OptionsUI"
+            Case "OptionsUI", "Configure Program Options"
                 LoadOptionsControl()
             Case "MapUI"
                 LoadMapControl()
-            Case "ReportsUI"
+            Case "ReportsUI", "Generate a Metar and Taf"
                 LoadReportsControl()
-            Case "BriefingUI"
+            Case "BriefingUI", "Briefing or Destination Station Information"
                 LoadBriefingControl()
-            Case "WxConfigUI"
+            Case "WxConfigUI", "Load Configuration Manager Control"
                 LoadWxConfigControl()
-            Case "WxFinderUI"
+            Case "WxFinderUI", "Search and find the nearest reporting stations"
                 LoadWxFinderControl()
-            Case "DownloadUI"
+            Case "DownloadUI", "Download Subscription Weather Control"
                 LoadDownloadControl()
-            Case "SigmetUI"
+            Case "SigmetUI", "Sigmet and Gamet Advisories"
                 LoadSigmetControl()
-            Case "GraphicsCaptureUI"
+            Case "GraphicsCaptureUI", "Game Engine Weather Capture"
                 LoadGraphicsCaptureControl()
         End Select
     End Sub
 
     ''' <summary>
-    ''' Panel offset, scaled with the form's client origin. ControlLocation (10, 20) at
+    ''' Panel offset, scaled with the form's client origin: the free area of Main_UI right of its
+    ''' button column (which ends near x 125) and below its header (near y 50); the panels are
+    ''' 853 x 599 in a 1023 x 717 client. ControlLocation (10, 20) at
     ''' autoScaleSize 1.5 gives Left 15, Top 30.
     ''' </summary>
-    Private Shared ControlLocation As Point
+    Private Shared ControlLocation As Point = New Point(165, 72)
     Private Shared Sub LoadMainControl()
         If ASA_Data.mMain Is Nothing Then
             ASA_Data.mMain = New Main_Control
