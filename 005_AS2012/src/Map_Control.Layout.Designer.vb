@@ -261,14 +261,12 @@ Partial Public Class Map_Control
     End Sub
 
     ''' <summary>
-    ''' Applies the fine range step of Range_Increase/Range_Decrease (Map_Control.6) to the map,
-    ''' kept within the map's 5 to 5000 ranges, shows it and redraws.
+    ''' The weather range of Range_Increase/Range_Decrease (Map_Control.6, the Wx range buttons) is
+    ''' the range within which a weather file dropped on the map is applied (ok, read by
+    ''' ApplyWxDataToStations in Map_Control.3): it is kept there and shown.
     ''' </summary>
     Private Sub ApplyZoomLevel()
-        If ms_curzoomlevel < 5 Then ms_curzoomlevel = 5
-        If ms_curzoomlevel > 5000 Then ms_curzoomlevel = 5000
-        ASA_Data.ASAMapImage.Range = ms_curzoomlevel
-        txt_wx_range.Text = ms_curzoomlevel.ToString()
-        Refresh_Map()
+        ok = ms_curzoomlevel.ToString()
+        txt_wx_range.Text = ok
     End Sub
 End Class

@@ -17,8 +17,22 @@ Public Class PanelTests
     Private ReadOnly dataDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Datafiles") & Path.DirectorySeparatorChar
     Private ReadOnly closer As New Timer With {.Interval = 200}
 
+    ' The program's message box reads its icons from Application.StartupPath\images, which under a
+    ' test runner is the runner's folder: they are put there if missing and removed afterwards.
+    Private ReadOnly placedImages As String = Nothing
+
     Public Sub New()
         Directory.CreateDirectory(tmp)
+        Dim images = Path.Combine(Application.StartupPath, "images")
+        If Not Directory.Exists(images) Then
+            Dim src = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "images")
+            For Each f In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
+                Dim target = Path.Combine(images, f.Substring(src.Length + 1))
+                Directory.CreateDirectory(Path.GetDirectoryName(target))
+                File.Copy(f, target)
+            Next
+            placedImages = images
+        End If
         ASA_Data.autoScaleSize = 1
         SetField(GetType(ASA_Data), Nothing, "ASAAppData", tmp & Path.DirectorySeparatorChar)
         Station.IndexedStationData = New Station.IndexStationStruct(146) {}
@@ -38,6 +52,7 @@ Public Class PanelTests
     Public Sub Dispose() Implements IDisposable.Dispose
         closer.Dispose()
         Directory.Delete(tmp, True)
+        If placedImages IsNot Nothing Then Directory.Delete(placedImages, True)
     End Sub
 
     Private Shared Sub SetField(t As Type, target As Object, name As String, value As Object)
@@ -223,5 +238,42 @@ Public Class PanelTests
         ASA_Data.ASAOptions.SaveOptions()
         Dim reread As New ASA_Options(tmp & Path.DirectorySeparatorChar, Path.Combine(tmp, "ASA.xmlcfg"))
         Assert.Equal("250", CStr(reread("Map_MaxZoom")))
+    End Sub
+
+    <Fact>
+    Public Sub Map_WeatherFileDroppedOnTheMap_GoesToTheStationsWithinTheWxRange()
+        AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
+        AddStationWithMetar("KJFK", "KJFK 151251Z 31012KT 10SM SCT040 12/01 A2990")
+        Dim file = Path.Combine(tmp, "drop.txt")
+        IO.File.WriteAllText(file, "XXXX 151300Z 09025KT 2SM OVC008 05/04 A2950")
+        ASA_Data.mMainUI = New Main_UI()
+        ASA_Data.mOptions = New Options_Control()
+        ASA_Data.ASAMapImage = New ASA_Imagery()
+        Dim bos = Station.StationLookup("KBOS", True)
+        ASA_Data.ASAMapImage.RefLat = bos.Latitude
+        ASA_Data.ASAMapImage.RefLon = bos.Longitude
+        ASA_Data.ASAMapImage.Range = 300
+        Using map As New Map_Control()
+            ASA_Data.mMap = map
+            ' Wx range 50 NM: eight presses of the Wx range ">" button (5, 10, ... 30, 40, 50).
+            For n = 1 To 8
+                Run(map, "Range_Increase", map, EventArgs.Empty)
+            Next
+            Assert.Equal("50", Ctl(Of TextBox)(map, "txt_wx_range").Text)
+            ' A weather file dragged from the tree and dropped in the middle of the map (Boston).
+            Dim tree = Ctl(Of TreeView)(map, "tvw_weather")
+            Run(map, "rtbairport_MouseDown", tree, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            Dim pic = Ctl(Of PictureBox)(map, "PictureBox_Map")
+            Dim drop As New DragEventArgs(New DataObject(DataFormats.StringFormat, file), 0, pic.Width \ 2, pic.Height \ 2, DragDropEffects.Copy, DragDropEffects.Copy)
+            Run(map, "DGVDep_DragDrop", pic, drop)
+            Dim bosMetar = Weather.GetPointData("KBOS").SourceStrings.METAR
+            Assert.StartsWith("KBOS", bosMetar)
+            Assert.Contains("OVC008", bosMetar)
+            ' New York lies about 160 NM away, outside the range: it keeps its own report.
+            Assert.Equal("KJFK 151251Z 31012KT 10SM SCT040 12/01 A2990", Weather.GetPointData("KJFK").SourceStrings.METAR)
+        End Using
+        ASA_Data.mMap = Nothing
+        ASA_Data.mOptions.Dispose() : ASA_Data.mOptions = Nothing
+        ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
     End Sub
 End Class
