@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' Finds the folders of the simulator chosen in GlobalState.Index (0 FSX, 1 Prepar3D): the path the
-''' user saved under the Flight Simulator Files key first, then the simulator's own install key, then
+''' user saved under the Flight Simulator Files key, else
 ''' (only when browse is True) a folder browser whose choice is saved for next time. Paths end in "\";
 ''' Nothing means no folder was found.
 ''' </summary>
@@ -13,25 +13,6 @@ Public Class SimulationDefaults
     ''' <summary>The simulator's install folder.</summary>
     Public Shared Function ConfigFilePath(ByVal browse As Boolean) As String
         Dim path As String = SavedPath(If(GlobalState.Index = 1, "SAPX", "SAFSX"))
-        If path Is Nothing Then
-            Dim keys() As String
-            If GlobalState.Index = 1 Then
-                keys = {"HKEY_CURRENT_USER\Software\Lockheed Martin\Prepar3D v3", "HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\Lockheed Martin\Prepar3D v3"}
-            Else
-                keys = {"HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Microsoft Games\FSX\FSX", "HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\Microsoft\Microsoft Games\FSX\FSX"}
-            End If
-            For Each key As String In keys
-                Dim setup As String = Nothing
-                Try
-                    setup = CStr(Registry.GetValue(key, "SetupPath", Nothing))
-                Catch ex As Exception
-                End Try
-                If setup IsNot Nothing AndAlso IO.Directory.Exists(setup) Then
-                    path = setup
-                    Exit For
-                End If
-            Next
-        End If
         If path Is Nothing AndAlso browse Then path = BrowseAndSave(If(GlobalState.Index = 1, "SAPX", "SAFSX"), "Prepar3D", "FSX")
         Return WithSlash(path)
     End Function
@@ -39,11 +20,6 @@ Public Class SimulationDefaults
     ''' <summary>The simulator's application-data folder, where its configuration lives.</summary>
     Public Shared Function FileBackupPath(ByVal browse As Boolean) As String
         Dim path As String = SavedPath(If(GlobalState.Index = 1, "SAPPDATA", "SAFSXAD"))
-        If path Is Nothing Then
-            Dim appData As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData),
-                                                    If(GlobalState.Index = 1, "Lockheed Martin\Prepar3D v3", "Microsoft\FSX"))
-            If IO.Directory.Exists(appData) Then path = appData
-        End If
         If path Is Nothing AndAlso browse Then path = BrowseAndSave(If(GlobalState.Index = 1, "SAPPDATA", "SAFSXAD"), "Prepar3D AppData", "FSX AppData")
         Return WithSlash(path)
     End Function
