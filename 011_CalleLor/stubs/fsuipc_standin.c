@@ -9,7 +9,7 @@
  * the atom in wParam names the file mapping holding the request records (read records:
  * id 1, offset, size, pointer-sized destination, then room for the data; write records: id 2,
  * offset, size, data; a zero id ends the list). Reads are filled from a 64 KB offset table that
- * holds a simulated aircraft (position, attitude, speeds, time, environment, radios,
+ * holds a simulated aircraft (position, attitude, speeds, time, environment, payload, radios,
  * traffic); writes are stored in it, and a few writes act as the simulator would: a weather
  * command at 0xC800 stores the weather block per station and bumps the change counter at
  * 0xC024, a request at 0xCC04 loads a station's stored weather into 0xCC00, a traffic request at
@@ -176,6 +176,7 @@ static void put16(int off, int16_t v) { memcpy(sim + off, &v, 2); }
 static void put32(int off, int32_t v) { memcpy(sim + off, &v, 4); }
 static void put64(int off, int64_t v) { memcpy(sim + off, &v, 8); }
 static void putf(int off, float v) { memcpy(sim + off, &v, 4); }
+static void putd(int off, double v) { memcpy(sim + off, &v, 8); }
 static void puts_(int off, const char *s) { memcpy(sim + off, s, strlen(s) + 1); }
 static int32_t get32(int off) { int32_t v; memcpy(&v, sim + off, 4); return v; }
 
@@ -188,6 +189,8 @@ static int32_t get32(int off) { int32_t v; memcpy(&v, sim + off, 4); return v; }
 static void init_sim(void)
 {
     const double lat = 47.4490, lon = -122.3093, alt_m = 914.4, hdg = 160.0, magvar = -15.7;
+    const double stations[4] = { 170.0, 160.0, 0.0, 40.0 };
+    int i;
     put32(0x3304, FSUIPC_VERSION);
     put32(0x3308, FS_VERSION);
     put64(0x0560, (int64_t)(lat * 10001750.0 * TWO32 / 90.0));
@@ -220,6 +223,10 @@ static void init_sim(void)
     put16(0x034E, 0x2345); put16(0x3118, 0x2180); sim[0x3122] = 0x80;   /* COM1 123.45, COM2 121.80 */
     puts_(0x3D00, "Stand-in Skyhawk SP");
     puts_(0x313C, "N172SB");
+    putd(0x30C0, 2350.0);                 /* loaded weight, lb */
+    putd(0x1330, 1680.0);                 /* empty weight, lb */
+    put32(0x13FC, 4);
+    for (i = 0; i < 4; i++) putd(0x1400 + 48 * i, stations[i]);
     put32(0xC024, 1);                     /* weather change counter */
     /* Traffic table: entry size, count, then id, lat, lon, alt (m), call sign at +22. */
     put16(0xF000, 40); put16(0xF004, 2);

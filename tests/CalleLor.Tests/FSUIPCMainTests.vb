@@ -202,4 +202,13 @@ Public Class FSUIPCMainTests
         Assert.Equal("N172SB", seen.Last())
     End Sub
 
+    <Fact>
+    Public Sub SetPayloadData_WritesStationsEmptyAndLoadedWeight()
+        Assert.True(Connected())
+        main.SetPayloadData(New Double() {180.0, 150.0, 60.0}, 3, 1700.0)
+        Assert.Equal(3, BitConverter.ToInt32(Peek(&H13FC, 4), 0))
+        Assert.Equal(150.0, BitConverter.ToDouble(Peek(&H1400 + 48, 8), 0))
+        Assert.Equal(1700.0, BitConverter.ToDouble(Peek(&H1330, 8), 0))
+        Assert.Equal(2090.0, BitConverter.ToDouble(Peek(&H30C0, 8), 0))
+    End Sub
 End Class
