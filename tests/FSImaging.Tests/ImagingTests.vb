@@ -43,6 +43,14 @@ Public Class ImagingTests
     End Sub
 
     <Fact>
+    Public Sub Dxt5_Encode_Then_Decode_Returns_Image()
+        Dim img = Sample(64)
+        Dim blocks = DXT.Convert_To_DXT_Stream_FAST(img, DXT.DXT_Format.DXT5)
+        Assert.Equal(64L * 64, blocks.Length)
+        AssertClose(img, DXT.Convert_From_DXT_Stream(blocks, DXT.DXT_Format.DXT5), 24, True)
+    End Sub
+
+    <Fact>
     Public Sub Dxt1_File_Written_Then_Read_Back()
         Dim img = Sample(512)
         Dim file = Path.Combine(tempDir, "cumulus01.bmp")
