@@ -198,8 +198,9 @@ Namespace Global.DraroFenSimConnect1
             Log("connect custom=" & customMode & " manual=" & manualReceive & " mapEvents=" & mapAircraftClientEvents)
             If customMode Then FlightSimulator.WeatherMode = "Custom"
             mConnected = True
-            RaiseEvent simConnected(True)
-            RaiseEvent SimIsRunning(True)
+            ' like SimConnect, the open and running notices arrive with the next receive
+            Post(Sub() RaiseEvent simConnected(True))
+            Post(Sub() RaiseEvent SimIsRunning(True))
             If Not manualReceive Then mTimer = New Threading.Timer(Sub(s) MaualReceive(), Nothing, 1000, 1000)
         End Sub
 

@@ -75,12 +75,12 @@ Public Class ZalnoBexTests
         AddHandler sim.simConnected, Sub(v) connected = v
         AddHandler sim.sendWeatherData, Sub(v) metar = v.METAR_Str
         sim.FSConnect(False, True, False)
-        Assert.True(connected)
 
         sim.CreateStation("KPAE", "Paine Field", 47.9F, -122.28F, 184)
         sim.SendWeatherToFS(SampleWeather("KPAE"), 0, 200, False, False, False, "KPAE", 0)
         sim.GetMETAR("KPAE")
         sim.MaualReceive()
+        Assert.True(connected)
         Assert.StartsWith("KPAE 151230Z 27015G25KT ", metar)
 
         metar = Nothing
