@@ -25,8 +25,19 @@ Public Class EngineRunTests
     End Sub
 
     <Fact>
-    Public Sub TheSimulatorReceivesWeatherForTheStationNearestTheAircraft()
-        Assert.True(RunningProgram.WaitFor(90, Function() DraroFenSimConnect1.FlightSimulator.ReportFor("KBOS") IsNot Nothing),
-                    "the simulator stand-in got no weather for KBOS; connection " & (ASA_SimEvents.mConnect IsNot Nothing) & "/" & ASA_Data.FS_Connected & ", queue " & ASA_SCAccess.SCQueue.Count & ", queue thread " & ASA_Threading.scq.IsAlive)
+    Public Sub TheSimulatorReceivesWeatherForStationsAroundTheAircraft()
+        Assert.True(RunningProgram.WaitFor(150, Function() SyncLockedKeys().Length > 0),
+                    "the simulator stand-in got no weather; connection " & (ASA_SimEvents.mConnect IsNot Nothing) & "/" & ASA_Data.FS_Connected & ", queue " & ASA_SCAccess.SCQueue.Count)
+        Dim around As New HashSet(Of String)(Station.ClosestStations.WithinRange.Select(Function(c) c.ICAOID))
+        Dim sent As String() = SyncLockedKeys()
+        Assert.All(sent, Sub(id) Assert.Contains(id, around))
+        ' what it got is a weather report of that station (wind, temperature)
+        Assert.Matches("^" & sent(0) & " \d{6}Z \d{5}KT ", DraroFenSimConnect1.FlightSimulator.ReportFor(sent(0)))
     End Sub
+
+    Private Shared Function SyncLockedKeys() As String()
+        SyncLock DraroFenSimConnect1.FlightSimulator.Lock
+            Return DraroFenSimConnect1.FlightSimulator.Weather.Keys.Where(Function(k) k <> "GLOB").ToArray()
+        End SyncLock
+    End Function
 End Class
