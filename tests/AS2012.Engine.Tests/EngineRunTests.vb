@@ -35,6 +35,19 @@ Public Class EngineRunTests
         Assert.Matches("^" & sent(0) & " \d{6}Z \d{5}KT ", DraroFenSimConnect1.FlightSimulator.ReportFor(sent(0)))
     End Sub
 
+    <Fact>
+    Public Sub OfflineLoadOfTheSavedWeatherFileRestoresEveryStation()
+        Assert.True(RunningProgram.WaitFor(90, Function() Weather.GetPointData("KIAD").SourceStrings.METAR IsNot Nothing))
+        Dim file As String = Path.Combine(prog.Tmp, "saved.weather")
+        ASA_WxDownload.SaveFileBinaryCompressed_ByteArr_CurrentWx(file)
+        Dim before As String = Weather.GetPointData("KBOS").SourceStrings.METAR
+        Dim firstSaved As String = Weather.IndexedPointData(Station.GetIndexBasedonICAOID("KBOS")).PointData(0).ICAOID
+        Weather.ClearPointData()
+        ASA_WxDownload.Load_Global_Wx(file)
+        Assert.Equal(before, Weather.GetPointData("KBOS").SourceStrings.METAR)
+        Assert.NotNull(Weather.GetPointData(firstSaved).SourceStrings.METAR)
+    End Sub
+
     Private Shared Function SyncLockedKeys() As String()
         SyncLock DraroFenSimConnect1.FlightSimulator.Lock
             Return DraroFenSimConnect1.FlightSimulator.Weather.Keys.Where(Function(k) k <> "GLOB").ToArray()
