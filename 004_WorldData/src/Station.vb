@@ -112,7 +112,7 @@ Public Class Station
                     Return 9
                 Case "J"
                     Return 10
-                Case "K"
+                Case "a"
                     Return 11
                 Case "L"
                     Return 12
@@ -289,8 +289,8 @@ Public Class Station
                     Return 92
                 Case "U"
                     Return 93
-                Case "a"
-                    ' IDs starting with lowercase a are split the same way into 94-130.
+                Case "K"
+                    ' IDs starting with K are split the same way into 94-130.
                     Select Case stationID.Substring(1, 1)
                         Case "B"
                             Return 94
