@@ -83,15 +83,15 @@ Public Class PanelTests
     End Sub
 
     ''' <summary>
-    ''' The program counts weather as loaded once bucket 104 of the point data (IDs starting "aL")
-    ''' holds a record; interpolation takes its layer heights from that record. A generated point far
+    ''' The program counts weather as loaded once bucket 104 of the point data (IDs starting "KL")
+    ''' holds a record; interpolation takes its layer heights from that record. A station far
     ''' from the test stations fills it.
     ''' </summary>
     Private Shared Sub MarkWeatherLoaded()
-        Dim st As New Station.StationStruct With {.ICAOID = "aLTST", .Latitude = -60, .Longitude = 0, .StationType = Station.StationTypes.Virtual}
+        Dim st As New Station.StationStruct With {.ICAOID = "KLTST", .Latitude = -60, .Longitude = 0, .StationType = Station.StationTypes.Virtual}
         Station.AddStation(st)
-        Dim wx As New Weather.WeatherType With {.ICAOID = "aLTST"}
-        wx.SourceStrings.METAR = "aLTST 151200Z 00000KT 10SM CLR 00/M05 A2992"
+        Dim wx As New Weather.WeatherType With {.ICAOID = "KLTST"}
+        wx.SourceStrings.METAR = "KLTST 151200Z 00000KT 10SM CLR 00/M05 A2992"
         wx.SourceStrings.Aloft = Aloft
         wx = ASA_Decoding.DecodeFromSourceStrings(wx)
         wx = ASA_Synthesis.PostDecodeSynthesis(wx, True)
