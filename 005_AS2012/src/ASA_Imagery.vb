@@ -1121,7 +1121,7 @@ Public Class ASA_Imagery
 
         ' Image.FromFile throws when a tile file is missing, and nothing in this method catches
         ' it.
-        UseMap = System.Drawing.Image.FromFile(MapLocation & MapFileName)
+        UseMap = System.Drawing.Image.FromFile(FSImaging.FilePath.Local(MapLocation & MapFileName))
         thisG = System.Drawing.Graphics.FromImage(ThisImage)
         If DoItSlow Then Thread.Sleep(300)
         thisG.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
@@ -1156,7 +1156,7 @@ Public Class ASA_Imagery
         ' view lies within one tile row or column.
         If MapFileName <> LastMap Then
             UseMap.Dispose()
-            UseMap = System.Drawing.Image.FromFile(MapLocation & MapFileName)
+            UseMap = System.Drawing.Image.FromFile(FSImaging.FilePath.Local(MapLocation & MapFileName))
             If DoItSlow Then Thread.Sleep(300)
             thisG = System.Drawing.Graphics.FromImage(ThisImage)
             thisG.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
@@ -1189,7 +1189,7 @@ Public Class ASA_Imagery
 
         If MapFileName <> LastMap Then
             UseMap.Dispose()
-            UseMap = System.Drawing.Image.FromFile(MapLocation & MapFileName)
+            UseMap = System.Drawing.Image.FromFile(FSImaging.FilePath.Local(MapLocation & MapFileName))
             If DoItSlow Then Thread.Sleep(300)
             thisG = System.Drawing.Graphics.FromImage(ThisImage)
             thisG.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
@@ -1222,7 +1222,7 @@ Public Class ASA_Imagery
 
         If MapFileName <> LastMap Then
             UseMap.Dispose()
-            UseMap = System.Drawing.Image.FromFile(MapLocation & MapFileName)
+            UseMap = System.Drawing.Image.FromFile(FSImaging.FilePath.Local(MapLocation & MapFileName))
             If DoItSlow Then Thread.Sleep(300)
             thisG = System.Drawing.Graphics.FromImage(ThisImage)
             thisG.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
