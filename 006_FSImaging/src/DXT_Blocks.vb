@@ -48,14 +48,19 @@ Partial Public Class DXT
     Public Shared Function Convert_From_DXT_Stream(ByVal inStream As MemoryStream, ByVal DXTType As DXT_Format) As Bitmap
         Dim side As Integer
         Dim pixels() As ColorRgba32 = DecodeBlocks(inStream, DXTType, side)
+        Return ToBitmap(pixels, side, side)
+    End Function
+
+    ''' <summary>Decoded pixels (row by row from the top) as a 32bpp bitmap with alpha.</summary>
+    Public Shared Function ToBitmap(ByVal pixels() As ColorRgba32, ByVal w As Integer, ByVal h As Integer) As Bitmap
         Dim argb(pixels.Length - 1) As Integer
         For i As Integer = 0 To pixels.Length - 1
             argb(i) = (CInt(pixels(i).a) << 24) Or (CInt(pixels(i).r) << 16) Or (CInt(pixels(i).g) << 8) Or pixels(i).b
         Next
-        Dim bmp As New Bitmap(side, side, PixelFormat.Format32bppArgb)
-        Dim data As BitmapData = bmp.LockBits(New Rectangle(0, 0, side, side), ImageLockMode.WriteOnly, PixelFormat.Format32bppArgb)
-        For y As Integer = 0 To side - 1
-            Marshal.Copy(argb, y * side, data.Scan0 + y * data.Stride, side)
+        Dim bmp As New Bitmap(w, h, PixelFormat.Format32bppArgb)
+        Dim data As BitmapData = bmp.LockBits(New Rectangle(0, 0, w, h), ImageLockMode.WriteOnly, PixelFormat.Format32bppArgb)
+        For y As Integer = 0 To h - 1
+            Marshal.Copy(argb, y * w, data.Scan0 + y * data.Stride, w)
         Next
         bmp.UnlockBits(data)
         Return bmp

@@ -60,18 +60,7 @@ Module ImageToolMain
         If bytes.Length > 4 AndAlso bytes(0) = AscW("D"c) AndAlso bytes(1) = AscW("D"c) AndAlso bytes(2) = AscW("S"c) AndAlso bytes(3) = AscW(" "c) Then
             Dim dds As DdsFile = DdsFile.Load(New MemoryStream(bytes))
             Dim w As Integer = CInt(dds.Faces(0).Width), h As Integer = CInt(dds.Faces(0).Height)
-            Dim px As ColorRgba32() = New BcDecoder().Decode(dds)
-            Dim argb(px.Length - 1) As Integer
-            For k As Integer = 0 To px.Length - 1
-                argb(k) = (CInt(px(k).a) << 24) Or (CInt(px(k).r) << 16) Or (CInt(px(k).g) << 8) Or px(k).b
-            Next
-            Dim bmp As New Bitmap(w, h, PixelFormat.Format32bppArgb)
-            Dim data As BitmapData = bmp.LockBits(New Rectangle(0, 0, w, h), ImageLockMode.WriteOnly, PixelFormat.Format32bppArgb)
-            For y As Integer = 0 To h - 1
-                Marshal.Copy(argb, y * w, data.Scan0 + y * data.Stride, w)
-            Next
-            bmp.UnlockBits(data)
-            Return bmp
+            Return FSImaging.DXT.ToBitmap(New BcDecoder().Decode(dds), w, h)
         End If
         Using src As Image = Image.FromStream(New MemoryStream(bytes))
             Return New Bitmap(src)
