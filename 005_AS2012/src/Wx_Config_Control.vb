@@ -160,12 +160,16 @@ Partial Public Class Wx_Config_Control
         WxConfigthiswx = WorldData.Station.StationLookup(WxConfigCurrStation, True)
         Dim lat As Single = WxConfigthiswx.Latitude
         Dim lon As Single = WxConfigthiswx.Longitude
-        If WxConfigthiswx.StationType = StationTypes.Unknown Then
-            ' Stations of unknown type pass no station ID, so the interpolation is given only the
-            ' coordinates.
-            WxConfiginterpwx = ASA_Interpolation.GetInterpolatedWx(lat, lon, 0, False, Nothing, False, True, False)
-        Else
-            WxConfiginterpwx = ASA_Interpolation.GetInterpolatedWx(lat, lon, 0, False, WxConfigCurrStation, False, True, False)
+        ' Interpolation needs loaded weather (the check the other panels make); without it the
+        ' panel shows the station with empty weather.
+        If WorldData.Weather.IndexedPointData(104).PointData IsNot Nothing Then
+            If WxConfigthiswx.StationType = StationTypes.Unknown Then
+                ' Stations of unknown type pass no station ID, so the interpolation is given only the
+                ' coordinates.
+                WxConfiginterpwx = ASA_Interpolation.GetInterpolatedWx(lat, lon, 0, False, Nothing, False, True, False)
+            Else
+                WxConfiginterpwx = ASA_Interpolation.GetInterpolatedWx(lat, lon, 0, False, WxConfigCurrStation, False, True, False)
+            End If
         End If
         ' LoadCurrentConditions must run before LoadWindLayers so the surface entry sits at list
         ' index 0.

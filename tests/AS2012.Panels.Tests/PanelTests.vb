@@ -127,6 +127,20 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub WxConfig_BeforeAnyWeatherIsLoaded_OpensOnTheStationWithNoWeather()
+        AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
+        Weather.ClearPointData()
+        Using panel As New Wx_Config_Control()
+            Run(panel, "Wx_Config_Control_Load", panel, EventArgs.Empty)
+            panel.WxConfigCurrStation = "KBOS"
+            panel.loadCurrWeather()
+            Assert.Equal("KBOS", Ctl(Of Label)(panel, "lbl_station").Text)
+            Assert.Empty(Ctl(Of ListBox)(panel, "lb_cloudlayers").Items)
+            Assert.Empty(Ctl(Of ListBox)(panel, "lb_windlayers").Items)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Briefing_NavLogOfTwoPointRoute_HasDistanceAndCourse()
         ASA_Data.WMMObject = New WMM(dataDir & "DS_WMM.DAT", tmp)
         ' Reporting stations around both airports come first: interpolation blends the upper winds
