@@ -53,7 +53,7 @@ Public Class Sigmet_Control
                     ' Each vertex is written with two decimals, so 47.5 shows as "47.50".
                     boundaryString &= ",(" & mBound.RefString & " " & mBound.Latitude.ToString("###0.00") & " " & mBound.Longitude.ToString("###0.00") & ")"
                 Next
-                boundaryString = boundaryString.Substring(3)
+                boundaryString = boundaryString.Substring(1)
                 DataGridView1.Rows.Add(mMetSig.MetName, mMetSig.MetText, boundaryString, TimeIS, ValidUntilS)
             Next
         End If

@@ -247,6 +247,39 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Sigmet_GridsShowTheStoredSigmetsAtTheirDecodedPositions_AndThePireps()
+        ' A SIGMET as the download stores it: its area by reference points, placed by Decode_Positions.
+        Dim met As New ASA_Air_and_Sigmets.MetsStruct With {.MetName = "AIRMET TANGO", .MetText = "MOD TURB BLW FL180",
+            .IssuedTime = #4/13/2026 8:45:00 AM#, .ValidUntilTime = #4/13/2026 3:00:00 PM#,
+            .Boundaries = {New ASA_Air_and_Sigmets.BoundariesStruct With {.RefString = "BOS"}, New ASA_Air_and_Sigmets.BoundariesStruct With {.RefString = "JFK"}}}
+        Dim pirep As New ASA_Air_and_Sigmets.PirepStruct With {.Latitude = 40.633, .Longitude = -73.552, .LocationText = "10 E JFK",
+            .AicraftType = "DH8D", .PirepString = "JFK UA /OV JFK090010/TM 0011/FL100/TP DH8D/TB NEG", .UpdateDate = #4/13/2026 12:11:00 AM#}
+        ASA_Air_and_Sigmets.MetsList = {met}
+        ASA_Air_and_Sigmets.PirepsList = {pirep}
+        Try
+            ASA_Air_and_Sigmets.Decode_Positions()
+            Using panel As New Sigmet_Control()
+                panel.PopulateDataGrid()
+                panel.PopulatePirepGrid()
+                Dim sig = Ctl(Of DataGridView)(panel, "DataGridView1")
+                Assert.Equal(1, sig.Rows.Count)
+                Assert.Equal("AIRMET TANGO", sig.Rows(0).Cells("Name").Value)
+                Assert.Equal(met.IssuedTime.ToString() & "Z", sig.Rows(0).Cells("Issued (Z)").Value)
+                ' Each point by its name and the position of that navaid in the shipped data (the BOS and JFK VORs).
+                Assert.Equal("(BOS 42.36 -70.99),(JFK 40.63 -73.77)", sig.Rows(0).Cells("Position").Value)
+                Dim pir = Ctl(Of DataGridView)(panel, "DataGridView2")
+                Assert.Equal(1, pir.Rows.Count)
+                Assert.Equal("DH8D", pir.Rows(0).Cells("Aircraft Type").Value)
+                Assert.Equal("40.6330", pir.Rows(0).Cells("Latitude").Value)
+                Assert.Equal("-73.5520", pir.Rows(0).Cells("Longitude").Value)
+            End Using
+        Finally
+            ASA_Air_and_Sigmets.MetsList = Nothing
+            ASA_Air_and_Sigmets.PirepsList = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Option_SavedIsReadBack()
         ASA_Data.ASAOptions.SetOption("Map_MaxZoom", "250")
         ASA_Data.ASAOptions.SaveOptions()
