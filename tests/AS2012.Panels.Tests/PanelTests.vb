@@ -288,6 +288,28 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Options_SaveKeepsThePageValues_CancelDropsAnUnsavedChange()
+        ASA_Data.mMainUI = New Main_UI()
+        Using opt As New Options_Control()
+            opt.Update_Form()
+            Dim layers = Ctl(Of HiFiSimControls.HiFiTrackBar)(opt, "os_MaximumCloudLayers")
+            layers.Value = 7
+            Ctl(Of CheckBox)(opt, "chk_disable_winds_aloft").Checked = True
+            Run(opt, "btn_save_Click", opt, EventArgs.Empty)
+            ' Saved where the page and the weather output read them back.
+            Dim reread As New ASA_Options(tmp & Path.DirectorySeparatorChar, Path.Combine(tmp, "ASA.xmlcfg"))
+            Assert.Equal("7", CStr(reread("Max_Cloud_Layers")))
+            Assert.Equal("True", CStr(reread("DisableWindsAloft")))
+            ' A change not saved goes again with Cancel.
+            layers.Value = 3
+            Run(opt, "btn_cancel_Click", opt, EventArgs.Empty)
+            Assert.Equal(7D, layers.Value)
+            Assert.False(Ctl(Of Control)(opt, "btn_cancel").Enabled)
+        End Using
+        ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
+    End Sub
+
+    <Fact>
     Public Sub Map_WeatherFileDroppedOnTheMap_GoesToTheStationsWithinTheWxRange()
         AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
         AddStationWithMetar("KJFK", "KJFK 151251Z 31012KT 10SM SCT040 12/01 A2990")
