@@ -127,6 +127,20 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub WxConfig_BeforeAnyWeatherIsLoaded_OpensOnTheStationWithNoWeather()
+        AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
+        Weather.ClearPointData()
+        Using panel As New Wx_Config_Control()
+            Run(panel, "Wx_Config_Control_Load", panel, EventArgs.Empty)
+            panel.WxConfigCurrStation = "KBOS"
+            panel.loadCurrWeather()
+            Assert.Equal("KBOS", Ctl(Of Label)(panel, "lbl_station").Text)
+            Assert.Empty(Ctl(Of ListBox)(panel, "lb_cloudlayers").Items)
+            Assert.Empty(Ctl(Of ListBox)(panel, "lb_windlayers").Items)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Briefing_NavLogOfTwoPointRoute_HasDistanceAndCourse()
         ASA_Data.WMMObject = New WMM(dataDir & "DS_WMM.DAT", tmp)
         ' Reporting stations around both airports come first: interpolation blends the upper winds
@@ -233,11 +247,66 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Sigmet_GridsShowTheStoredSigmetsAtTheirDecodedPositions_AndThePireps()
+        ' A SIGMET as the download stores it: its area by reference points, placed by Decode_Positions.
+        Dim met As New ASA_Air_and_Sigmets.MetsStruct With {.MetName = "AIRMET TANGO", .MetText = "MOD TURB BLW FL180",
+            .IssuedTime = #4/13/2026 8:45:00 AM#, .ValidUntilTime = #4/13/2026 3:00:00 PM#,
+            .Boundaries = {New ASA_Air_and_Sigmets.BoundariesStruct With {.RefString = "BOS"}, New ASA_Air_and_Sigmets.BoundariesStruct With {.RefString = "JFK"}}}
+        Dim pirep As New ASA_Air_and_Sigmets.PirepStruct With {.Latitude = 40.633, .Longitude = -73.552, .LocationText = "10 E JFK",
+            .AicraftType = "DH8D", .PirepString = "JFK UA /OV JFK090010/TM 0011/FL100/TP DH8D/TB NEG", .UpdateDate = #4/13/2026 12:11:00 AM#}
+        ASA_Air_and_Sigmets.MetsList = {met}
+        ASA_Air_and_Sigmets.PirepsList = {pirep}
+        Try
+            ASA_Air_and_Sigmets.Decode_Positions()
+            Using panel As New Sigmet_Control()
+                panel.PopulateDataGrid()
+                panel.PopulatePirepGrid()
+                Dim sig = Ctl(Of DataGridView)(panel, "DataGridView1")
+                Assert.Equal(1, sig.Rows.Count)
+                Assert.Equal("AIRMET TANGO", sig.Rows(0).Cells("Name").Value)
+                Assert.Equal(met.IssuedTime.ToString() & "Z", sig.Rows(0).Cells("Issued (Z)").Value)
+                ' Each point by its name and the position of that navaid in the shipped data (the BOS and JFK VORs).
+                Assert.Equal("(BOS 42.36 -70.99),(JFK 40.63 -73.77)", sig.Rows(0).Cells("Position").Value)
+                Dim pir = Ctl(Of DataGridView)(panel, "DataGridView2")
+                Assert.Equal(1, pir.Rows.Count)
+                Assert.Equal("DH8D", pir.Rows(0).Cells("Aircraft Type").Value)
+                Assert.Equal("40.6330", pir.Rows(0).Cells("Latitude").Value)
+                Assert.Equal("-73.5520", pir.Rows(0).Cells("Longitude").Value)
+            End Using
+        Finally
+            ASA_Air_and_Sigmets.MetsList = Nothing
+            ASA_Air_and_Sigmets.PirepsList = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Option_SavedIsReadBack()
         ASA_Data.ASAOptions.SetOption("Map_MaxZoom", "250")
         ASA_Data.ASAOptions.SaveOptions()
         Dim reread As New ASA_Options(tmp & Path.DirectorySeparatorChar, Path.Combine(tmp, "ASA.xmlcfg"))
         Assert.Equal("250", CStr(reread("Map_MaxZoom")))
+    End Sub
+
+    <Fact>
+    Public Sub Options_SaveKeepsThePageValues_CancelDropsAnUnsavedChange()
+        ASA_Data.mMainUI = New Main_UI()
+        Using opt As New Options_Control()
+            opt.Update_Form()
+            Dim layers = Ctl(Of HiFiSimControls.HiFiTrackBar)(opt, "os_MaximumCloudLayers")
+            layers.Value = 7
+            Ctl(Of CheckBox)(opt, "chk_disable_winds_aloft").Checked = True
+            Run(opt, "btn_save_Click", opt, EventArgs.Empty)
+            ' Saved where the page and the weather output read them back.
+            Dim reread As New ASA_Options(tmp & Path.DirectorySeparatorChar, Path.Combine(tmp, "ASA.xmlcfg"))
+            Assert.Equal("7", CStr(reread("Max_Cloud_Layers")))
+            Assert.Equal("True", CStr(reread("DisableWindsAloft")))
+            ' A change not saved goes again with Cancel.
+            layers.Value = 3
+            Run(opt, "btn_cancel_Click", opt, EventArgs.Empty)
+            Assert.Equal(7D, layers.Value)
+            Assert.False(Ctl(Of Control)(opt, "btn_cancel").Enabled)
+        End Using
+        ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
     End Sub
 
     <Fact>
