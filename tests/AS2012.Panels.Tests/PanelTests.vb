@@ -280,6 +280,32 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Capture_TreeGroupsTheCapturesByWeatherInfluence_AndASelectedCaptureCanBeInstalled()
+        ' The weather-influence groups and a snapshot library of two captures, both linked to the rain group.
+        File.WriteAllLines(Path.Combine(tmp, "myWxInflList.txt"), {"Sunny", "Rainy Season"})
+        Dim snaps = Path.Combine(tmp, "snapshots")
+        For Each name In {"Coast", "Hills"}
+            Directory.CreateDirectory(Path.Combine(snaps, name))
+            File.WriteAllLines(Path.Combine(snaps, name, "preview.ini"), {"[Snapshot]", "WeatherInfluence=Rainy Season", "AutoSelect=True"})
+        Next
+        SetField(GetType(ASA_Data), Nothing, "ASASnapshotPath", snaps)
+        ASA_Data.fsVersion = "FSX"
+        Using panel As New Graphics_Control()
+            panel.CreateControl()
+            panel.LoadGraphicsControl()
+            Dim tree = Ctl(Of TreeView)(panel, "tv_capture")
+            Dim groups = tree.Nodes(0).Nodes
+            Assert.Equal({"Sunny (0)", "Rainy Season (2)"}, groups.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
+            Assert.Equal({"Coast", "Hills"}, groups(1).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).OrderBy(Function(t) t).ToArray())
+            ' Selecting a capture reads its settings and offers its install.
+            Assert.False(Ctl(Of Control)(panel, "btn_install_capture").Enabled)
+            tree.SelectedNode = groups(1).Nodes(0)
+            Assert.True(Ctl(Of Control)(panel, "btn_install_capture").Enabled)
+            Assert.True(Ctl(Of CheckBox)(panel, "chk_autoselect").Checked)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Option_SavedIsReadBack()
         ASA_Data.ASAOptions.SetOption("Map_MaxZoom", "250")
         ASA_Data.ASAOptions.SaveOptions()
