@@ -403,7 +403,7 @@ Public Class Main_UI
             dt = StoreSimTime.ToLocalTime
         End If
         '   Convert to Zulu if required
-        If RadioButton1.Checked = True Then
+        If RadioButton2.Checked = True Then
             dt = dt.ToUniversalTime
         End If
 
