@@ -1466,7 +1466,7 @@ Public Class ASA_WxDownload
                                             currentdatarec.Boundaries(UBound(currentdatarec.Boundaries)).RefString = uniquepolyref
                                             Exit For
                                         End If
-                                        If polyindex < UBound(polyarr) AndAlso (polyarr(polyindex) = "OR" Or polyarr(polyindex) = "AND") And polyarr(polyindex + 1) = "LTG" Then
+                                        If polyindex < UBound(polyarr) AndAlso (polyarr(polyindex) = "OR" Or polyarr(polyindex) = "AND") AndAlso polyarr(polyindex + 1) = "LTG" Then
                                             Exit For 'cant extract boxes with this method so stop
                                         End If
 
