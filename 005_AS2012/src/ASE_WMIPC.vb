@@ -57,7 +57,7 @@ Public Class ASE_WMIPC
     ''' icao occupies bytes 0-3, lat 4-11, lon 12-19 and req from 20 onward. Senders must use the
     ''' same offsets.
     ''' </summary>
-    <StructLayout(LayoutKind.Explicit, CharSet:=CharSet.Unicode, Size:=9)> _
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode, Size:=9, Pack:=4)> _
     Private Structure SentData_AS
         <FieldOffset(0), MarshalAs(UnmanagedType.ByValArray, SizeConst:=3 + 1)> Dim icao() As Byte
         <FieldOffset(4)> Dim lat As Double
