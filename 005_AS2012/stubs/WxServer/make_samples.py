@@ -11,7 +11,7 @@ its own small, smooth offsets. From that model the script writes, for 72 hourly 
 
   data/metars.txt   slot|ICAO|METAR                 (one per station and hour)
   data/tafs.txt     slot|ICAO|TAF                   (larger airports, issued every 6 hours)
-  data/aloft.txt    slot|ICAO|dir,kt,C/... 9 levels (3000..39000 ft, every 6 hours)
+  data/aloft.txt    slot|ICAO|dir,kt,C/... 12 levels (3000..54000 ft, every 6 hours)
   data/sigmets.txt  ID|start|end|type(1=AIRMET,0=SIGMET)|name|VOR polygon|text
   data/pireps.txt   lat|lon|location|aircraft|report|time
   data/stations.txt ICAO|lat|lon|elev ft|name       (getairportsasa)
@@ -29,7 +29,7 @@ WD = os.path.normpath(os.path.join(HERE, "..", "..", "..", "004_WorldData", "dat
 OUT = os.path.join(HERE, "data")
 S0 = datetime(2026, 4, 13, 0)      # first slot of the recorded cycle
 CYCLE = 72
-LEVELS = [3000, 6000, 9000, 12000, 18000, 24000, 30000, 34000, 39000]
+LEVELS = [3000, 6000, 9000, 12000, 18000, 24000, 30000, 34000, 39000, 44000, 49000, 54000]
 rng = random.Random(20260413)
 
 NAMES = {  # airport names for the station list
@@ -321,8 +321,8 @@ def aloft_levels(lat, lon, t, elev=0):
         diff = ((265 - gdir + 540) % 360) - 180
         d = (gdir + diff * f * 0.8) % 360
         s = gspd + (jet - gspd) * f ** 1.3
-        if h > 34000:
-            s -= 8
+        if h > 34000:                  # weaker above the jet, 8 kt less every 5000 ft
+            s = max(5.0, s - 8 * (h - 34000) / 5000.0)
         temp = max(-57.0, tsfc - 1.98 * h / 1000.0)
         out.append((h, d, s, temp))
     return out
