@@ -20,6 +20,8 @@ Public Class RunningProgram
     Public ReadOnly Closed As New List(Of String)
     Public Server As Process
     Public Port As Integer
+    ''' <summary>The requests the weather-server stand-in logged (lock it to read).</summary>
+    Public ReadOnly ServerLog As New List(Of String)
     Public UiThread As Thread
     Public Failure As Exception
     Private ReadOnly createdKeys As New List(Of String)
@@ -40,11 +42,14 @@ Public Class RunningProgram
         Throw New FileNotFoundException(relative)
     End Function
 
-    ''' <summary>Starts the weather-server stand-in on a free loopback port and routes web requests to it.</summary>
-    Public Shared Function StartServer(ByRef port As Integer) As Process
+    ''' <summary>
+    ''' Starts the weather-server stand-in on a free loopback port (on its own sample data, or on the data
+    ''' folder given) and routes web requests to it; the requests it logs are added to requests.
+    ''' </summary>
+    Public Shared Function StartServer(ByRef port As Integer, Optional ByVal folder As String = Nothing, Optional ByVal requests As List(Of String) = Nothing) As Process
         Dim l As New Sockets.TcpListener(IPAddress.Loopback, 0)
         l.Start() : port = CType(l.LocalEndpoint, IPEndPoint).Port : l.Stop()
-        Dim psi As New ProcessStartInfo("mono", """" & RepoFile("005_AS2012/stubs/WxServer/bin/Debug/WxServer.exe") & """ " & port) With {
+        Dim psi As New ProcessStartInfo("mono", """" & RepoFile("005_AS2012/stubs/WxServer/bin/Debug/WxServer.exe") & """ " & port & If(folder Is Nothing, "", " """ & folder & """")) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True}
         Dim p As Process = Process.Start(psi)
         Dim first As String = p.StandardOutput.ReadLine()
@@ -52,7 +57,10 @@ Public Class RunningProgram
         ' keep reading its request log so the pipe never fills
         Dim t As New Thread(Sub()
                                 Try
-                                    While p.StandardOutput.ReadLine() IsNot Nothing
+                                    Dim line As String = p.StandardOutput.ReadLine()
+                                    While line IsNot Nothing
+                                        If requests IsNot Nothing Then SyncLock requests : requests.Add(line) : End SyncLock
+                                        line = p.StandardOutput.ReadLine()
                                     End While
                                 Catch ex As Exception
                                 End Try
@@ -63,7 +71,7 @@ Public Class RunningProgram
     End Function
 
     Public Sub New()
-        Server = StartServer(Port)
+        Server = StartServer(Port, Nothing, ServerLog)
         MakeInstalledEnvironment()
         Dim started As New ManualResetEvent(False)
         UiThread = New Thread(Sub()
@@ -225,6 +233,7 @@ Public Class RunningProgram
         ASA_Data.ASAOptions = New ASA_Options(ASA_Data.ASAAppData & "\ASA.ini", ASA_Data.ASAAppData & "\ASA.xmlcfg")
         ' online downloads, as an options file would say
         ASA_Data.ASAOptions.SetOption(g.av(1018831407), True)
+        ASA_Data.ASAOptions.SetOption("GlobalWxOnline", True)
         ASA_Data.mGraphicsApp = New ElbeVel.FSXE_Engine(96)
         ASA_DataFilesWorker.CheckFS9WxMapping()
         Dim engine = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine))
@@ -313,4 +322,10 @@ Public Class RunningProgram
             End Try
         Next
     End Sub
+End Class
+
+''' <summary>The test classes share one running program (it can start once in a process).</summary>
+<CollectionDefinition("Running program")>
+Public Class RunningProgramCollection
+    Implements ICollectionFixture(Of RunningProgram)
 End Class
