@@ -1139,10 +1139,10 @@ Public Class ASA_Engine
                 End If
                 g.Dispose()
 
-                ' Redrawn onto an RGB565 bitmap, which has no alpha. The translucent backBrush
-                ' areas were already blended in the 32-bit image, and any transparent pixels come
-                ' out black.
-                Dim newImage2 As New Bitmap(373, 281, PixelFormat.Format16bppRgb565)
+                ' Redrawn onto an RGB bitmap, which has no alpha (32-bit RGB: Mono's GDI+ cannot draw
+                ' on 16-bit RGB565). The translucent backBrush areas were already blended in the
+                ' 32-bit image, and any transparent pixels come out black.
+                Dim newImage2 As New Bitmap(373, 281, PixelFormat.Format32bppRgb)
                 g = Graphics.FromImage(newImage2)
                 g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
 
@@ -1153,9 +1153,12 @@ Public Class ASA_Engine
                 newImage.Dispose()
 
 
-                ' Overwrites the same file on every call.
+                ' Overwrites the same file on every call. Saved through a file stream, so the
+                ' mixed separators of the path are taken as every other file path is under Mono.
                 Dim dummyFileName As String = ASA_FilesClass.GetFSPrivateDataPath(False) & "/liveclouds.jpg"
-                newImage2.Save(dummyFileName, ImageFormat.Jpeg)
+                Using jpg As New IO.FileStream(dummyFileName, IO.FileMode.Create)
+                    newImage2.Save(jpg, ImageFormat.Jpeg)
+                End Using
 
 
                 newImage2.Dispose()

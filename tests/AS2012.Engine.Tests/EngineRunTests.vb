@@ -6,8 +6,8 @@ Imports WorldData
 ''' The weather engine's jobs as the program's own threads run them, with the weather-server and
 ''' simulator stand-ins (see RunningProgram).
 ''' </summary>
+<Collection("Running program")>
 Public Class EngineRunTests
-    Implements IClassFixture(Of RunningProgram)
 
     Private ReadOnly prog As RunningProgram
 

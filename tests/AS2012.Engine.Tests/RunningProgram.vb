@@ -133,7 +133,7 @@ Public Class RunningProgram
 
     ''' <summary>What an installed program finds: the simulator's folder and its registry keys.</summary>
     Private Sub MakeInstalledEnvironment()
-        Provide("images", "Data", "Datafiles", "CurrentWind.png", "Airports.dat", "VORStations.dat", "NDBStations.dat")
+        Provide("images", "Data", "Datafiles", "bluemarble", "CurrentWind.png", "Airports.dat", "VORStations.dat", "NDBStations.dat")
         Dim sim As String = Path.Combine(Tmp, "FSX") & "/"
         Dim simData As String = Path.Combine(Tmp, "FSXAppData") & "/"
         Directory.CreateDirectory(sim)
@@ -142,12 +142,14 @@ Public Class RunningProgram
         File.WriteAllText(sim & "fsx.exe", "")
         File.WriteAllText(simData & "fsx.CFG", "[MAIN]")
         WriteStationExtras(sim & "StationExtras.xml")
+        ' the simulator's private data folder holds it too (GetFSPrivateDataPath accepts a folder by it)
+        File.Copy(sim & "StationExtras.xml", simData & "StationExtras.xml")
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Tmp, "config"))
         Dim hifi As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/HiFi/AS2012"
         Directory.CreateDirectory(hifi)
         File.WriteAllText(hifi & "/default_config.xml", "<configuration><appSettings><add key=""CurrInstalledSet"" value=""Default"" /><add key=""IgnoreSave"" value=""True"" /></appSettings></configuration>")
         Dim k = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files")
-        k.SetValue("SAFSX", sim) : k.Close()
+        k.SetValue("SAFSX", sim) : k.SetValue("SAFSXAD", simData) : k.Close()
         createdKeys.Add("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave")
         k = Registry.CurrentUser.CreateSubKey("Software\DraroFen\AS2012")
         k.SetValue("SimPathInUse", sim) : k.SetValue("SimAppDataPathInUse", simData) : k.Close()
@@ -225,6 +227,11 @@ Public Class RunningProgram
         ASA_Data.ASAOptions = New ASA_Options(ASA_Data.ASAAppData & "\ASA.ini", ASA_Data.ASAAppData & "\ASA.xmlcfg")
         ' online downloads, as an options file would say
         ASA_Data.ASAOptions.SetOption(g.av(1018831407), True)
+        ' the synthesis limits an options file holds (unset, each reads as 0: no surface wind,
+        ' no visibility, one cloud layer)
+        ASA_Data.ASAOptions.SetOption(ASA_Options.Option_MaximumSurfaceWindKT, 60)
+        ASA_Data.ASAOptions.SetOption(ASA_Options.Option_MaximumVisibility, 60)
+        ASA_Data.ASAOptions.SetOption(ASA_Options.Option_MaximumLayerCount, 10)
         ASA_Data.mGraphicsApp = New ElbeVel.FSXE_Engine(96)
         ASA_DataFilesWorker.CheckFS9WxMapping()
         Dim engine = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine))
@@ -313,4 +320,9 @@ Public Class RunningProgram
             End Try
         Next
     End Sub
+End Class
+
+<CollectionDefinition("Running program")>
+Public Class RunningProgramCollection
+    Implements ICollectionFixture(Of RunningProgram)
 End Class
