@@ -436,12 +436,12 @@ Public Class ASA_Graphics_Capture
             ' now add flight simulator specific filename
             Select Case fsVersion
                 Case "FSX"
-                    ' The install reads the list from Database_FSX.dat or Database_FS9.dat in the
-                    ' Database_FS folder.
-                    mSource = mCapturePath & "\Database_FSX.dat"
+                    ' The install reads the list the capture wrote: Database_FSFSX.dat or
+                    ' Database_FSFS9.dat in the Database_FS folder (FileDirectorySaveFileList).
+                    mSource = mCapturePath & "\Database_FSFSX.dat"
 
                 Case "FS9"
-                    mSource = mCapturePath & "\Database_FS9.dat"
+                    mSource = mCapturePath & "\Database_FSFS9.dat"
             End Select
 
             ' Nothing or an empty name starts no worker.

@@ -152,4 +152,35 @@ Public Class OutputJobsTests
             Assert.Equal(CInt(wind.Groups(2).Value), FlightSimulator.WindOverrideSpeed)
         End If
     End Sub
+
+    <Fact>
+    Public Sub CaptureChosenByTheWeatherIsInstalledIntoTheSimulator()
+        ' the list of simulator files a capture holds, as the capture writes it
+        Directory.CreateDirectory(Path.Combine(ASA_Data.ASAAppData, "Database_FS"))
+        ASA_Graphics_Capture.CreateNewFileList()
+        ' one capture per weather type and one that fits any weather ("notset"), each with its own
+        ' haze texture (the type's name as content)
+        Dim conditions() As String = {"Clear", "Rain", "Snow", "Storm", "Fog", "Overcast", "notset"}
+        For Each c In conditions
+            Dim capture As String = Path.Combine(ASA_Data.ASASnapshotPath, c & "Day")
+            Directory.CreateDirectory(Path.Combine(capture, "texture"))
+            File.WriteAllText(Path.Combine(capture, "texture", "haze_layer01.bmp"), c)
+            File.WriteAllLines(capture & ".ini", {"[Snapshot]", "WxConditions=" & c, "Author=Auto"})
+        Next
+        Dim installed As String = Path.Combine(prog.Tmp, "FSX", "texture", "haze_layer01.bmp")
+        Directory.CreateDirectory(Path.GetDirectoryName(installed))
+        Assert.True(RunningProgram.WaitFor(120, Function() ASA_WxInfluenced.WxInfluencedLastUpdateTime <> Nothing), "no weather values")
+        ' as the Briefing panel does after a flight plan when the user picks a capture install
+        prog.OnUi(Function()
+                      ASA_WxInfluenced.AutoInstallSnapshot(ASA_WxInfluenced.InstallMode.RouteAverage)
+                      Return True
+                  End Function)
+        Assert.True(RunningProgram.WaitFor(60, Function() File.Exists(installed)), "no capture installed")
+        Dim chosen As String = File.ReadAllText(installed)
+        Assert.Contains(chosen, conditions)
+        ' the closest station reports no precipitation: neither a rain, snow nor storm capture
+        Dim metar As String = Weather.GetPointData(Station.ClosestStations.Closest.ICAOID).SourceStrings.METAR
+        If Not Regex.IsMatch(metar, " [-+]?[A-Z]*(RA|SN|TS)") Then Assert.DoesNotContain(chosen, {"Rain", "Snow", "Storm"})
+        Assert.Equal(0, ASA_WxInfluenced.WxInfluencedValues.RainIntensity + ASA_WxInfluenced.WxInfluencedValues.SnowIntensity)
+    End Sub
 End Class
