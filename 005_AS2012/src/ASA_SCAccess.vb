@@ -229,12 +229,12 @@ Public Class ASA_SCAccess
                                 ' the option 60 value are passed.
                                 If ASA_Data.FS_Connected = True Then _
                                     ASA_SimEvents.mConnect.SendWeatherToFS(SCQueue(0).WxData, SCQueue(0).IntData1, SCQueue(0).IntData3, SCQueue(0).DisableWindsAloft, SCQueue(0).ICAOCloseToEye, SCQueue(0).WriteGlobal, SCQueue(0).StringData1, SCQueue(0).IntData2, SCQueue(0).IntData4, SCQueue(0).SingleData1, DisableWindsAloft, ASA_Data.FS_Altitude, SCQueue(0).SingleData4, ASA_Data.ASAAppData, DisableRepeatFS9Wx_Prestation, ASA_WeatherOutput.LockWindDir, ASA_WeatherOutput.LockWindSpeed)
-                                PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Sent:" & SCQueue(0).WxData.TAF_Station.METAR.ToString, "_DebugMessageBox.txt")
+                                PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Sent:" & SCQueue(0).WxData.SourceStrings.METAR, "_DebugMessageBox.txt")
                                 If ASA_Data.bASASwitchtoGlobal = False Then
                                     ' Seconds30Time is stamped only when not switched to global,
                                     ' the sent station is the closest one, and IntData4 is above
                                     ' 0.
-                                    If SCQueue(0).WxData.TAF_Station.METAR.ICAOID = Station.ClosestStations.Closest.ICAOID And SCQueue(0).IntData4 > 0 Then
+                                    If SCQueue(0).WxData.ICAOID = Station.ClosestStations.Closest.ICAOID And SCQueue(0).IntData4 > 0 Then
                                         Seconds30Time = Now
                                         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Send closest weather station for timer block purposes:" & Station.ClosestStations.Closest.ICAOID, "_Seconds30.txt", False)
                                     End If
@@ -255,7 +255,7 @@ Public Class ASA_SCAccess
                                         ' Option 60 goes in the same argument position as on FSX.
                                         ' Nothing is passed where FSX gives SingleData4.
                                         ASA_SimEvents.mConnect.SendWeatherToFS(SCQueue(0).WxData, SCQueue(0).IntData1, SCQueue(0).IntData3, SCQueue(0).DisableWindsAloft, SCQueue(0).ICAOCloseToEye, SCQueue(0).WriteGlobal, SCQueue(0).StringData1, SCQueue(0).IntData2, SCQueue(0).IntData4, SCQueue(0).SingleData1, EffectNearStations, ASA_Data.FS_Altitude, Nothing, ASA_Data.ASAAppData, DisableRepeatFS9Wx_Prestation, ASA_WeatherOutput.LockWindDir, ASA_WeatherOutput.LockWindSpeed)
-                                        PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Sent:" & SCQueue(0).WxData.TAF_Station.METAR.ToString, "_DebugMessageBox.txt")
+                                        PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Sent:" & SCQueue(0).WxData.SourceStrings.METAR, "_DebugMessageBox.txt")
                                     Else
                                         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "**Error** Wait for FS Timeout (write weather)", "_DebugMessageBox.txt", True)
                                         InsertBack = True

@@ -92,8 +92,8 @@ Public Class ASA_VirtualStations
                                             temp.SingleData3 = tAptstruct.ElevationM
                                             ' The request carries the bucket and entry indexes of
                                             ' the source station.
-                                            temp.IntData1 = b
-                                            temp.IntData2 = a
+                                            temp.IntData1 = a
+                                            temp.IntData2 = b
 
                                             ' With V10 and METAR_Selection "X", the request is
                                             ' queued with False and the station's weather is sent

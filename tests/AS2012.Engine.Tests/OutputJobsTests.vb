@@ -101,8 +101,14 @@ Public Class OutputJobsTests
         Dim eq As String = g.av(1018849040)
         File.WriteAllLines(Path.Combine(simData, g.av(1018863141)), {g.av(1018863157) & eq & "1", g.av(1018863127) & eq & "1",
             g.av(1018863133) & eq & "1", g.av(1018863187) & eq & "300", g.av(1018861992) & eq & "1"})
-        Assert.True(RunningProgram.WaitFor(120, Function() File.Exists(image)), "no radar image")
-        Threading.Thread.Sleep(1000)
+        Try
+            Assert.True(RunningProgram.WaitFor(120, Function() File.Exists(image)), "no radar image")
+            Threading.Thread.Sleep(1000)
+        Finally
+            ' the gauge is closed again: no more map builds while later tests replace the weather
+            ' (a map built while no weather is loaded ends the program)
+            ASA_Data.ASAMapImage.DrawAirplane = False
+        End Try
         Using bmp As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
             Assert.Equal(New Size(373, 281), bmp.Size)
             ' the closest station's decoded weather: light text on a darkened box at the top left
@@ -182,5 +188,22 @@ Public Class OutputJobsTests
         Dim metar As String = Weather.GetPointData(Station.ClosestStations.Closest.ICAOID).SourceStrings.METAR
         If Not Regex.IsMatch(metar, " [-+]?[A-Z]*(RA|SN|TS)") Then Assert.DoesNotContain(chosen, {"Rain", "Snow", "Storm"})
         Assert.Equal(0, ASA_WxInfluenced.WxInfluencedValues.RainIntensity + ASA_WxInfluenced.WxInfluencedValues.SnowIntensity)
+    End Sub
+
+    <Fact>
+    Public Sub AirportsNearTheAircraftBecomeSimulatorStationsOnce()
+        ' the virtual-stations switch the generator reads
+        ASA_Data.ASAOptions.SetOption("Off", True)
+        Try
+            Assert.True(RunningProgram.WaitFor(150, Function()
+                                                       SyncLock FlightSimulator.Lock
+                                                           Return FlightSimulator.Stations.ContainsKey("OBOS")
+                                                       End SyncLock
+                                                   End Function), "no virtual station made for KBOS")
+            ' the airport it was made from is marked, so the next pass does not make it again
+            Assert.True(RunningProgram.WaitFor(30, Function() Station.StationLookup("KBOS", False).Generated), "KBOS not marked as generated")
+        Finally
+            ASA_Data.ASAOptions.SetOption("Off", False)
+        End Try
     End Sub
 End Class
