@@ -101,8 +101,14 @@ Public Class OutputJobsTests
         Dim eq As String = g.av(1018849040)
         File.WriteAllLines(Path.Combine(simData, g.av(1018863141)), {g.av(1018863157) & eq & "1", g.av(1018863127) & eq & "1",
             g.av(1018863133) & eq & "1", g.av(1018863187) & eq & "300", g.av(1018861992) & eq & "1"})
-        Assert.True(RunningProgram.WaitFor(120, Function() File.Exists(image)), "no radar image")
-        Threading.Thread.Sleep(1000)
+        Try
+            Assert.True(RunningProgram.WaitFor(120, Function() File.Exists(image)), "no radar image")
+            Threading.Thread.Sleep(1000)
+        Finally
+            ' the gauge is closed again: no more map builds while later tests replace the weather
+            ' (a map built while no weather is loaded ends the program)
+            ASA_Data.ASAMapImage.DrawAirplane = False
+        End Try
         Using bmp As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
             Assert.Equal(New Size(373, 281), bmp.Size)
             ' the closest station's decoded weather: light text on a darkened box at the top left
@@ -151,5 +157,53 @@ Public Class OutputJobsTests
             Assert.Equal(CInt(wind.Groups(1).Value), FlightSimulator.WindOverrideDir)
             Assert.Equal(CInt(wind.Groups(2).Value), FlightSimulator.WindOverrideSpeed)
         End If
+    End Sub
+
+    <Fact>
+    Public Sub CaptureChosenByTheWeatherIsInstalledIntoTheSimulator()
+        ' the list of simulator files a capture holds, as the capture writes it
+        Directory.CreateDirectory(Path.Combine(ASA_Data.ASAAppData, "Database_FS"))
+        ASA_Graphics_Capture.CreateNewFileList()
+        ' one capture per weather type and one that fits any weather ("notset"), each with its own
+        ' haze texture (the type's name as content)
+        Dim conditions() As String = {"Clear", "Rain", "Snow", "Storm", "Fog", "Overcast", "notset"}
+        For Each c In conditions
+            Dim capture As String = Path.Combine(ASA_Data.ASASnapshotPath, c & "Day")
+            Directory.CreateDirectory(Path.Combine(capture, "texture"))
+            File.WriteAllText(Path.Combine(capture, "texture", "haze_layer01.bmp"), c)
+            File.WriteAllLines(capture & ".ini", {"[Snapshot]", "WxConditions=" & c, "Author=Auto"})
+        Next
+        Dim installed As String = Path.Combine(prog.Tmp, "FSX", "texture", "haze_layer01.bmp")
+        Directory.CreateDirectory(Path.GetDirectoryName(installed))
+        Assert.True(RunningProgram.WaitFor(120, Function() ASA_WxInfluenced.WxInfluencedLastUpdateTime <> Nothing), "no weather values")
+        ' as the Briefing panel does after a flight plan when the user picks a capture install
+        prog.OnUi(Function()
+                      ASA_WxInfluenced.AutoInstallSnapshot(ASA_WxInfluenced.InstallMode.RouteAverage)
+                      Return True
+                  End Function)
+        Assert.True(RunningProgram.WaitFor(60, Function() File.Exists(installed)), "no capture installed")
+        Dim chosen As String = File.ReadAllText(installed)
+        Assert.Contains(chosen, conditions)
+        ' the closest station reports no precipitation: neither a rain, snow nor storm capture
+        Dim metar As String = Weather.GetPointData(Station.ClosestStations.Closest.ICAOID).SourceStrings.METAR
+        If Not Regex.IsMatch(metar, " [-+]?[A-Z]*(RA|SN|TS)") Then Assert.DoesNotContain(chosen, {"Rain", "Snow", "Storm"})
+        Assert.Equal(0, ASA_WxInfluenced.WxInfluencedValues.RainIntensity + ASA_WxInfluenced.WxInfluencedValues.SnowIntensity)
+    End Sub
+
+    <Fact>
+    Public Sub AirportsNearTheAircraftBecomeSimulatorStationsOnce()
+        ' the virtual-stations switch the generator reads
+        ASA_Data.ASAOptions.SetOption("Off", True)
+        Try
+            Assert.True(RunningProgram.WaitFor(150, Function()
+                                                       SyncLock FlightSimulator.Lock
+                                                           Return FlightSimulator.Stations.ContainsKey("OBOS")
+                                                       End SyncLock
+                                                   End Function), "no virtual station made for KBOS")
+            ' the airport it was made from is marked, so the next pass does not make it again
+            Assert.True(RunningProgram.WaitFor(30, Function() Station.StationLookup("KBOS", False).Generated), "KBOS not marked as generated")
+        Finally
+            ASA_Data.ASAOptions.SetOption("Off", False)
+        End Try
     End Sub
 End Class
