@@ -30,7 +30,7 @@ Public Class DownloadJobsTests
     <Fact>
     Public Sub AGlobalReplyUnderTheSizeLimitIsRejected()
         ' a weather server that has the reports of two stations only
-        Dim folder As String = Path.Combine(prog.Tmp, "two_stations")
+        Dim folder As String = Path.Combine(prog.Installed.Tmp, "two_stations")
         Directory.CreateDirectory(folder)
         For Each f In Directory.GetFiles(RunningProgram.RepoFile("005_AS2012/stubs/WxServer/data"), "*.txt")
             File.WriteAllLines(Path.Combine(folder, Path.GetFileName(f)),

@@ -38,7 +38,7 @@ Public Class EngineRunTests
     <Fact>
     Public Sub OfflineLoadOfTheSavedWeatherFileRestoresEveryStation()
         Assert.True(RunningProgram.WaitFor(90, Function() Weather.GetPointData("KIAD").SourceStrings.METAR IsNot Nothing))
-        Dim file As String = Path.Combine(prog.Tmp, "saved.weather")
+        Dim file As String = Path.Combine(prog.Installed.Tmp, "saved.weather")
         ASA_WxDownload.SaveFileBinaryCompressed_ByteArr_CurrentWx(file)
         Dim before As String = Weather.GetPointData("KBOS").SourceStrings.METAR
         Dim firstSaved As String = Weather.IndexedPointData(Station.GetIndexBasedonICAOID("KBOS")).PointData(0).ICAOID

@@ -94,7 +94,7 @@ Public Class OutputJobsTests
 
     <Fact>
     Public Sub RadarImageForTheSimulatorsGaugeShowsTheWeather()
-        Dim simData As String = Path.Combine(prog.Tmp, "FSXAppData")
+        Dim simData As String = Path.Combine(prog.Installed.Tmp, "FSXAppData")
         Dim image As String = Path.Combine(simData, "liveclouds.jpg")
         ' the radar gauge in the simulator writes its settings: stations, clouds, precipitation,
         ' range, and the decoded weather of the closest station
@@ -173,7 +173,7 @@ Public Class OutputJobsTests
             File.WriteAllText(Path.Combine(capture, "texture", "haze_layer01.bmp"), c)
             File.WriteAllLines(capture & ".ini", {"[Snapshot]", "WxConditions=" & c, "Author=Auto"})
         Next
-        Dim installed As String = Path.Combine(prog.Tmp, "FSX", "texture", "haze_layer01.bmp")
+        Dim installed As String = Path.Combine(prog.Installed.Tmp, "FSX", "texture", "haze_layer01.bmp")
         Directory.CreateDirectory(Path.GetDirectoryName(installed))
         Assert.True(RunningProgram.WaitFor(120, Function() ASA_WxInfluenced.WxInfluencedLastUpdateTime <> Nothing), "no weather values")
         ' as the Briefing panel does after a flight plan when the user picks a capture install

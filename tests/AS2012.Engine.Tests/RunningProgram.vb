@@ -16,7 +16,7 @@ Public Class RunningProgram
     Implements IDisposable
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
-    Public ReadOnly Tmp As String = Path.Combine(Path.GetTempPath(), "engine_" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Installed As New InstalledProgram("engine_")
     Public ReadOnly Closed As New List(Of String)
     Public Server As Process
     Public Port As Integer
@@ -24,10 +24,6 @@ Public Class RunningProgram
     Public ReadOnly ServerLog As New List(Of String)
     Public UiThread As Thread
     Public Failure As Exception
-    Private ReadOnly createdKeys As New List(Of String)
-    Private createdMachineKey As Boolean
-    Private ReadOnly placed As New List(Of String)
-    Private ReadOnly programFolderBefore As New HashSet(Of String)(Directory.GetFileSystemEntries(Application.StartupPath))
     Private ui As SynchronizationContext
 
     ''' <summary>The aircraft stands at Boston Logan.</summary>
@@ -117,60 +113,14 @@ Public Class RunningProgram
         Return False
     End Function
 
-    Private Sub Provide(ByVal ParamArray names() As String)
-        For Each name In names
-            Dim src As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
-            Dim dst As String = Path.Combine(Application.StartupPath, name)
-            If File.Exists(dst) OrElse Directory.Exists(dst) Then Continue For
-            If Directory.Exists(src) Then
-                For Each f In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
-                    Dim target As String = Path.Combine(dst, f.Substring(src.Length + 1))
-                    Directory.CreateDirectory(Path.GetDirectoryName(target))
-                    File.Copy(f, target)
-                Next
-            Else
-                File.Copy(src, dst)
-            End If
-            placed.Add(dst)
-        Next
-    End Sub
-
-    Private Shared Function ASAProgramFile(ByVal name As String) As String
-        Return Path.Combine(Application.StartupPath, name)
-    End Function
-
-    ''' <summary>What an installed program finds: the simulator's folder and its registry keys.</summary>
+    ''' <summary>What an installed program finds, with the simulator's stations, a voice set and the aircraft.</summary>
     Private Sub MakeInstalledEnvironment()
-        Provide("images", "Data", "Datafiles", "bluemarble", "CurrentWind.png", "Airports.dat", "VORStations.dat", "NDBStations.dat")
-        Dim sim As String = Path.Combine(Tmp, "FSX") & "/"
-        Dim simData As String = Path.Combine(Tmp, "FSXAppData") & "/"
-        Directory.CreateDirectory(sim)
-        Directory.CreateDirectory(simData)
-        File.WriteAllText(sim & "_cfg.xml", "<cfg/>")
-        File.WriteAllText(sim & "fsx.exe", "")
-        File.WriteAllText(simData & "fsx.CFG", "[MAIN]")
-        WriteStationExtras(sim & "StationExtras.xml")
+        Installed.MakeInstalledEnvironment()
+        WriteStationExtras(Installed.Sim & "StationExtras.xml")
         ' the simulator's private data folder holds it too (GetFSPrivateDataPath accepts a folder by it)
-        File.Copy(sim & "StationExtras.xml", simData & "StationExtras.xml")
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Tmp, "config"))
-        Dim hifi As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/HiFi/AS2012"
-        Directory.CreateDirectory(hifi)
-        File.WriteAllText(hifi & "/default_config.xml", "<configuration><appSettings><add key=""CurrInstalledSet"" value=""Default"" /><add key=""IgnoreSave"" value=""True"" /></appSettings></configuration>")
-        Dim k = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files")
-        k.SetValue("SAFSX", sim) : k.SetValue("SAFSXAD", simData) : k.Close()
-        createdKeys.Add("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave")
-        k = Registry.CurrentUser.CreateSubKey("Software\DraroFen\AS2012")
-        k.SetValue("SimPathInUse", sim) : k.SetValue("SimAppDataPathInUse", simData) : k.Close()
-        createdKeys.Add("Software\DraroFen\AS2012")
-        If Registry.LocalMachine.OpenSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\10.0") Is Nothing Then createdMachineKey = True
-        k = Registry.LocalMachine.CreateSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\10.0")
-        k.SetValue("SetupPath", sim) : k.Close()
+        File.Copy(Installed.Sim & "StationExtras.xml", Installed.SimData & "StationExtras.xml")
         ' one installed ATIS voice set (Voice_Thread finds voices by their files in the program folder)
-        Dim voice As String = ASAProgramFile(g.av(1018862613) & g.av(1018862695))
-        If Not File.Exists(voice) Then
-            File.WriteAllText(voice, "")
-            placed.Add(voice)
-        End If
+        Installed.PlaceEmpty(g.av(1018862613) & g.av(1018862695))
         ' the simulator stand-in's aircraft
         DraroFenSimConnect1.FlightSimulator.Environment.latitude = AircraftLat
         DraroFenSimConnect1.FlightSimulator.Environment.longitude = AircraftLon
@@ -209,16 +159,7 @@ Public Class RunningProgram
     ''' <summary>ASA_Engine.New after the licence check, then its splash timer's New_Part_2.</summary>
     Private Sub Start(ByVal started As ManualResetEvent)
         Windows.Forms.Application.EnableVisualStyles()
-        Dim closer As New Windows.Forms.Timer With {.Interval = 500}
-        AddHandler closer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                        If f.Modal Then
-                                            Closed.Add(f.GetType().Name)
-                                            f.Close()
-                                        End If
-                                    Next
-                                End Sub
-        closer.Start()
+        Dim closer = InstalledProgram.DialogCloser(Closed)
         ASA_Data.mSplash = New ASASplash
         ASA_Data.mSplash.Show()
         ASA_Data.currDPIValue = 96
@@ -304,30 +245,7 @@ Public Class RunningProgram
         Catch ex As Exception
         End Try
         WebRequest.DefaultWebProxy = Nothing
-        For Each k In createdKeys
-            Try
-                Registry.CurrentUser.DeleteSubKeyTree(k, False)
-            Catch ex As Exception
-            End Try
-        Next
-        If createdMachineKey Then Registry.LocalMachine.DeleteSubKeyTree("Software\Microsoft\Microsoft Games\Flight Simulator\10.0", False)
-        Try
-            If keep Is Nothing AndAlso Directory.Exists(Tmp) Then Directory.Delete(Tmp, True)
-        Catch ex As Exception
-        End Try
-        For Each p In Directory.GetFileSystemEntries(Application.StartupPath)
-            If Not programFolderBefore.Contains(p) AndAlso Not placed.Contains(p) Then placed.Add(p)
-        Next
-        For Each p In placed
-            Try
-                If Directory.Exists(p) Then
-                    Directory.Delete(p, True)
-                ElseIf File.Exists(p) Then
-                    File.Delete(p)
-                End If
-            Catch ex As Exception
-            End Try
-        Next
+        Installed.Remove(keep IsNot Nothing)
     End Sub
 End Class
 

@@ -14,11 +14,7 @@ Public Class StartTests
     Implements IDisposable
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
-    Private ReadOnly tmp As String = Path.Combine(Path.GetTempPath(), "start_" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly createdKeys As New List(Of String)
-    Private createdMachineKey As Boolean
-    Private ReadOnly placedInProgramFolder As New List(Of String)
-    Private ReadOnly programFolderBefore As New HashSet(Of String)(Directory.GetFileSystemEntries(Application.StartupPath))
+    Private ReadOnly installed As New InstalledProgram("start_")
 
     Public Sub New()
         ' No request leaves the machine: web requests go to a closed local port and fail at once.
@@ -26,47 +22,7 @@ Public Class StartTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each k In createdKeys
-            Try
-                Registry.CurrentUser.DeleteSubKeyTree(k, False)
-            Catch ex As Exception
-            End Try
-        Next
-        If createdMachineKey Then Registry.LocalMachine.DeleteSubKeyTree("Software\Microsoft\Microsoft Games\Flight Simulator\10.0", False)
-        If Directory.Exists(tmp) Then Directory.Delete(tmp, True)
-        ' a file the program writes into its folder (the runner's) goes too
-        Dim written As String = Path.Combine(Application.StartupPath, "wxmapping.gen")
-        If Not programFolderBefore.Contains(written) AndAlso File.Exists(written) Then placedInProgramFolder.Add(written)
-        For Each p In placedInProgramFolder
-            If Directory.Exists(p) Then
-                Directory.Delete(p, True)
-            ElseIf File.Exists(p) Then
-                File.Delete(p)
-            End If
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' The program reads its shipped files from Application.StartupPath, which under a test runner
-    ''' is the runner's folder: the files are put there for the test (only those missing) and removed
-    ''' afterwards.
-    ''' </summary>
-    Private Sub ProvideInProgramFolder(ByVal ParamArray names() As String)
-        For Each name In names
-            Dim src As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
-            Dim dst As String = Path.Combine(Application.StartupPath, name)
-            If File.Exists(dst) OrElse Directory.Exists(dst) Then Continue For
-            If Directory.Exists(src) Then
-                For Each f In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
-                    Dim target As String = Path.Combine(dst, f.Substring(src.Length + 1))
-                    Directory.CreateDirectory(Path.GetDirectoryName(target))
-                    File.Copy(f, target)
-                Next
-            Else
-                File.Copy(src, dst)
-            End If
-            placedInProgramFolder.Add(dst)
-        Next
+        installed.Dispose()
     End Sub
 
     ''' <summary>Runs body on an STA thread with a message loop; fails if it takes longer than the limit.</summary>
@@ -86,28 +42,13 @@ Public Class StartTests
         If failure IsNot Nothing Then Throw New Exception("on the UI thread", failure)
     End Sub
 
-    ''' <summary>Closes every open modal form on this thread, every interval.</summary>
-    Private Shared Function DialogCloser(ByVal log As List(Of String)) As Windows.Forms.Timer
-        Dim closer As New Windows.Forms.Timer With {.Interval = 500}
-        AddHandler closer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                                        If f.Modal Then
-                                            log.Add(f.GetType().Name)
-                                            f.Close()
-                                        End If
-                                    Next
-                                End Sub
-        closer.Start()
-        Return closer
-    End Function
-
     <Fact>
     Public Sub WithoutKeyTheLicenceEntryShowsAndCancelShutsDown()
-        ProvideInProgramFolder("images")
+        installed.Provide("images")
         ASA_Data.mMainUI = Nothing
         Dim closed As New List(Of String)
         OnUiThread(120, Sub()
-                            Dim closer = DialogCloser(closed)
+                            Dim closer = InstalledProgram.DialogCloser(closed)
                             Dim engine As New ASA_Engine(96, False, False, 96)
                             closer.Stop()
                             ASA_Data.mSplash.Close()
@@ -121,36 +62,12 @@ Public Class StartTests
         ASA_Data.ForceShutDown = False
     End Sub
 
-    ''' <summary>
-    ''' What an installed program finds: the simulator's folder (registry and files), the folder of
-    ''' the graphics part with its default settings. Application data goes to a temp folder.
-    ''' </summary>
+    ''' <summary>What an installed program finds, and the option-profile dialog the start shows.</summary>
     Private Sub MakeInstalledEnvironment()
-        ProvideInProgramFolder("images", "Data", "Datafiles", "CurrentWind.png", "Airports.dat", "VORStations.dat", "NDBStations.dat")
-        Dim sim As String = Path.Combine(tmp, "FSX") & "/"
-        Dim simData As String = Path.Combine(tmp, "FSXAppData") & "/"
-        Directory.CreateDirectory(sim)
-        Directory.CreateDirectory(simData)
-        File.WriteAllText(sim & "_cfg.xml", "<cfg/>")
-        File.WriteAllText(sim & "fsx.exe", "")
-        File.WriteAllText(simData & "fsx.CFG", "[MAIN]")
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(tmp, "config"))
-        Dim hifi As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/HiFi/AS2012"
-        Directory.CreateDirectory(hifi)
-        File.WriteAllText(hifi & "/default_config.xml", "<configuration><appSettings><add key=""CurrInstalledSet"" value=""Default"" /><add key=""IgnoreSave"" value=""True"" /></appSettings></configuration>")
-        Dim k = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files")
-        k.SetValue("SAFSX", sim) : k.Close()
-        createdKeys.Add("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave")
-        k = Registry.CurrentUser.CreateSubKey("Software\DraroFen\ASA FS10")
+        installed.MakeInstalledEnvironment()
+        Dim k = installed.UserKey("Software\DraroFen\ASA FS10", "Software\DraroFen\ASA FS10")
         k.SetValue("HideOptionsProfileAtStartup", 0) : k.Close()
-        createdKeys.Add("Software\DraroFen\ASA FS10")
-        createdKeys.Add("Software\HiFiSim\ASA2012")
-        k = Registry.CurrentUser.CreateSubKey("Software\DraroFen\AS2012")
-        k.SetValue("SimPathInUse", sim) : k.SetValue("SimAppDataPathInUse", simData) : k.Close()
-        createdKeys.Add("Software\DraroFen\AS2012")
-        If Registry.LocalMachine.OpenSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\10.0") Is Nothing Then createdMachineKey = True
-        k = Registry.LocalMachine.CreateSubKey("Software\Microsoft\Microsoft Games\Flight Simulator\10.0")
-        k.SetValue("SetupPath", sim) : k.Close()
+        installed.UserKey("Software\HiFiSim\ASA2012", "Software\HiFiSim\ASA2012").Close()
     End Sub
 
     Private Shared Sub CollectButtons(ByVal parent As Control, ByVal names As List(Of String))
@@ -167,7 +84,7 @@ Public Class StartTests
         Dim buttons As New List(Of String)
         Dim graphicsShown As Boolean = False, toTray As Boolean = False, backFromTray As Boolean = False
         OnUiThread(240, Sub()
-                            Dim closer = DialogCloser(closed)
+                            Dim closer = InstalledProgram.DialogCloser(closed)
                             ' ASA_Engine.New up to the check: splash and scale.
                             ASA_Data.mSplash = New ASASplash
                             ASA_Data.mSplash.Show()
