@@ -64,12 +64,12 @@ Public Class ASA_Options
                         sopt = Trim(xArr(0))
                         sval = Trim(xArr(1))
                         If sopt Is Nothing Or sval Is Nothing Then Continue Do
-                        ' Only the exact values "true" and "false" become Booleans. All other
-                        ' values, numbers included, stay trimmed strings, so "ImageClasses = True"
-                        ' loads as the string "True".
-                        If sval = "true" Then
+                        ' "true" and "false" in any case (SaveOptions writes Booleans as "True"
+                        ' and "False") become Booleans. All other values, numbers included, stay
+                        ' trimmed strings.
+                        If LCase(sval) = "true" Then
                             SetOption(sopt, True)
-                        ElseIf sval = "false" Then
+                        ElseIf LCase(sval) = "false" Then
                             SetOption(sopt, False)
                         Else
                             SetOption(sopt, sval)
@@ -174,8 +174,8 @@ Public Class ASA_Options
             FileOpen(fnum, pOptionsFilePath & "\" & currOptionsFile & ".ini", OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
             PrintLine(fnum, "; Options File")
             For i = 0 To UBound(pOptions) Step 1
-                ' Booleans are written through ToString as "True" or "False", so after a save and
-                ' reload they come back as strings.
+                ' Booleans are written through ToString as "True" or "False"; LoadOptions reads
+                ' them back as Booleans.
                 PrintLine(fnum, pOptions(i).Name & " = " & pOptions(i).Value.ToString)
             Next i
 

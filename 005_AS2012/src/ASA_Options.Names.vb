@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Names of the options (the keys of the options file that ASA_Options reads and writes), and the
 ''' values of the smoothing option. A key the Options panel saves is the name its Update_Form (and
-''' the engine) reads back; the others are their own names.
+''' the engine) reads back; an Option_* name the weather engine reads is the key of the panel
+''' setting it stands for (same meaning and value form); the others are their own names.
 ''' </summary>
 Partial Public Class ASA_Options
     Public Const ALLOW_NO_HAZE_LAYER As String = "ALLOW_NO_HAZE_LAYER"
@@ -38,28 +39,28 @@ Partial Public Class ASA_Options
     Public Const MAX_DOWNDRAFT_RATE As String = "Max_Downdraft_Rate"
     Public Const MAX_UPDRAFT_RATE As String = "Max_Updraft_Thermal_Rate"
     Public Const NONE_GENERATION As String = "NoDataCloudGeneration"
-    Public Const Option_CAVOKGeneration As String = "Option_CAVOKGeneration"
-    Public Const Option_CirrusCloudGeneration As String = "Option_CirrusCloudGeneration"
-    Public Const Option_CloudIcingMaximum As String = "Option_CloudIcingMaximum"
-    Public Const Option_CloudIcingMinimum As String = "Option_CloudIcingMinimum"
-    Public Const Option_CloudTurbulenceMaximum As String = "Option_CloudTurbulenceMaximum"
-    Public Const Option_CloudTurbulenceMinimum As String = "Option_CloudTurbulenceMinimum"
-    Public Const Option_EnableMultiLayerOvercast As String = "Option_EnableMultiLayerOvercast"
+    Public Const Option_CAVOKGeneration As String = CAVOK_GENERATION
+    Public Const Option_CirrusCloudGeneration As String = CIRRUS_GENERATION
+    Public Const Option_CloudIcingMaximum As String = CLOUD_ICING_MAX
+    Public Const Option_CloudIcingMinimum As String = CLOUD_ICING_MIN
+    Public Const Option_CloudTurbulenceMaximum As String = CLOUD_TURBULENCE_MAX
+    Public Const Option_CloudTurbulenceMinimum As String = CLOUD_TURBULENCE_MIN
+    Public Const Option_EnableMultiLayerOvercast As String = CHK_OVERCAST_ENHANCEMENT
     Public Const Option_EnableNoStratus As String = "Option_EnableNoStratus"
     Public Const Option_GenerateBackgroundMetars As String = "Option_GenerateBackgroundMetars"
-    Public Const Option_LayerTurbulenceMaximum As String = "Option_LayerTurbulenceMaximum"
-    Public Const Option_LayerTurbulenceMinimum As String = "Option_LayerTurbulenceMinimum"
-    Public Const Option_MaximumLayerCount As String = "Option_MaximumLayerCount"
-    Public Const Option_MaximumSurfaceWindKT As String = "Option_MaximumSurfaceWindKT"
-    Public Const Option_MaximumVisibility As String = "Option_MaximumVisibility"
-    Public Const Option_MinimumVisibility As String = "Option_MinimumVisibility"
-    Public Const Option_NonPrecipCloudLayout As String = "Option_NonPrecipCloudLayout"
+    Public Const Option_LayerTurbulenceMaximum As String = WIND_TURBULENCE_MAX
+    Public Const Option_LayerTurbulenceMinimum As String = WIND_TURBULENCE_MIN
+    Public Const Option_MaximumLayerCount As String = CLOUD_LAYERS
+    Public Const Option_MaximumSurfaceWindKT As String = MAXIMUM_SURFACE_WIND
+    Public Const Option_MaximumVisibility As String = VIS_X_VISIBILITY
+    Public Const Option_MinimumVisibility As String = VIS_M_VISIBILITY
+    Public Const Option_NonPrecipCloudLayout As String = STRATUS_GENERATION
     Public Const Option_Smoothing As String = "Option_Smoothing"
-    Public Const Option_UnSpecifiedCloudGeneration As String = "Option_UnSpecifiedCloudGeneration"
-    Public Const Option_UseFogLayerGeneration As String = "Option_UseFogLayerGeneration"
-    Public Const Option_UseNoFogButMistPref As String = "Option_UseNoFogButMistPref"
-    Public Const Option_WindShearMaximum As String = "Option_WindShearMaximum"
-    Public Const Option_WindShearMinimum As String = "Option_WindShearMinimum"
+    Public Const Option_UnSpecifiedCloudGeneration As String = NONE_GENERATION
+    Public Const Option_UseFogLayerGeneration As String = ALLOW_SPECIAL_FOG_LAYER
+    Public Const Option_UseNoFogButMistPref As String = USE_STRATUS_CLOUDS_FOR_LAYER
+    Public Const Option_WindShearMaximum As String = WIND_SHEAR_MAX
+    Public Const Option_WindShearMinimum As String = WIND_SHEAR_MIN
     Public Const PLAY_STARTUP_SOUND As String = "Play_Sound"
     Public Const PREVENT_CLOUD_REDRAWS As String = "Prevent_Cloud_Redraws"
     Public Const REAL_WEATHER_MIN_STANDARD_RATE As String = "DynamicRateOfChange"
@@ -78,14 +79,14 @@ Partial Public Class ASA_Options
     Public Const VIS_X_VISIBILITY As String = "VIS_X_VISIBILITY"
     Public Const VOICE_ATIS As String = "Voice_ATIS"
     Public Const WAKE_STRENGTH As String = "WakeStrength"
-    Public Const WEATHER_PATCHING As String = "WEATHER_PATCHING"
+    Public Const WEATHER_PATCHING As String = "Station_Display_Method"
     Public Const WIND_SHEAR_MAX As String = "Max_Wind_Shear"
     Public Const WIND_SHEAR_MIN As String = "Min_Wind_Shear"
     Public Const WIND_TURBULENCE_MAX As String = "Max_Wind_Turbulence"
     Public Const WIND_TURBULENCE_MIN As String = "Min_Wind_Turbulence"
-    Public Const USE_CUMULUS_FILLIN As String = "USE_CUMULUS_FILLIN"
-    Public Const USE_DWC_INTERACTION As String = "USE_DWC_INTERACTION"
-    Public Const USE_STANDARD_DEPICTION As String = "USE_STANDARD_DEPICTION"
+    Public Const USE_CUMULUS_FILLIN As String = "Smooth"
+    Public Const USE_DWC_INTERACTION As String = "DWC"
+    Public Const USE_STANDARD_DEPICTION As String = "Standard"
     Public Const UYTrafficFile As String = "UYTrafficFile"
     ' values of Option_Smoothing
     Public Const Smoothing_None As String = "None"

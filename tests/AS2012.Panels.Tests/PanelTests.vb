@@ -336,6 +336,28 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Options_SurfaceWindCapSavedOnThePanel_CapsTheSynthesisedSurfaceWind()
+        ASA_Data.mMainUI = New Main_UI()
+        Using opt As New Options_Control()
+            opt.Update_Form()
+            Ctl(Of HiFiSimControls.HiFiTrackBar)(opt, "os_MaximumSurfaceWind").Value = 15
+            Ctl(Of HiFiSimControls.HiFiTrackBar)(opt, "os_MaximumVisibility").Value = 60
+            Ctl(Of CheckBox)(opt, "chk_OvercastEnhancement").Checked = True
+            Run(opt, "btn_save_Click", opt, EventArgs.Empty)
+        End Using
+        ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
+        ' The weather engine reads the options as the next start loads them from the saved file.
+        ASA_Data.ASAOptions = New ASA_Options(tmp & Path.DirectorySeparatorChar, Path.Combine(tmp, "ASA.xmlcfg"))
+        Dim wx As New Weather.WeatherType With {.ICAOID = "KBOS"}
+        wx.SourceStrings.METAR = "KBOS 151254Z 27030G45KT 10SM OVC030 10/02 A2992"
+        wx.SourceStrings.Aloft = Aloft
+        wx = ASA_Synthesis.PostDecodeSynthesis(ASA_Decoding.DecodeFromSourceStrings(wx))
+        Assert.Equal(15, CInt(wx.Layers(0).SpeedKT))
+        Assert.Equal(15, CInt(wx.Layers(0).GustingToKT))
+        Assert.InRange(wx.VisibilitySM, 10.0F, 60.0F)
+    End Sub
+
+    <Fact>
     Public Sub Map_WeatherFileDroppedOnTheMap_GoesToTheStationsWithinTheWxRange()
         AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
         AddStationWithMetar("KJFK", "KJFK 151251Z 31012KT 10SM SCT040 12/01 A2990")
