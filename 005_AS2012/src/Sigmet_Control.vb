@@ -104,14 +104,15 @@ Public Class Sigmet_Control
     End Sub
 
     ''' <summary>
-    ''' Only words that start with "(" are read, and each is split on "/" into latitude and
-    ''' longitude.
+    ''' Reads the position text as PopulateDataGrid writes it, "(REF lat lon),(REF lat lon)": only
+    ''' the parts that start with "(" are read, and their last two words are the latitude and
+    ''' longitude (a reference may hold a space).
     ''' </summary>
     Private Sub DataGridView1_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentDoubleClick
 
         Dim ID As String = DataGridView1.Item(ASA_Language.Language.Header_Position, DataGridView1.CurrentRow.Index).Value
         Dim PositionText As String = ID
-        Dim WORDS As String() = PositionText.Split(New Char() {" "c})
+        Dim WORDS As String() = PositionText.Split(New String() {"),"}, StringSplitOptions.None)
         Dim IndVL As Boolean = False
         Dim mCI As Integer = 0
         Dim ToVanLatF As Single
@@ -120,9 +121,9 @@ Public Class Sigmet_Control
             For X As Integer = 0 To WORDS.Length - 1
                 If WORDS(X).StartsWith("(") Then
                     IndVL = False
-                    Dim VV2 As String() = WORDS(X).Split(New Char() {"/"c})
-                    Dim Tolat As Single = HiFi_String_Methods.removeCharactor(VV2(0), "(")
-                    Dim Tolong As Single = HiFi_String_Methods.removeCharactor(VV2(1), ")")
+                    Dim VV2 As String() = WORDS(X).Split(New Char() {" "c})
+                    Dim Tolat As Single = VV2(VV2.Length - 2)
+                    Dim Tolong As Single = HiFi_String_Methods.removeCharactor(VV2(VV2.Length - 1), ")")
                     ' A vertex already stored is skipped, so a repeated point counts only once in
                     ' the average.
                     If Not Distarray Is Nothing Then

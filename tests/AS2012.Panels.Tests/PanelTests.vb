@@ -247,7 +247,7 @@ Public Class PanelTests
     End Sub
 
     <Fact>
-    Public Sub Sigmet_GridsShowTheStoredSigmetsAtTheirDecodedPositions_AndThePireps()
+    Public Sub Sigmet_GridsShowTheStoredSigmetsAtTheirDecodedPositions_AndThePireps_ARowOpensTheMapOnIt()
         ' A SIGMET as the download stores it: its area by reference points, placed by Decode_Positions.
         Dim met As New ASA_Air_and_Sigmets.MetsStruct With {.MetName = "AIRMET TANGO", .MetText = "MOD TURB BLW FL180",
             .IssuedTime = #4/13/2026 8:45:00 AM#, .ValidUntilTime = #4/13/2026 3:00:00 PM#,
@@ -272,8 +272,20 @@ Public Class PanelTests
                 Assert.Equal("DH8D", pir.Rows(0).Cells("Aircraft Type").Value)
                 Assert.Equal("40.6330", pir.Rows(0).Cells("Latitude").Value)
                 Assert.Equal("-73.5520", pir.Rows(0).Cells("Longitude").Value)
+                ' A double-click on the SIGMET row opens the map on the middle of its area.
+                ASA_Data.mMainUI = New Main_UI()
+                ASA_Data.ASAMapImage = New ASA_Imagery()
+                ASA_Data.mMap = New Map_Control()
+                ElbeVel.FSXE_Engine.mainForm = New ElbeVel.frmMain()
+                sig.CurrentCell = sig.Rows(0).Cells("Position")
+                Run(panel, "DataGridView1_CellContentDoubleClick", sig, New DataGridViewCellEventArgs(2, 0))
+                Assert.Equal((42.36 + 40.63) / 2, ASA_Data.ASAMapImage.RefLat, 2)
+                Assert.Equal((-70.99 - 73.77) / 2, ASA_Data.ASAMapImage.RefLon, 2)
             End Using
         Finally
+            If ASA_Data.mMap IsNot Nothing Then ASA_Data.mMap.Dispose() : ASA_Data.mMap = Nothing
+            If ElbeVel.FSXE_Engine.mainForm IsNot Nothing Then ElbeVel.FSXE_Engine.mainForm.Dispose() : ElbeVel.FSXE_Engine.mainForm = Nothing
+            If ASA_Data.mMainUI IsNot Nothing Then ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
             ASA_Air_and_Sigmets.MetsList = Nothing
             ASA_Air_and_Sigmets.PirepsList = Nothing
         End Try
