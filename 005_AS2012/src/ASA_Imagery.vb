@@ -662,8 +662,9 @@ Public Class ASA_Imagery
     ''' VFilter and PFilter on the input items, whose array is shared with the caller.
     ''' </summary>
     Function CreateWxDataTagList(ByVal inDTL As DataTagStruct, ByVal xsize As Integer, ByVal interpflag As Boolean, Optional ByVal slowflag As Boolean = False) As DataTagStruct
-        ' Above Range 3000 no weather symbols are built and an empty struct is returned.
-        If inDTL.Items IsNot Nothing AndAlso Range <= 3000 Then 'do any processing if a wx station list exists
+        ' Above Range 3000, or before any weather is loaded (IndexedPointData(104) empty, the check
+        ' the winds list makes), no weather symbols are built and an empty struct is returned.
+        If inDTL.Items IsNot Nothing AndAlso Range <= 3000 AndAlso WorldData.Weather.IndexedPointData(104).PointData IsNot Nothing Then 'do any processing if a wx station list exists
             Dim OutT As DataTagStruct
             OutT.TypeTag = TagTypeList.CloudTarget
             OutT.SmallRange = 10000
