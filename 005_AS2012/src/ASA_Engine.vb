@@ -1153,12 +1153,10 @@ Public Class ASA_Engine
                 newImage.Dispose()
 
 
-                ' Overwrites the same file on every call. Saved through a file stream, so the
-                ' mixed separators of the path are taken as every other file path is under Mono.
+                ' Overwrites the same file on every call. The path's "\" separators are put in the
+                ' system's form for GDI+ (FSImaging.FilePath.Local, as for every image file).
                 Dim dummyFileName As String = ASA_FilesClass.GetFSPrivateDataPath(False) & "/liveclouds.jpg"
-                Using jpg As New IO.FileStream(dummyFileName, IO.FileMode.Create)
-                    newImage2.Save(jpg, ImageFormat.Jpeg)
-                End Using
+                newImage2.Save(FSImaging.FilePath.Local(dummyFileName), ImageFormat.Jpeg)
 
 
                 newImage2.Dispose()
