@@ -113,7 +113,7 @@ Partial Class Form1
         Me.Button1.Size = New System.Drawing.Size(155, 46)
         Me.Button1.SizeToLabel = False
         Me.Button1.TabIndex = 186
-        Me.Button1.Text = "Cancel"
+        Me.Button1.Text = "Delete"
         Me.Button1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.Button1.TextColorDefault = System.Drawing.Color.LightGray
         Me.Button1.TextColorDisabled = System.Drawing.Color.DarkGray
@@ -152,7 +152,7 @@ Partial Class Form1
         Me.HiFiButton1.Size = New System.Drawing.Size(155, 46)
         Me.HiFiButton1.SizeToLabel = False
         Me.HiFiButton1.TabIndex = 187
-        Me.HiFiButton1.Text = "Delete"
+        Me.HiFiButton1.Text = "Cancel"
         Me.HiFiButton1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.HiFiButton1.TextColorDefault = System.Drawing.Color.LightGray
         Me.HiFiButton1.TextColorDisabled = System.Drawing.Color.DarkGray

@@ -52,7 +52,7 @@ Public Class Form1Tests
                                             Next
                                         End Sub
                 closer.Start()
-                frm.GetType().GetMethod("Button1_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm, EventArgs.Empty})
+                CType(frm.Controls.Cast(Of Control)().Single(Function(c) c.Text = "Delete"), IButtonControl).PerformClick()
             End Using
         End Using
 
