@@ -405,17 +405,18 @@ Public Class Station
     Public Shared Sub AddStation(insta As StationStruct, Optional replace As Boolean = False)
         If insta.ICAOID Is Nothing Then Return
         Dim idx As Integer = GetIndexBasedonICAOID(insta.ICAOID)
-        ' In replace mode the ID is searched for in its own bucket. When no entry matches, i stays
-        ' 0 and the first slot of the bucket is written. The bucket must already hold an array, or
-        ' UBound throws.
-        If replace Then
-            Dim i As Integer = 0
+        ' In replace mode the ID is searched for in its own bucket; when no entry matches, the
+        ' station is appended as in append mode.
+        Dim i As Integer = -1
+        If replace AndAlso IndexedStationData(idx).StationData IsNot Nothing Then
             For j As Integer = 0 To UBound(IndexedStationData(idx).StationData)
                 If IndexedStationData(idx).StationData(j).ICAOID = insta.ICAOID Then
                     i = j
                     Exit For
                 End If
             Next
+        End If
+        If i >= 0 Then
             ' Index holds the record's slot within its bucket, so
             ' IndexedStationData(bucket).StationData(Index) finds it again.
             insta.Index = i

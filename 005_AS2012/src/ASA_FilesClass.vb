@@ -766,8 +766,7 @@ Public Class ASA_FilesClass
                     If .ICAOID.EndsWith(Chr(0)) Then .ICAOID = .ICAOID.Substring(0, 3)
 
                     ' The record needs an ID of at least 3 characters and a position other than
-                    ' exactly (0, 0). Three-letter IDs are counted in lLinesRead but never stored,
-                    ' because only 4-character IDs are indexed below.
+                    ' exactly (0, 0).
                     If .ICAOID.Length > 2 And Not (lat = 0 And lon = 0) Then
                         .Latitude = lat
                         .Longitude = lon
@@ -785,7 +784,7 @@ Public Class ASA_FilesClass
                         'sorting appears flaky on vari-length strings and non-int numbers
                         'save each lat/lon into a known table by it's starting char, then it's not so bad
                         'at the search it takes and extra step to find the first letter
-                        If .ICAOID.Length = 4 Then
+                        If .ICAOID.Length >= 3 Then
 
                             Dim index As Integer = Station.GetIndexBasedonICAOID(.ICAOID)
 

@@ -602,7 +602,7 @@ Public Class ASA_VirtualStations
                             'read in the storm lon from the metar
                             lon = stormline.Substring(0, InStr(stormline, " ") - 1)
 
-                            stormline = stormline.Substring(InStr(stormline, " KT MOVG AT ") + 9)
+                            stormline = stormline.Substring(InStr(stormline, " KT MOVG AT ") + 11)
                             'read in the speed from the metar
                             speed = stormline
 

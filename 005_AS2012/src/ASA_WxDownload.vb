@@ -835,7 +835,7 @@ Public Class ASA_WxDownload
                         Dim sourceline As String = source(souceitem)
 
 
-                        Dim tempname As String = sourceline.Substring(0, 4)
+                        Dim tempname As String = sourceline.Substring(0, InStr(sourceline, "|") - 1)
 
                         curid = tempname
 

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports AS2012
 Imports WorldData
 
@@ -46,6 +47,27 @@ Public Class EngineRunTests
         ASA_WxDownload.Load_Global_Wx(file)
         Assert.Equal(before, Weather.GetPointData("KBOS").SourceStrings.METAR)
         Assert.NotNull(Weather.GetPointData(firstSaved).SourceStrings.METAR)
+    End Sub
+
+    <Fact>
+    Public Sub StormReportInTheDownloadBecomesAHurricanesStations()
+        ' the Options panel's Depict Hurricanes; the station generator's next pass reads K00's report
+        ASA_Data.ASAOptions.SetOption(ASA_Options.DEPICT_HURRICANE, True)
+        Try
+            Assert.True(RunningProgram.WaitFor(180, Function() Station.StationLookup("WEHR0", False).ICAOID IsNot Nothing),
+                        "no hurricane from K00's report " & Weather.GetPointData("K00").SourceStrings.METAR)
+            Dim tc As Match = Regex.Match(Weather.GetPointData("K00").SourceStrings.METAR, " TC (\w+) AT (\S+) (\S+) ")
+            Dim eye = Station.StationLookup("WEHR0", False)
+            Assert.Equal("HURRICANE " & tc.Groups(1).Value, eye.Name)
+            Assert.Equal(Val(tc.Groups(2).Value), eye.Latitude, 3)
+            Assert.Equal(Val(tc.Groups(3).Value), eye.Longitude, 3)
+            ' rings of stations around the eye, out to 1.5 degrees (their corners a little further)
+            Dim ring = Station.IndexedStationData(Station.GetIndexBasedonICAOID("WWHR")).StationData.Where(Function(s) s.Name = "STARSHOOT " & eye.Name).ToArray()
+            Assert.True(ring.Length > 20, ring.Length & " ring stations")
+            Assert.All(ring, Sub(s) Assert.InRange(Math.Sqrt((s.Latitude - eye.Latitude) ^ 2 + (s.Longitude - eye.Longitude) ^ 2), 0.01, 2.2))
+        Finally
+            ASA_Data.ASAOptions.SetOption(ASA_Options.DEPICT_HURRICANE, False)
+        End Try
     End Sub
 
     Private Shared Function SyncLockedKeys() As String()

@@ -192,8 +192,8 @@ Public Class OutputJobsTests
 
     <Fact>
     Public Sub AirportsNearTheAircraftBecomeSimulatorStationsOnce()
-        ' the virtual-stations switch the generator reads
-        ASA_Data.ASAOptions.SetOption("Off", True)
+        ' the Options panel's Create Virtual Stations
+        ASA_Data.ASAOptions.SetOption(ASA_Options.CREATE_VIRTUAL_STATIONS, True)
         Try
             Assert.True(RunningProgram.WaitFor(150, Function()
                                                        SyncLock FlightSimulator.Lock
@@ -203,7 +203,7 @@ Public Class OutputJobsTests
             ' the airport it was made from is marked, so the next pass does not make it again
             Assert.True(RunningProgram.WaitFor(30, Function() Station.StationLookup("KBOS", False).Generated), "KBOS not marked as generated")
         Finally
-            ASA_Data.ASAOptions.SetOption("Off", False)
+            ASA_Data.ASAOptions.SetOption(ASA_Options.CREATE_VIRTUAL_STATIONS, False)
         End Try
     End Sub
 End Class

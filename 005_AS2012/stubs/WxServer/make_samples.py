@@ -50,6 +50,9 @@ NAMES = {  # airport names for the station list
 }
 TAF_SITES = ["KBOS", "KPVD", "KBDL", "KALB", "KBTV", "KPWM", "KBGR", "KMHT", "KJFK", "KLGA", "KEWR",
              "KPHL", "KBWI", "KDCA", "KIAD", "KPIT", "KBUF", "KROC", "KSYR", "KHPN", "KISP", "KACY"]
+# a tropical cyclone south-east of Nantucket, reported as the weather of station K00 (the storm reports
+# ASA_VirtualStations.Add_Hurricanes reads are those of K00..K15): position, then max wind after "KT MOVG AT"
+STORM = ("K00", 40.0, -69.5, "TC ALPHA AT 40.0 -69.5 90 KT MOVG AT 90")
 AIRCRAFT = ["B738", "A320", "E175", "CRJ9", "A321", "B712", "C172", "PA28", "BE20", "DH8D", "C208", "B752"]
 
 
@@ -460,6 +463,7 @@ def main():
         f.write("# ICAO|lat|lon|elevation ft|name  (from 004 AllAirports.csv)\n")
         for a in AIRPORTS:
             f.write("%s|%.4f|%.4f|%d|%s\n" % (a[0], a[1], a[2], a[3], NAMES.get(a[0], a[0])))
+        f.write("%s|%.4f|%.4f|0|TROPICAL CYCLONE REPORT\n" % STORM[:3])
     with open(os.path.join(OUT, "navaids.txt"), "w", newline="\n") as f:
         f.write("# ident|lat|lon|elevation ft|freq (VOR MHz, NDB kHz)|name|VOR or NDB  (from 004 VORData.bin/NDBData.bin)\n")
         for v in VORS + NDBS:
@@ -469,6 +473,7 @@ def main():
         for k in range(CYCLE):
             for a in AIRPORTS:
                 f.write("%s|%s|%s\n" % (slotname(k), a[0], metar(a, k)))
+            f.write("%s|%s|%s %s %s\n" % (slotname(k), STORM[0], STORM[0], (S0 + timedelta(hours=k, minutes=-10)).strftime("%d%H%MZ"), STORM[3]))
     with open(os.path.join(OUT, "tafs.txt"), "w", newline="\n") as f:
         f.write("# slot (UTC hour from which the TAF is the latest)|ICAO|TAF\n")
         for k in range(0, CYCLE, 6):
