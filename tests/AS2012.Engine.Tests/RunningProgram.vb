@@ -146,7 +146,7 @@ Public Class RunningProgram
                 w.Write(CByte(name.Length))
                 w.Write(name)
             Next
-            ' and K00, under whose ID the weather server sends its storm report (three letters: the fourth ID byte is 0)
+            ' and K00, whose weather is the server's storm report (three letters: the fourth ID byte is 0)
             w.Write(Text.Encoding.ASCII.GetBytes("K00" & Chr(0))) : w.Write(40.0F) : w.Write(-69.5F) : w.Write(0.0F) : w.Write(CByte(0))
             ' The simulator also has stations that report no weather: a grid of them around the
             ' airports (the closest-station scan looks for more than 50).
