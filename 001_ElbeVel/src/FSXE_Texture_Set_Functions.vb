@@ -126,29 +126,29 @@ Public Class FSXE_Texture_Set_Functions
                 ' Case labels must match the ssCurTexture values set in
                 ' CopyTexturesToFSX_ThreadProc; any other value falls to Case Else.
                 Case "Cumulus01.bmp"
-                    UpdateMsgImage(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\Screenshots\Small", e, "3D Clouds")
+                    UpdateMsgImage(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\screenshots\small", e, "3D Clouds")
                 Case "Cirrus"
-                    UpdateMsgImage(FSXE_Texture_Set_Props.mCirrusPath & FSXE_Texture_Set_Props.mCirrus & "\Screenshots\Small", e, "Cirrus Clouds")
+                    UpdateMsgImage(FSXE_Texture_Set_Props.mCirrusPath & FSXE_Texture_Set_Props.mCirrus & "\screenshots\small", e, "Cirrus Clouds")
                 Case "colorInlandBlue"
-                    UpdateMsgImage(FSXE_Texture_Set_Props.mWaterColorInlandBluePath & FSXE_Texture_Set_Props.mWaterColorInlandBlue & "\Screenshots\Small", e, "Inland Blue Water")
+                    UpdateMsgImage(FSXE_Texture_Set_Props.mWaterColorInlandBluePath & FSXE_Texture_Set_Props.mWaterColorInlandBlue & "\screenshots\small", e, "Inland Blue Water")
                 Case "colorInlandBrown"
-                    UpdateMsgImage(FSXE_Texture_Set_Props.mWaterColorInlandBrownPath & FSXE_Texture_Set_Props.mWaterColorInlandBrown & "\Screenshots\Small", e, "Inland Brown Water")
+                    UpdateMsgImage(FSXE_Texture_Set_Props.mWaterColorInlandBrownPath & FSXE_Texture_Set_Props.mWaterColorInlandBrown & "\screenshots\small", e, "Inland Brown Water")
                 Case "colorOcean"
-                    UpdateMsgImage(FSXE_Texture_Set_Props.mWaterColorOceanPath & FSXE_Texture_Set_Props.mWaterColorOcean & "\Screenshots\Small", e, "Ocean Water")
+                    UpdateMsgImage(FSXE_Texture_Set_Props.mWaterColorOceanPath & FSXE_Texture_Set_Props.mWaterColorOcean & "\screenshots\small", e, "Ocean Water")
                 Case "colorTropical"
-                    UpdateMsgImage(FSXE_Texture_Set_Props.mWaterColorTropicalPath & FSXE_Texture_Set_Props.mWaterColorTropical & "\Screenshots\Small", e, "Tropical Water")
+                    UpdateMsgImage(FSXE_Texture_Set_Props.mWaterColorTropicalPath & FSXE_Texture_Set_Props.mWaterColorTropical & "\screenshots\small", e, "Tropical Water")
                 Case Else
                     othersscount += 1
                     ' Beyond 150 only the text is updated.
                     Select Case othersscount
                         Case 20
-                            UpdateMsgImage(FSXE_Texture_Set_Props.mSunPath & FSXE_Texture_Set_Props.mSun & "\Screenshots\Small", e, "Other Textures")
+                            UpdateMsgImage(FSXE_Texture_Set_Props.mSunPath & FSXE_Texture_Set_Props.mSun & "\screenshots\small", e, "Other Textures")
                         Case 50
-                            UpdateMsgImage(FSXE_Texture_Set_Props.mRwyBumpPath & FSXE_Texture_Set_Props.mRwyBump & "\Screenshots\Small", e, "Other Textures")
+                            UpdateMsgImage(FSXE_Texture_Set_Props.mRwyBumpPath & FSXE_Texture_Set_Props.mRwyBump & "\screenshots\small", e, "Other Textures")
                         Case 100
-                            UpdateMsgImage(FSXE_Texture_Set_Props.mRwyConcreteFeaturesPath & FSXE_Texture_Set_Props.mRwyConcreteFeatures & "\Screenshots\Small", e, "Other Textures")
+                            UpdateMsgImage(FSXE_Texture_Set_Props.mRwyConcreteFeaturesPath & FSXE_Texture_Set_Props.mRwyConcreteFeatures & "\screenshots\small", e, "Other Textures")
                         Case 150
-                            UpdateMsgImage(FSXE_Texture_Set_Props.mSkyDuskPath & FSXE_Texture_Set_Props.mSkyDusk & "\Screenshots\Small", e, "Other Textures")
+                            UpdateMsgImage(FSXE_Texture_Set_Props.mSkyDuskPath & FSXE_Texture_Set_Props.mSkyDusk & "\screenshots\small", e, "Other Textures")
                         Case Else
                             If FSXE_Engine.AutoGenerateInProgress = True Then
                                 tMsgBox.updateProgress(e.ProgressPercentage, "Building Theme: " & FSXE_Data_Class.CurrSelName & vbCrLf & "Building Other Textures...")
@@ -206,7 +206,9 @@ Public Class FSXE_Texture_Set_Functions
     ''' </summary>
     Public Shared Sub CopyTexturesToFSX_ThreadProc(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles InstallThread.DoWork
         ' Shows the cumulus screenshot at progress 1 before any step reports; e is Nothing here.
-        UpdateMsgImage(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\Screenshots\Small", Nothing, "Initializing")
+        ' The screenshot folders are named as the selector reads them (screenshots\small), which
+        ' counts where names are case-sensitive.
+        UpdateMsgImage(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\screenshots\small", Nothing, "Initializing")
         ' The screenshot schedule for the remaining steps counts from 0 in each run.
         othersscount = 0
         Threading.Thread.CurrentThread.Priority = Threading.ThreadPriority.Highest
