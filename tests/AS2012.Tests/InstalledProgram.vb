@@ -5,7 +5,8 @@ Imports Microsoft.Win32
 ''' What an installed program finds, for the 005 tests that run behind the licence check (this file
 ''' is shared by AS2012.Tests and AS2012.Engine.Tests): the shipped files in the program's folder,
 ''' which under a test runner is the runner's folder (only those missing are put there), a simulator
-''' folder with its registry keys, and the graphics part's default settings; application data goes
+''' folder with its registry keys, and the graphics part's shipped default settings placed in the
+''' user's application data as an installer does; application data goes
 ''' to a temp folder. Dispose removes what was made, and what the program wrote into its folder.
 ''' </summary>
 Public Class InstalledProgram
@@ -51,8 +52,11 @@ Public Class InstalledProgram
 
     ''' <summary>The simulator's folders and registry keys, and the graphics part's settings.</summary>
     Public Sub MakeInstalledEnvironment()
-        Provide("images", "Data", "Datafiles", "bluemarble", "CurrentWind.png", "Airports.dat", "VORStations.dat", "NDBStations.dat")
-        Directory.CreateDirectory(Sim)
+        Provide("images", "Images", "Data", "Datafiles", "bluemarble", "CurrentWind.png", "Airports.dat", "VORStations.dat", "NDBStations.dat")
+        ' with the folders a theme install writes to
+        For Each d In {"Texture", "Effects/texture", "Scenery/World/Texture", "Scenery/Global/Texture", "Sound/precip", "Sound/thunder"}
+            Directory.CreateDirectory(Sim & d)
+        Next
         Directory.CreateDirectory(SimData)
         File.WriteAllText(Sim & "_cfg.xml", "<cfg/>")
         File.WriteAllText(Sim & "fsx.exe", "")
@@ -60,7 +64,7 @@ Public Class InstalledProgram
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Tmp, "config"))
         Dim hifi As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/HiFi/AS2012"
         Directory.CreateDirectory(hifi)
-        File.WriteAllText(hifi & "/default_config.xml", "<configuration><appSettings><add key=""CurrInstalledSet"" value=""Default"" /><add key=""IgnoreSave"" value=""True"" /></appSettings></configuration>")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "default_config.xml"), hifi & "/default_config.xml", True)
         Dim k = UserKey("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files", "Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave")
         k.SetValue("SAFSX", Sim) : k.SetValue("SAFSXAD", SimData) : k.Close()
         k = UserKey("Software\DraroFen\AS2012", "Software\DraroFen\AS2012")
