@@ -2,7 +2,7 @@ Imports System.IO
 Imports ElbeVel
 
 ''' <summary>
-''' Jobs of the theme manager run against a sample library and simulator made in a temp folder.
+''' Jobs of the theme manager run against a copy of the shipped library and a simulator in a temp folder.
 ''' The library keeps its state in shared fields, so these tests run one at a time.
 ''' </summary>
 <Collection("ElbeVel shared state")>
@@ -24,12 +24,6 @@ Public Class ThemeTests
 
     Private Function Sim(rel As String) As String
         Return (FSXE_Data_Class.FSXPath & rel).Replace("\", "/")
-    End Function
-
-    Private Shared Function CenterColor(file As String) As Color
-        Using bmp As New Bitmap(file)
-            Return bmp.GetPixel(bmp.Width - 1, bmp.Height - 1)
-        End Using
     End Function
 
     ' Forms under Mono keep to the first thread that makes one, so every install of the run goes
@@ -86,8 +80,9 @@ Public Class ThemeTests
         Dim r = RunInstall()
         Assert.True(r = "True", r)
 
-        Assert.Equal(SampleTheme.VariantColor("Grey").ToArgb(), CenterColor(Sim("Texture\AirportParkingSpace.dds")).ToArgb())
-        Assert.Equal(SampleTheme.VariantColor("Default").ToArgb(), CenterColor(Sim("Texture\aptsign.bmp")).ToArgb())
+        Assert.Equal("Grey", File.ReadAllText(Sim("Texture\AirportParkingSpace.dds")))
+        ' the Default variant's packed bitmap, unpacked
+        Assert.StartsWith("BM", File.ReadAllText(Sim("Texture\aptsign.bmp")))
         Assert.True(File.Exists(Sim("Texture\sky_afternoon_0.bmp")))
         Assert.True(File.Exists(Sim("Scenery\Global\Texture\AIR_Jetway2_lm.dds")))
         Assert.False(File.Exists(Sim("Texture\halo.bmp")))
@@ -100,13 +95,6 @@ Public Class ThemeTests
 
     <Fact>
     Public Sub Install_Builds_Water_Waves_Through_ImageTool()
-        ' The converter the install runs lives in the library's Data\Sky\Night folder.
-        Dim toolDir As String = (FSXE_Data_Class.AppPath & "\Data\Sky\Night\").Replace("\", "/")
-        ' CodeBase is the build folder even when the runner shadow-copies the test assembly.
-        Dim binDir As String = Path.GetDirectoryName(New Uri(GetType(ThemeTests).Assembly.CodeBase).LocalPath)
-        For Each f In Directory.GetFiles(binDir).Where(Function(n) n.EndsWith("ImageTool.exe") Or (n.EndsWith(".dll") And Not Path.GetFileName(n).StartsWith("xunit")))
-            File.Copy(f, toolDir & Path.GetFileName(f), True)
-        Next
         ' The conversions use the host program's data folder for their temp files.
         Dim hostData As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DraroFen", "AS2012")
         Dim madeHostData As Boolean = Not Directory.Exists(hostData)
@@ -128,15 +116,8 @@ Public Class ThemeTests
 
     <Fact>
     Public Sub Validate_Files_Counts_And_Logs_A_Missing_Texture()
-        ' The library ships packed: every texture file as <name>gfx, screenshots as they are.
-        For Each f In Directory.GetFiles((FSXE_Data_Class.AppPath & "\Data").Replace("\", "/"), "*", SearchOption.AllDirectories)
-            If Not f.ToLower.Contains("screenshots") And Not f.Contains("NoScreen") Then
-                FSImaging.Crypt.CryptFileProcess(f)
-                File.Delete(f)
-            End If
-        Next
         Assert.Equal(0, FSXE_File_Variations_Check.CheckFiles())
-        File.Delete((FSXE_Data_Class.AppPath & "\Data\Sun_And_Moon\Moon\Grey\moon3.bmpgfx").Replace("\", "/"))
+        File.Delete((FSXE_Data_Class.AppPath & "\Data\Sun_And_Moon\Moon\Default\moon3.bmpgfx").Replace("\", "/"))
         Assert.Equal(1, FSXE_File_Variations_Check.CheckFiles())
         Assert.Contains("moon3.bmp", File.ReadAllText((FSXE_Data_Class.FSXEAppData & "\missingFileListLog.txt").Replace("\", "/")))
     End Sub
@@ -185,7 +166,6 @@ Public Class ThemeTests
         For Each p In names.Where(Function(n) Not n.Name.EndsWith("Path"))
             Dim v = CStr(p.GetValue(Nothing, Nothing))
             Dim folder = CStr(GetType(FSXE_Texture_Set_Props).GetProperty(p.Name & "Path").GetValue(Nothing, Nothing))
-            Assert.Contains(v, SampleTheme.Variants)
             Assert.True(Directory.Exists((folder & v).Replace("\", "/")), p.Name & " -> " & folder & v)
             choices += 1
         Next
@@ -197,12 +177,21 @@ Public Class ThemeTests
     <Fact>
     Public Sub Recolour_Makes_A_New_Variant_From_An_Existing_One()
         Dim skyDay As String = FSXE_Data_Class.AppPath & "\Data\Sky\Day\"
+        ' one coloured image in place of the shipped blank
+        File.Delete((skyDay & "Default\sky_afternoon_0.bmpgfx").Replace("\", "/"))
+        Using bmp As New Bitmap(1, 1)
+            bmp.SetPixel(0, 0, Color.FromArgb(40, 90, 200))
+            bmp.Save((skyDay & "Default\sky_afternoon_0.bmp").Replace("\", "/"), Imaging.ImageFormat.Bmp)
+        End Using
         FSXE_Texture_Set_Functions.Generate_Color_Variant("Default", skyDay, 1.0, 0.0, 1.0, "Mono")
         Dim packed As String = (skyDay & "Mono\sky_afternoon_0.bmpgfx").Replace("\", "/")
         Assert.True(File.Exists(packed))
         Assert.True(File.Exists((skyDay & "Mono\custom.flag").Replace("\", "/")))
         Dim plain As String = FSImaging.Crypt.CryptFileProcess(packed)
-        Dim c As Color = CenterColor(plain)
+        Dim c As Color
+        Using bmp As New Bitmap(plain)
+            c = bmp.GetPixel(0, 0)
+        End Using
         Assert.True(c.R = c.G And c.G = c.B, "saturation 0 gives grey, got " & c.ToString)
         Assert.Contains("Mono", FSXE_Texture_Set_Functions.getDirNames("Day", "Sky"))
     End Sub
