@@ -1938,9 +1938,11 @@ Public Class ASA_Graphics_Capture
         ' The array is kept one slot ahead of the last filled entry. Each loop pass fills the
         ' current slot and then grows the array, and the final assignment fills the last slot
         ' without growing it.
+        ' The simulator's folder is Texture, as the theme install names it too (the case counts
+        ' where names are case-sensitive).
         ReDim Preserve files(count)
         For count2 = 1 To 9
-            files(count) = "texture\haze_layer0" & count2 & ".bmp"
+            files(count) = "Texture\haze_layer0" & count2 & ".bmp"
             count = count + 1
             ReDim Preserve files(count)
         Next
@@ -1952,28 +1954,28 @@ Public Class ASA_Graphics_Capture
         ReDim Preserve files(count)
 
         For count2 = 1 To 6
-            files(count) = "texture\Snow0" & count2 & ".bmp"
+            files(count) = "Texture\Snow0" & count2 & ".bmp"
             count = count + 1
             ReDim Preserve files(count)
         Next
 
-        files(count) = "texture\Snow_2.bmp"
+        files(count) = "Texture\Snow_2.bmp"
         count = count + 1
         ReDim Preserve files(count)
 
-        files(count) = "texture\Overcast Thin Wx_Real_World.bmp"
+        files(count) = "Texture\Overcast Thin Wx_Real_World.bmp"
         count = count + 1
         ReDim Preserve files(count)
 
-        files(count) = "texture\Overcast Thin Wx_Real_World.dds"
+        files(count) = "Texture\Overcast Thin Wx_Real_World.dds"
         count = count + 1
         ReDim Preserve files(count)
 
-        files(count) = "texture\Altocumulus Cloud.bmp"
+        files(count) = "Texture\Altocumulus Cloud.bmp"
         count = count + 1
         ReDim Preserve files(count)
 
-        files(count) = "texture\Altostratus Cloud.bmp"
+        files(count) = "Texture\Altostratus Cloud.bmp"
 
     End Sub
 
@@ -1989,9 +1991,11 @@ Public Class ASA_Graphics_Capture
             count = 0
         End If
 
+        ' The simulator's folder is Texture, as the theme install names it too (the case counts
+        ' where names are case-sensitive).
         ReDim Preserve files(count)
         For count2 = 1 To 9
-            files(count) = "texture\haze_layer0" & count2 & ".bmp"
+            files(count) = "Texture\haze_layer0" & count2 & ".bmp"
             count = count + 1
             ReDim Preserve files(count)
         Next
@@ -2001,28 +2005,28 @@ Public Class ASA_Graphics_Capture
         ReDim Preserve files(count)
 
         For count2 = 1 To 6
-            files(count) = "texture\Snow0" & count2 & ".bmp"
+            files(count) = "Texture\Snow0" & count2 & ".bmp"
             count = count + 1
             ReDim Preserve files(count)
         Next
 
-        files(count) = "texture\Snow_2.bmp"
+        files(count) = "Texture\Snow_2.bmp"
         count = count + 1
         ReDim Preserve files(count)
 
-        files(count) = "texture\Overcast Thin Wx_Real_World.bmp"
+        files(count) = "Texture\Overcast Thin Wx_Real_World.bmp"
         count = count + 1
         ReDim Preserve files(count)
 
-        files(count) = "texture\Overcast Thin Wx_Real_World.dds"
+        files(count) = "Texture\Overcast Thin Wx_Real_World.dds"
         count = count + 1
         ReDim Preserve files(count)
 
-        files(count) = "texture\Altocumulus Cloud.bmp"
+        files(count) = "Texture\Altocumulus Cloud.bmp"
         count = count + 1
         ReDim Preserve files(count)
 
-        files(count) = "texture\Altostratus Cloud.bmp"
+        files(count) = "Texture\Altostratus Cloud.bmp"
 
     End Sub
 

@@ -169,12 +169,11 @@ Public Class OutputJobsTests
         Dim conditions() As String = {"Clear", "Rain", "Snow", "Storm", "Fog", "Overcast", "notset"}
         For Each c In conditions
             Dim capture As String = Path.Combine(ASA_Data.ASASnapshotPath, c & "Day")
-            Directory.CreateDirectory(Path.Combine(capture, "texture"))
-            File.WriteAllText(Path.Combine(capture, "texture", "haze_layer01.bmp"), c)
+            Directory.CreateDirectory(Path.Combine(capture, "Texture"))
+            File.WriteAllText(Path.Combine(capture, "Texture", "haze_layer01.bmp"), c)
             File.WriteAllLines(capture & ".ini", {"[Snapshot]", "WxConditions=" & c, "Author=Auto"})
         Next
-        Dim installed As String = Path.Combine(prog.Installed.Tmp, "FSX", "texture", "haze_layer01.bmp")
-        Directory.CreateDirectory(Path.GetDirectoryName(installed))
+        Dim installed As String = Path.Combine(prog.Installed.Tmp, "FSX", "Texture", "haze_layer01.bmp")
         Assert.True(RunningProgram.WaitFor(120, Function() ASA_WxInfluenced.WxInfluencedLastUpdateTime <> Nothing), "no weather values")
         ' as the Briefing panel does after a flight plan when the user picks a capture install
         prog.OnUi(Function()

@@ -64,6 +64,9 @@ Public Class InstalledProgram
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Tmp, "config"))
         Dim hifi As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/HiFi/AS2012"
         Directory.CreateDirectory(hifi)
+        ' the program's data folder under its maker's name, where the graphics part's conversions keep
+        ' their temp files (the program's own data folder is named by a hidden string here)
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/DraroFen/AS2012")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "default_config.xml"), hifi & "/default_config.xml", True)
         Dim k = UserKey("Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files", "Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave")
         k.SetValue("SAFSX", Sim) : k.SetValue("SAFSXAD", SimData) : k.Close()
