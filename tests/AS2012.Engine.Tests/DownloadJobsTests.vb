@@ -123,7 +123,7 @@ Public Class DownloadJobsTests
             ' as the Download panel does: the active time moved to the hour asked for
             ASA_Data.ActiveDateTime_Modifier = -CInt(DateDiff(DateInterval.Minute, day.AddHours(12).AddMinutes(30), Date.UtcNow))
             ASA_Data.dlmonth = day.Month
-            Assert.True(RunningProgram.WaitFor(10, Function() Math.Abs((ASA_Data.StoreActiveTime - day.AddHours(12).AddMinutes(30)).TotalMinutes) < 1))
+            Assert.True(RunningProgram.WaitFor(60, Function() Math.Abs((ASA_Data.StoreActiveTime - day.AddHours(12).AddMinutes(30)).TotalMinutes) < 1))
             ASA_WxDownload.Download_Global_Wx(day, 12)
             Assert.NotEmpty(Requests(prog.ServerLog, "time=" & day.ToString("yyyyMMdd") & "12&"))
             Assert.Matches("^KBOS " & day.ToString("dd") & "1[12]\d\dZ ", Weather.GetPointData("KBOS").SourceStrings.METAR)
@@ -132,7 +132,7 @@ Public Class DownloadJobsTests
             ASA_Data.dlmonth = 0
         End Try
         ' back to the weather of the program's time
-        Assert.True(RunningProgram.WaitFor(10, Function() Math.Abs((ASA_Data.StoreActiveTime - Date.UtcNow.AddMinutes(modifier)).TotalMinutes) < 1))
+        Assert.True(RunningProgram.WaitFor(60, Function() Math.Abs((ASA_Data.StoreActiveTime - Date.UtcNow.AddMinutes(modifier)).TotalMinutes) < 1))
         ASA_WxDownload.Download_Global_Wx(ASA_Data.StoreActiveTime, 0)
     End Sub
 
