@@ -32,11 +32,7 @@ Public Class InstalledProgram
             Dim dst As String = Path.Combine(Application.StartupPath, name)
             If File.Exists(dst) OrElse Directory.Exists(dst) Then Continue For
             If Directory.Exists(src) Then
-                For Each f In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
-                    Dim target As String = Path.Combine(dst, f.Substring(src.Length + 1))
-                    Directory.CreateDirectory(Path.GetDirectoryName(target))
-                    File.Copy(f, target)
-                Next
+                FileIO.FileSystem.CopyDirectory(src, dst)
             Else
                 File.Copy(src, dst)
             End If

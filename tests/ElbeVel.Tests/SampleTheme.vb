@@ -21,22 +21,14 @@ Public Module SampleTheme
         File.WriteAllText(root & "\sim\fsx.exe", "")
         File.WriteAllText(root & "\simdata\fsx.CFG", "[GRAPHICS]" & vbCrLf & "TEXTURE_MAX_LOAD=4096" & vbCrLf)
         FSXE_FullSetXml.CreateFullSet("Default", True)
-        CopyFolder(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), root & "/app/Data")
-        CopyFolder(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Images"), root & "/app/Images")
+        FileIO.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), root & "/app/Data")
+        FileIO.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Images"), root & "/app/Images")
         ' Grey: the Default parking variant with its own packed AirportParkingSpace.dds ("Grey")
         Dim grey As String = root & "/app/Data/Airports/airport_parking_space/Grey/"
-        CopyFolder(root & "/app/Data/Airports/airport_parking_space/Default", grey)
+        FileIO.FileSystem.CopyDirectory(root & "/app/Data/Airports/airport_parking_space/Default", grey)
         File.WriteAllText(grey & "AirportParkingSpace.dds", "Grey")
         FSImaging.Crypt.CryptFileProcess(grey & "AirportParkingSpace.dds")
         File.Delete(grey & "AirportParkingSpace.dds")
         Return root
     End Function
-
-    Private Sub CopyFolder(src As String, dst As String)
-        For Each f In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
-            Dim target As String = Path.Combine(dst, f.Substring(src.Length + 1))
-            Directory.CreateDirectory(Path.GetDirectoryName(target))
-            File.Copy(f, target)
-        Next
-    End Sub
 End Module
