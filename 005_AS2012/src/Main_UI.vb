@@ -64,7 +64,7 @@ Public Class Main_UI
     ''' <summary>
     ''' This is the graphics form's offset from this form, before it is multiplied by autoScaleSize.
     ''' </summary>
-    Private GraphicsCoordinateOffset As Point
+    Private GraphicsCoordinateOffset As Point = New Point(165, 72)
     Dim inbadmovespot As Boolean
     Private tctr As Integer
     Private tlmt As Integer

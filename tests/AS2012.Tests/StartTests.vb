@@ -82,7 +82,7 @@ Public Class StartTests
         MakeInstalledEnvironment()
         Dim closed As New List(Of String)
         Dim buttons As New List(Of String)
-        Dim graphicsShown As Boolean = False, toTray As Boolean = False, backFromTray As Boolean = False
+        Dim graphicsShown As Boolean = False, graphicsClear As Boolean = False, toTray As Boolean = False, backFromTray As Boolean = False
         OnUiThread(240, Sub()
                             Dim closer = InstalledProgram.DialogCloser(closed)
                             ' ASA_Engine.New up to the check: splash and scale.
@@ -128,6 +128,8 @@ Public Class StartTests
                                                        End If
                                                        If shownAt >= 0 AndAlso ticks = shownAt + 2 Then
                                                            graphicsShown = ElbeVel.FSXE_Engine.mainForm.Visible
+                                                           ' right of the panel-button column (its buttons stand at the main window's left edge)
+                                                           graphicsClear = ElbeVel.FSXE_Engine.mainForm.Left >= ASA_Data.mMainUI.Left + ASA_Data.mMainUI.Controls.Find("btn_options", False)(0).Right
                                                            ' to the tray and back through the tray menu's Open
                                                            Dim ui As Main_UI = ASA_Data.mMainUI
                                                            GetType(Main_UI).GetMethod("btn_Send_To_Tooltray_Click", Flags).Invoke(ui, New Object() {Nothing, EventArgs.Empty})
@@ -158,6 +160,7 @@ Public Class StartTests
         Assert.Contains("Welcome", closed)
         Assert.Contains("OptionProfile", closed)
         Assert.True(graphicsShown, "the Graphics button did not show the theme manager")
+        Assert.True(graphicsClear, "the theme manager covers the panel buttons")
         Assert.True(toTray, "the window did not go to the tray")
         Assert.True(backFromTray, "the tray menu's Open did not bring the window back")
     End Sub
