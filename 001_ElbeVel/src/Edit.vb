@@ -191,7 +191,11 @@ Public Class Recolor
         mMsgBox.Title = "Recoloring Variation"
         mMsgBox.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
         mMsgBox.ButtonStyle = FSXE_Msg.eButtonStyle.OkOnly
-        mMsgBox.Message = "Your new variation has been generated!"
+        If e.Error Is Nothing Then
+            mMsgBox.Message = "Your new variation has been generated!"
+        Else
+            mMsgBox.Message = "The variation could not be generated." & vbCrLf & e.Error.Message
+        End If
         currControl = "Selector"
         popControls(currControl)
         HideControls(9)
