@@ -94,7 +94,7 @@ Public Class FSXE_Engine
         If File.Exists(FSX_Exe) = False Then
             LogMessage("FSX/P3D Path Value Invalid - Retrieve From Registry", "Graphics_Log.txt")
             LoadFSXPathInfo()
-            If File.Exists(FSX_Exe) = False Then
+            If FSXE_ShuttingDown = False AndAlso File.Exists(FSX_Exe) = False Then
                 LogMessage("LoadFSXPathInfo error not trapped", "Graphics_Log.txt")
                 wrongFSXPath()
             End If
@@ -189,6 +189,11 @@ Public Class FSXE_Engine
         ' simulator, then prompts until the .CFG file is found or the user cancels.
         If File.Exists(FSX_AppData) = False Then
             wrongFSXAppData()
+            If FSXPath.Contains("3D") Then
+                FSX_AppData = FSXAppData + "Prepar3D.CFG"
+            Else
+                FSX_AppData = FSXAppData + "fsx.CFG"
+            End If
             If File.Exists(FSX_AppData) = False Then
                 LogMessage("LoadFSXAppDataInfo crapped out but error not trapped so get user to navigate", "Graphics_Log.txt")
                 wrongFSXAppData()
@@ -385,6 +390,7 @@ escape:
                 GetRegSetting = CStr(regKey.GetValue(stringVal))
 
                 LogMessage("Registry Retreive for FSX Path = " & GetRegSetting, "Graphics_Log.txt")
+                regKey.Close()
             Else
                 GetRegSetting = Nothing
             End If
@@ -450,11 +456,11 @@ escape:
     Private Sub wrongFSXAppData()
         Dim strFSX_AppData As String
         If FSXPath.Contains("3D") Then
-            strFSX_AppData = FSXAppData & "Prepar3D.CFG"
             FSXAppData = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Lockheed Martin\Prepar3D\"
+            strFSX_AppData = FSXAppData & "Prepar3D.CFG"
         Else
-            strFSX_AppData = FSXAppData & "fsx.CFG"
             FSXAppData = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\Microsoft\FSX\"
+            strFSX_AppData = FSXAppData & "fsx.CFG"
         End If
 
 
@@ -613,6 +619,9 @@ escape:
 
         If xAddNode Is Nothing Then
             'config setting doesn't exist - add to xml
+            If xDoc.DocumentElement Is Nothing Then
+                xDoc.AppendChild(xDoc.CreateElement("configuration")).AppendChild(xDoc.CreateElement("appSettings"))
+            End If
 
             xAddNode = xDoc.CreateNode(Xml.XmlNodeType.Element, "add", "")
             xAttr = xDoc.CreateNode(Xml.XmlNodeType.Attribute, "key", "")
