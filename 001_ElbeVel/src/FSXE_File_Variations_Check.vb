@@ -188,11 +188,13 @@ Public Class FSXE_File_Variations_Check
 
         ' Every expected name ends in gfx after this loop, for example texture1.bmp becomes
         ' texture1.bmpgfx, and that is the name looked up in each variant folder.
-        For a = 0 To filesList.Length - 1
-            If Not filesList(a).EndsWith("gfx") Then
-                filesList(a) = filesList(a) & "gfx"
-            End If
-        Next
+        If filesList IsNot Nothing Then
+            For a = 0 To filesList.Length - 1
+                If Not filesList(a).EndsWith("gfx") Then
+                    filesList(a) = filesList(a) & "gfx"
+                End If
+            Next
+        End If
 
         CheckVariants(catName, defaultTextureCat, variationsList, filesList, missingFiles)
         ReDim variationsList(0)
