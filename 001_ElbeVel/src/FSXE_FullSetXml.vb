@@ -30,14 +30,16 @@ Public Class FSXE_FullSetXml
         ' folder fails in GetDirectories, inside the Try.
         Dim sMainSets As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(FSXE_Data_Class.FSXEAppData & "\sets")
         Dim sSubSet As System.IO.DirectoryInfo
-        ' Any exception ends the whole loop. Sets after the failing one are not rebuilt, and
-        ' the empty Catch gives the caller no sign of it.
+        ' An exception in one set does not stop the loop. The first exception is raised to the
+        ' caller once the loop has finished.
+        Dim firstError As Exception = Nothing
         Try
             ' GetDirectories gives no guaranteed order, so the sets are rebuilt in an
             ' unspecified order, and the set left in CurrSelName is not predictable.
             For Each sSubSet In sMainSets.GetDirectories()
                 ' Folders without data.xml are skipped and never get one from here.
                 If File.Exists(sSubSet.FullName & "\data.xml") Then
+                    Try
                     ' PopCurrSetDetails takes no argument. From this loop the set reaches it
                     ' only through CurrSelName, so this assignment must come first.
                     FSXE_Data_Class.CurrSelName = sSubSet.Name
@@ -45,10 +47,15 @@ Public Class FSXE_FullSetXml
                     ' The trimmed name goes here, while CurrSelName keeps the untrimmed folder
                     ' name. The two differ for a folder name with leading or trailing spaces.
                     FSXE_Texture_Set_Functions.CreateNewSetXml(sSubSet.Name.Trim)
+                    Catch Ex As Exception
+                        If firstError Is Nothing Then firstError = Ex
+                    End Try
                 End If
             Next
         Catch Ex As Exception
+            If firstError Is Nothing Then firstError = Ex
         End Try
+        If firstError IsNot Nothing Then Throw firstError
     End Sub
 
     ''' <summary>
@@ -77,6 +84,7 @@ Public Class FSXE_FullSetXml
         ' of the XML declaration. An existing data.xml at this path is overwritten, not
         ' appended to.
         Dim tsXmlWriter As XmlTextWriter = New XmlTextWriter(FSXE_Data_Class.FSXEAppData & "\sets\" & tsName & "\data.xml", Nothing)
+        Try
         With tsXmlWriter
             'Format file and write Ident Data
             .Indentation = 4
@@ -139,7 +147,9 @@ Public Class FSXE_FullSetXml
         End With
         ' Close releases the file. Until it runs, data.xml stays open for writing.
         tsXmlWriter.Flush()
+        Finally
         tsXmlWriter.Close()
+        End Try
     End Sub
 
     ''' <summary>
