@@ -57,6 +57,7 @@ Imports ElbeVel.FSXE_Logging
 				' when we run with no data/xml/appsetting files
 			End Try
 		End If
+		key.Close()
 	End Sub
 
 	Private Shared Sub CheckDefaultSet()
@@ -204,6 +205,7 @@ Imports ElbeVel.FSXE_Logging
 		' A SimPathInUse registry value overrides the config FSXPath and gets a trailing
 		' backslash, e.g. "D:\FSX" becomes "D:\FSX\". A config value is used unchanged.
 		sOutput = SubKey.GetValue(sKeySimPathInUse)
+		SubKey.Close()
 		If sOutput IsNot Nothing Then
 			If sOutput.EndsWith("\") = False Then sOutput = sOutput + "\"
 			FSXPath = sOutput
@@ -229,6 +231,7 @@ Imports ElbeVel.FSXE_Logging
 		SubKey2 = Registry.CurrentUser.OpenSubKey(sSubKeyName2)
 		' Same override for the app data path: the registry value beats config.xml or the default.
 		Dim sOutput2 As String = SubKey2.GetValue(sKeySimPathInUse2)
+		SubKey2.Close()
 		If sOutput2 IsNot Nothing Then
 			If sOutput2.EndsWith("\") = False Then sOutput2 = sOutput2 + "\"
 			FSXAppData = sOutput2
