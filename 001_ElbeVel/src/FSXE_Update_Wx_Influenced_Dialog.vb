@@ -166,7 +166,7 @@ Public Class FSXE_Update_Wx_Influenced_Dialog
 
             ' Emptying the box with backspace sets the level to 0, which is below the 1 - 10 range
             ' named in the group box caption.
-            If txt_AvgCloudCover.Text.Length > 0 Then
+            If IsNumeric(txt_AvgCloudCover.Text.Trim) Then
 
                 ' Setting the text to 10 raises TextChanged again, so the flag has to be raised
                 ' before that assignment and lowered after it. The one flag is shared by all six
