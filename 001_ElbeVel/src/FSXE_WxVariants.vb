@@ -10,6 +10,7 @@ Public Class FSXE_WxVariants
     ''' running.
     ''' </summary>
     Private Shared bIsUpdate As Boolean
+    Private Shared bCreateFailed As Boolean
   Private Shared valueArray As Int32()
   ''' <summary>
   ''' Rebuilds the catalogue and keeps the ratings already saved for variants that still exist on
@@ -26,6 +27,10 @@ Public Class FSXE_WxVariants
         ' all saved ratings are lost.
         bIsUpdate = True
         CreateWxVariantsXml()
+        ' If the rebuild failed part way, the previous catalogue is put back from the copy.
+        If bCreateFailed AndAlso IO.File.Exists(FSXE_Data_Class.FSXEAppData & "\WxVariantsCopy.xml") Then
+            IO.File.Copy(FSXE_Data_Class.FSXEAppData & "\WxVariantsCopy.xml", FSXE_Data_Class.FSXEAppData & "\WxVariants.xml", True)
+        End If
         ' The copy is only scratch input for WriteUpdate. It is removed after the rebuild so that
         ' the next update can copy to the same name again.
         If IO.File.Exists(FSXE_Data_Class.FSXEAppData & "\WxVariantsCopy.xml") Then
@@ -39,7 +44,8 @@ Public Class FSXE_WxVariants
     ''' called directly it rates every variant 5, unless bIsUpdate is already set.
     ''' </summary>
     Public Shared Sub CreateWxVariantsXml()
-        Dim myWriter As Xml.XmlTextWriter
+        Dim myWriter As Xml.XmlTextWriter = Nothing
+        bCreateFailed = False
         Try
             ' With a Nothing encoding, XmlTextWriter writes UTF-8 and leaves the encoding
             ' attribute out of the XML declaration.
@@ -47,7 +53,7 @@ Public Class FSXE_WxVariants
             With myWriter
                 .Indentation = 4
                 .IndentChar = " "c
-                .Formatting = .Indentation
+                .Formatting = Xml.Formatting.Indented
 
                 .WriteStartDocument()
                 .WriteComment("This Is The Wx Related Variants Xml")
@@ -93,10 +99,15 @@ Public Class FSXE_WxVariants
             myWriter.Flush()
             myWriter.Close()
         Catch exc As Exception
-            ' Errors are only logged, not rethrown, so UpdateWxVariantsXml carries on and still
-            ' deletes the copy. A missing Data subfolder ends up here, and nothing after that
-            ' point gets written.
+            ' Errors are only logged, not rethrown, so UpdateWxVariantsXml carries on, restores
+            ' the previous catalogue from the copy and then deletes the copy. A missing Data
+            ' subfolder ends up here, and nothing after that point gets written.
+            bCreateFailed = True
             Call FSXE_Error_Logging.LogError(exc.Message, "Create Wx Variants Xml Error!")
+        Finally
+            If myWriter IsNot Nothing Then
+                myWriter.Close()
+            End If
         End Try
     End Sub
     ''' <summary>
