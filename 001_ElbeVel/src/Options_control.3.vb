@@ -582,12 +582,12 @@ Partial Public Class options_control
 				' scan through every folder in the Sky folder
 				Dim skydir = New DirectoryInfo(subdir.FullName)
 				For Each skysub As DirectoryInfo In skydir.GetDirectories()
-					LogMessage("Encryption Scanning: " & subdir.FullName, "EncryptallLog.txt")
+					LogMessage("Encryption Scanning: " & skysub.FullName, "EncryptallLog.txt")
 					If skysub.Name = "airport_parking_space" Or 1 = 1 Then
 						' Iterate through the subfolders compfreqICAO folders
 						Dim folderDir = New DirectoryInfo(skysub.FullName)
 						For Each icaoSub As DirectoryInfo In folderDir.GetDirectories()
-							LogMessage("Encryption Scanning: " & subdir.FullName, "EncryptallLog.txt")
+							LogMessage("Encryption Scanning: " & icaoSub.FullName, "EncryptallLog.txt")
 							' ONLY look in folders that hold a screenshots folder
 							If Directory.Exists(icaoSub.FullName & "\Screenshots") Then
 								' ok, now is no other dir to look in so load up the files
