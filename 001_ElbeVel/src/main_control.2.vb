@@ -268,9 +268,9 @@ Partial Public Class main_control
         ' Random.Next excludes the upper bound, so the index falls in 0 to Count - 1; with five
         ' favourites it is 0 to 4.
         Dim newIndex As Integer = myrand.Next(lowerbound, upperbound)
-        ' Keep drawing until the index differs from the current selection, so the click always
-        ' moves to a different favourite set than the one already selected.
-        While newIndex = mainForm.cbo_Favs.SelectedIndex
+        ' Keep drawing until the index differs from the current selection, so the click moves to
+        ' a different favourite set whenever more than one is listed.
+        While newIndex = mainForm.cbo_Favs.SelectedIndex AndAlso upperbound > 1
             newIndex = myrand.Next(lowerbound, upperbound)
         End While
         mainForm.cbo_Favs.SelectedIndex = newIndex
