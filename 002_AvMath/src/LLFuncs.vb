@@ -27,9 +27,9 @@ Public Class LLFuncs
                     Math.Cos(AngularDistance) - Math.Sin(LatDest) * Math.Sin(tmpLat))
 
         Dim natDeg As Single
-        ' Shifting by pi before Mod and back after wraps a longitude across 180°: a result of 181°
-        ' becomes (361 Mod 360) - 180 = -179°.
-        natDeg = (LongDest - tmpLon + Math.PI) Mod (2 * Math.PI) - Math.PI
+        ' Shifting by 3*pi before Mod keeps the dividend positive, and shifting back by pi after
+        ' wraps a longitude across 180°: a result of 181° becomes (721 Mod 360) - 180 = -179°.
+        natDeg = (LongDest - tmpLon + 3 * Math.PI) Mod (2 * Math.PI) - Math.PI
 
         Dim retCoords As New LLCoords
         retCoords.latitude = Conversion.LLRadiansToDecimal(tmpLat)
@@ -238,8 +238,8 @@ Public Class LLFuncs
         Y = Math.Atan(Math.Sin(lng1 - lng2) * Math.Cos(lat2))
         X = Math.Cos(lat1) * Math.Sin(lat2) - Math.Sin(lat1) * Math.Cos(lat2) * Math.Cos(lng1 - lng2)
 
-        ' Keeps Atan(Y / X) from dividing by zero.
-        If (Y = 0 Or X = 0) Then
+        ' Keeps Atan(Y / X) from 0 / 0; a lone zero X gives infinity, which Atan maps to 90°.
+        If (Y = 0 And X = 0) Then
             Y = 0.1
             X = 0.1
         End If
@@ -378,6 +378,7 @@ Public Class LLFuncs
     End Function
     Public Shared Function LatLonAdd(ByVal inpos1 As LLCoords, ByVal inpos2 As LLCoords) As LLCoords
         Dim workLL As LLCoords
+        ' The second latitude is subtracted: the map click passes an offset that grows downward.
         workLL.latitude = inpos1.latitude - inpos2.latitude
         workLL.longitude = inpos1.longitude + inpos2.longitude
         ' Past a pole the latitude is reflected and the longitude turned by 180: 95 becomes 85.
@@ -398,9 +399,9 @@ Public Class LLFuncs
         End If
 
         If workLL.longitude >= 180 Then
-            workLL.longitude = workLL.longitude - 180
+            workLL.longitude = workLL.longitude - 360
         ElseIf workLL.longitude <= -180 Then
-            workLL.longitude = workLL.longitude + 180
+            workLL.longitude = workLL.longitude + 360
         End If
         Return workLL
     End Function
