@@ -78,8 +78,9 @@ Public Class MagVarClass
         End If
         Dim slat1, slong1 As Single
         If sLat = 90 Or sLat = -90 Then
-            sLat = 90 - 0.5
+            sLat = Math.Sign(sLat) * (90 - 0.5)
             slat1 = sLat
+            slong1 = sLong
         Else
             slat1 = sLat
             slong1 = sLong
