@@ -255,13 +255,13 @@ Public Class Weather
                                     ' is 3, Substring(7) is "X12 B", and the next line cuts it at
                                     ' the space to "X12".
                                     Dim tMKEY2 As String = tMKEY.Substring(InStr(tMKEY, "MKEY:") + 4)
-                                    tMKEY2 = tMKEY2.Substring(0, InStr(tMKEY2, " ") - 1) 'Grab entire MKEY.
+                                    If InStr(tMKEY2, " ") > 0 Then tMKEY2 = tMKEY2.Substring(0, InStr(tMKEY2, " ") - 1) 'Grab entire MKEY.
                                     If Not inwx.SourceStrings.METAR Is Nothing Then
                                         If inwx.SourceStrings.METAR <> "Not Included" Then
                                             Dim tNTMMKEY As String = inwx.SourceStrings.METAR
                                             If tNTMMKEY.Contains("MKEY:") Then
                                                 Dim tNTMMKEY2 As String = tNTMMKEY.Substring(InStr(tNTMMKEY, "MKEY:") + 4)
-                                                tNTMMKEY2 = tNTMMKEY2.Substring(0, InStr(tNTMMKEY2, " ") - 1) 'Grab entire MKEY.
+                                                If InStr(tNTMMKEY2, " ") > 0 Then tNTMMKEY2 = tNTMMKEY2.Substring(0, InStr(tNTMMKEY2, " ") - 1) 'Grab entire MKEY.
                                                 ' A shared key only blocks the update when it
                                                 ' belongs to a different ID. The same ID falls
                                                 ' through and is updated normally.
