@@ -763,28 +763,28 @@ Public Class ASAFuelDisplay
                     ' holds. So the sign, the 0, the drawing and the slot all happen only while
                     ' the sign label is still empty. A second call for the same label changes
                     ' nothing until the label is cleared again.
-                    Case 1 : If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sLBSSign : ofs2KG1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 42, 38) : g.isetmask(38) = True
-                    Case 2 : If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sLBSSign : ofs2KG2.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing4Fuel", 78, 45, g.ASAFuelDisplay_bmp, 141, 42, 39) : g.isetmask(39) = True
-                    Case 3 : If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sLBSSign : ofs2KG3.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing2Fuel", 17, 33, g.ASAFuelDisplay_bmp, 15, 30, 36) : g.isetmask(36) = True
-                    Case 4 : If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sLBSSign : ofs2KG4.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing5Fuel", 17, 51, g.ASAFuelDisplay_bmp, 15, 48, 37) : g.isetmask(37) = True
-                    Case 5 : If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sLBSSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 10, 35) : g.isetmask(35) = True
-                    Case 6 : If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sLBSSign : ofs2KG6.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing5Fuel", 102, 51, g.ASAFuelDisplay_bmp, 162, 48, 34) : g.isetmask(34) = True
-                    Case 7 : If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sLBSSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 36, 33) : g.isetmask(33) = True
-                    Case 8 : If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sLBSSign : ofs2KG8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 21, 31) : g.isetmask(31) = True
+                    Case 1 : If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sKGSign : ofs2KG1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 42, 38) : g.isetmask(38) = True
+                    Case 2 : If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sKGSign : ofs2KG2.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing4Fuel", 78, 45, g.ASAFuelDisplay_bmp, 141, 42, 39) : g.isetmask(39) = True
+                    Case 3 : If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sKGSign : ofs2KG3.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing2Fuel", 17, 33, g.ASAFuelDisplay_bmp, 15, 30, 36) : g.isetmask(36) = True
+                    Case 4 : If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sKGSign : ofs2KG4.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing5Fuel", 17, 51, g.ASAFuelDisplay_bmp, 15, 48, 37) : g.isetmask(37) = True
+                    Case 5 : If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sKGSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 10, 35) : g.isetmask(35) = True
+                    Case 6 : If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sKGSign : ofs2KG6.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing5Fuel", 102, 51, g.ASAFuelDisplay_bmp, 162, 48, 34) : g.isetmask(34) = True
+                    Case 7 : If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sKGSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 36, 33) : g.isetmask(33) = True
+                    Case 8 : If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sKGSign : ofs2KG8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 21, 31) : g.isetmask(31) = True
                     ' Appends KG to ICTEXT on every call with findvalue 16.
                     Case 16 : ICTEXT = g.CombineWords(ICTEXT, "KG")
                 End Select
 
             Case Else
                 Select Case findvalue
-                    Case 1 : If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sLBSSign : ofs2KG1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 25, 38) : g.isetmask(38) = True
-                    Case 2 : If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sLBSSign : ofs2KG2.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing4Fuel", 78, 45, g.ASAFuelDisplay_bmp, 141, 25, 39) : g.isetmask(39) = True
-                    Case 3 : If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sLBSSign : ofs2KG3.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing2Fuel", 17, 33, g.ASAFuelDisplay_bmp, 15, 13, 36) : g.isetmask(36) = True
-                    Case 4 : If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sLBSSign : ofs2KG4.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing5Fuel", 17, 51, g.ASAFuelDisplay_bmp, 15, 31, 37) : g.isetmask(37) = True
-                    Case 5 : If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sLBSSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 38, 35) : g.isetmask(35) = True
-                    Case 6 : If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sLBSSign : ofs2KG6.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing5Fuel", 102, 51, g.ASAFuelDisplay_bmp, 162, 31, 34) : g.isetmask(34) = True
-                    Case 7 : If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sLBSSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 13, 33) : g.isetmask(33) = True
-                    Case 8 : If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sLBSSign : ofs2KG8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 4, 31) : g.isetmask(31) = True
+                    Case 1 : If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sKGSign : ofs2KG1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 25, 38) : g.isetmask(38) = True
+                    Case 2 : If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sKGSign : ofs2KG2.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing4Fuel", 78, 45, g.ASAFuelDisplay_bmp, 141, 25, 39) : g.isetmask(39) = True
+                    Case 3 : If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sKGSign : ofs2KG3.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing2Fuel", 17, 33, g.ASAFuelDisplay_bmp, 15, 13, 36) : g.isetmask(36) = True
+                    Case 4 : If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sKGSign : ofs2KG4.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing5Fuel", 17, 51, g.ASAFuelDisplay_bmp, 15, 31, 37) : g.isetmask(37) = True
+                    Case 5 : If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sKGSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 38, 35) : g.isetmask(35) = True
+                    Case 6 : If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sKGSign : ofs2KG6.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing5Fuel", 102, 51, g.ASAFuelDisplay_bmp, 162, 31, 34) : g.isetmask(34) = True
+                    Case 7 : If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sKGSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 13, 33) : g.isetmask(33) = True
+                    Case 8 : If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sKGSign : ofs2KG8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 4, 31) : g.isetmask(31) = True
                     Case 16 : ICTEXT = g.CombineWords(ICTEXT, "KG")
                 End Select
 
@@ -795,52 +795,52 @@ Public Class ASAFuelDisplay
             ' when the value label was empty too. A value label that already has text leaves an
             ' empty sign label empty. Assigning 0 to Text stores the string "0" through implicit
             ' conversion.
-            Case 1 : If ofs2KG1.Text = "" Then ofs2KG1.Text = 0 : If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sLBSSign
-            Case 2 : If ofs2KG2.Text = "" Then ofs2KG2.Text = 0 : If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sLBSSign
-            Case 3 : If ofs2KG3.Text = "" Then ofs2KG3.Text = 0 : If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sLBSSign
-            Case 4 : If ofs2KG4.Text = "" Then ofs2KG4.Text = 0 : If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sLBSSign
-            Case 5 : If ofs2KG5.Text = "" Then ofs2KG5.Text = 0 : If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sLBSSign
-            Case 6 : If ofs2KG6.Text = "" Then ofs2KG6.Text = 0 : If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sLBSSign
-            Case 7 : If ofs2KG7.Text = "" Then ofs2KG7.Text = 0 : If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sLBSSign
-            Case 8 : If ofs2KG8.Text = "" Then ofs2KG8.Text = 0 : If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sLBSSign
+            Case 1 : If ofs2KG1.Text = "" Then ofs2KG1.Text = 0 : If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sKGSign
+            Case 2 : If ofs2KG2.Text = "" Then ofs2KG2.Text = 0 : If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sKGSign
+            Case 3 : If ofs2KG3.Text = "" Then ofs2KG3.Text = 0 : If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sKGSign
+            Case 4 : If ofs2KG4.Text = "" Then ofs2KG4.Text = 0 : If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sKGSign
+            Case 5 : If ofs2KG5.Text = "" Then ofs2KG5.Text = 0 : If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sKGSign
+            Case 6 : If ofs2KG6.Text = "" Then ofs2KG6.Text = 0 : If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sKGSign
+            Case 7 : If ofs2KG7.Text = "" Then ofs2KG7.Text = 0 : If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sKGSign
+            Case 8 : If ofs2KG8.Text = "" Then ofs2KG8.Text = 0 : If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sKGSign
             Case 9
-                If ofs2KG1.Text = "" Then ofs2KG1.Text = 0 : If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sLBSSign
-                If ofs2KG2.Text = "" Then ofs2KG2.Text = 0 : If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sLBSSign
-                If ofs2KG3.Text = "" Then ofs2KG3.Text = 0 : If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sLBSSign
-                If ofs2KG4.Text = "" Then ofs2KG4.Text = 0 : If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sLBSSign
-                If ofs2KG5.Text = "" Then ofs2KG5.Text = 0 : If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sLBSSign
-                If ofs2KG6.Text = "" Then ofs2KG6.Text = 0 : If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sLBSSign
-                If ofs2KG7.Text = "" Then ofs2KG7.Text = 0 : If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sLBSSign
-                If ofs2KG8.Text = "" Then ofs2KG8.Text = 0 : If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sLBSSign
+                If ofs2KG1.Text = "" Then ofs2KG1.Text = 0 : If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sKGSign
+                If ofs2KG2.Text = "" Then ofs2KG2.Text = 0 : If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sKGSign
+                If ofs2KG3.Text = "" Then ofs2KG3.Text = 0 : If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sKGSign
+                If ofs2KG4.Text = "" Then ofs2KG4.Text = 0 : If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sKGSign
+                If ofs2KG5.Text = "" Then ofs2KG5.Text = 0 : If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sKGSign
+                If ofs2KG6.Text = "" Then ofs2KG6.Text = 0 : If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sKGSign
+                If ofs2KG7.Text = "" Then ofs2KG7.Text = 0 : If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sKGSign
+                If ofs2KG8.Text = "" Then ofs2KG8.Text = 0 : If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sKGSign
             Case 10
                 ' Labels 1, 5 and 8 take their row from bIncUSG here, not from bIncLBS as in the
                 ' first pass.
                 Select Case bIncUSG
                     Case True
-                        If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sLBSSign : ofs2KG1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 42, 38) : g.isetmask(38) = True
-                        If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sLBSSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 10, 35) : g.isetmask(35) = True
-                        If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sLBSSign : ofs2KG8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 21, 31) : g.isetmask(31) = True
+                        If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sKGSign : ofs2KG1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 42, 38) : g.isetmask(38) = True
+                        If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sKGSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 10, 35) : g.isetmask(35) = True
+                        If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sKGSign : ofs2KG8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 21, 31) : g.isetmask(31) = True
                     Case Else
-                        If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sLBSSign : ofs2KG1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 25, 38) : g.isetmask(38) = True
-                        If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sLBSSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 38, 35) : g.isetmask(35) = True
-                        If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sLBSSign : ofs2KG8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 4, 31) : g.isetmask(31) = True
+                        If ofs2KGNum1.Text = "" Then ofs2KGNum1.Text = sKGSign : ofs2KG1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 25, 38) : g.isetmask(38) = True
+                        If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sKGSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 38, 35) : g.isetmask(35) = True
+                        If ofs2KGNum8.Text = "" Then ofs2KGNum8.Text = sKGSign : ofs2KG8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 4, 31) : g.isetmask(31) = True
                 End Select
             ' Labels 3, 4, 6 and 7 always use the upper rows (30, 48, 48, 36), whatever the flags.
             Case 11
-                If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sLBSSign : ofs2KG3.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing2Fuel", 17, 33, g.ASAFuelDisplay_bmp, 15, 30, 36) : g.isetmask(36) = True
-                If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sLBSSign : ofs2KG4.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing5Fuel", 17, 51, g.ASAFuelDisplay_bmp, 15, 48, 37) : g.isetmask(37) = True
-                If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sLBSSign : ofs2KG6.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing5Fuel", 102, 51, g.ASAFuelDisplay_bmp, 162, 48, 34) : g.isetmask(34) = True
-                If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sLBSSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 36, 33) : g.isetmask(33) = True
+                If ofs2KGNum3.Text = "" Then ofs2KGNum3.Text = sKGSign : ofs2KG3.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing2Fuel", 17, 33, g.ASAFuelDisplay_bmp, 15, 30, 36) : g.isetmask(36) = True
+                If ofs2KGNum4.Text = "" Then ofs2KGNum4.Text = sKGSign : ofs2KG4.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing5Fuel", 17, 51, g.ASAFuelDisplay_bmp, 15, 48, 37) : g.isetmask(37) = True
+                If ofs2KGNum6.Text = "" Then ofs2KGNum6.Text = sKGSign : ofs2KG6.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing5Fuel", 102, 51, g.ASAFuelDisplay_bmp, 162, 48, 34) : g.isetmask(34) = True
+                If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sKGSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 36, 33) : g.isetmask(33) = True
             Case 12
                 Select Case bIncUSG
                     Case True
-                        If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sLBSSign : ofs2KG2.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing4Fuel", 78, 45, g.ASAFuelDisplay_bmp, 141, 42, 39) : g.isetmask(39) = True
-                        If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sLBSSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 10, 35) : g.isetmask(35) = True
-                        If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sLBSSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 36, 33) : g.isetmask(33) = True
+                        If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sKGSign : ofs2KG2.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing4Fuel", 78, 45, g.ASAFuelDisplay_bmp, 141, 42, 39) : g.isetmask(39) = True
+                        If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sKGSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 10, 35) : g.isetmask(35) = True
+                        If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sKGSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 36, 33) : g.isetmask(33) = True
                     Case Else
-                        If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sLBSSign : ofs2KG2.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing4Fuel", 78, 45, g.ASAFuelDisplay_bmp, 141, 25, 39) : g.isetmask(39) = True
-                        If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sLBSSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 38, 35) : g.isetmask(35) = True
-                        If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sLBSSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 13, 33) : g.isetmask(33) = True
+                        If ofs2KGNum2.Text = "" Then ofs2KGNum2.Text = sKGSign : ofs2KG2.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing4Fuel", 78, 45, g.ASAFuelDisplay_bmp, 141, 25, 39) : g.isetmask(39) = True
+                        If ofs2KGNum5.Text = "" Then ofs2KGNum5.Text = sKGSign : ofs2KG5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 38, 35) : g.isetmask(35) = True
+                        If ofs2KGNum7.Text = "" Then ofs2KGNum7.Text = sKGSign : ofs2KG7.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing3Fuel", 60, 39, g.ASAFuelDisplay_bmp, 121, 13, 33) : g.isetmask(33) = True
                 End Select
         End Select
         fuelcutoverlay.Refresh()
@@ -907,7 +907,7 @@ Public Class ASAFuelDisplay
                     Case Else
                         If ofs2LBSNum1.Text = "" Then ofs2LBSNum1.Text = sLBSSign : ofs2LBS1.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing4Fuel", 17, 45, g.ASAFuelDisplay_bmp, 15, 25, 14 + [cint]) : g.isetmask(14 + [cint]) = True
                         If ofs2LBSNum5.Text = "" Then ofs2LBSNum5.Text = sLBSSign : ofs2LBS5.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "CenterWingZeroFuel", 17, 12, g.ASAFuelDisplay_bmp, 36, 38, 11 + [cint]) : g.isetmask(11 + [cint]) = True
-                        If ofs2LBSNum8.Text = "" Then ofs2LBSNum8.Text = sLBSSign : ofs2LBS8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 4, 1 + [cint]) : g.isetmask(1 + [cint]) = True
+                        If ofs2LBSNum8.Text = "" Then ofs2LBSNum8.Text = sLBSSign : ofs2LBS8.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "RightWing1Fuel", 18, 24, g.ASAFuelDisplay_bmp, 79, 4, 7 + [cint]) : g.isetmask(7 + [cint]) = True
                 End Select
             Case 11
                 If ofs2LBSNum3.Text = "" Then ofs2LBSNum3.Text = sLBSSign : ofs2LBS3.Text = 0 : CombineBitmapWithBackground(mBaseClass, fuelcutoverlay, "LeftWing2Fuel", 17, 33, g.ASAFuelDisplay_bmp, 15, 30, 12 + [cint]) : g.isetmask(12 + [cint]) = True
@@ -995,8 +995,8 @@ Public Class ASAFuelDisplay
 
         ' findvalue 4 behaves like 1 here and touches only the first value label.
         Select Case findvalue
-            Case 1 : If ofs2USG1.Text = "" Then ofs2USG1.Text = 0 : If ofs2USGNum.Text = "" Then ofs2USGNum.Text = 0
-            Case 4 : If ofs2USG1.Text = "" Then ofs2USG1.Text = 0 : If ofs2USGNum.Text = "" Then ofs2USGNum.Text = 0
+            Case 1 : If ofs2USG1.Text = "" Then ofs2USG1.Text = 0 : If ofs2USGNum.Text = "" Then ofs2USGNum.Text = sIMPSign
+            Case 4 : If ofs2USG1.Text = "" Then ofs2USG1.Text = 0 : If ofs2USGNum.Text = "" Then ofs2USGNum.Text = sIMPSign
         End Select
 
         fuelcutoverlay.Refresh()
