@@ -30,7 +30,7 @@ Partial Public Class ASA_AVIONICS_FUEL_GNS430
                 ' The VC and panel switches are each validated with their own offset and third
                 ' argument.
                 ValidateSwitch(SW_ASA_AVIONICS_FUEL_GNS430_VC_StanbyFuel_IND, &HB03D, 2)
-                ValidateSwitch(SW_ASA_AVIONICS_FUEL_GNS430_StanbyFuel_IND, &H800, 1)
+                ValidateSwitch(SW_ASA_AVIONICS_FUEL_GNS430_StanbyFuel_IND, &H802, 1)
             Case &H803
                 ValidateSwitch(SW_ASA_AVIONICS_FUEL_GNS430_VC_StanbyFuelInt_BAR, &H803, 0)
                 ValidateSwitch(SW_ASA_AVIONICS_FUEL_GNS430_StanbyFuelInt_BAR, &H803, 1)
