@@ -40,10 +40,10 @@ Public Class ASA_Air_and_Sigmets
                         Dim ref1 As String = singleboundary.RefString
                         Dim vorString As String = Nothing
                         ' InStr is 1-based: for "X10/Y" it returns 3, so firstpart is "X10" and
-                        ' secondpart is "/Y".
+                        ' secondpart is "Y".
                         If InStr(singleboundary.RefString, "0/") > 0 Then
                             Dim firstpart As String = singleboundary.RefString.Substring(0, InStr(singleboundary.RefString, "0/"))
-                            Dim secondpart As String = singleboundary.RefString.Substring(InStr(singleboundary.RefString, "0/"))
+                            Dim secondpart As String = singleboundary.RefString.Substring(InStr(singleboundary.RefString, "0/") + 1)
                             ref1 = secondpart
                             vorString = firstpart
                         End If
