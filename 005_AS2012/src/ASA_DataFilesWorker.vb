@@ -310,6 +310,7 @@ Public Class ASA_DataFilesWorker
             End If
 
         Catch ex As Exception
+            If srin IsNot Nothing Then srin.Close()
             PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "ReadAirportsFile:  Error Message = " & ex.Message, "ASA", True, True)
         End Try
     End Sub
@@ -401,12 +402,12 @@ Public Class ASA_DataFilesWorker
                         End If
                     End If
                 Next
-                If sWriter IsNot Nothing Then
-                    sWriter.Flush()
-                    sWriter.Close()
-                    sWriter.Dispose()
-                    sWriter = Nothing
-                End If
+            End If
+            If sWriter IsNot Nothing Then
+                sWriter.Flush()
+                sWriter.Close()
+                sWriter.Dispose()
+                sWriter = Nothing
             End If
 
         Catch ex As Exception
@@ -520,9 +521,9 @@ Public Class ASA_DataFilesWorker
 
 
     ''' <summary>
-    ''' Lines are split on colons, and values come from the even positions 0, 2, 4, 6 and 8; the odd
-    ''' positions are skipped. A name containing a colon shifts the fields. A line with fewer than
-    ''' nine parts throws and ends the read before the edit file is written.
+    ''' Lines are split on colons, and values come from the positions 0, 1, 2, 3 and 4. A name
+    ''' containing a colon shifts the fields. A line with fewer than
+    ''' five parts throws and ends the read before the edit file is written.
     ''' </summary>
     Public Shared Sub ReadDownloadStationsFile()
 
@@ -554,13 +555,13 @@ Public Class ASA_DataFilesWorker
                     If trz IsNot Nothing Then
                         ReDim Preserve downloadedStationsStructArray(iaPTR)
                         downloadedStationsStructArray(iaPTR).ICAOID = trz(0)
+                        trz(1) = AvMath.LLFuncs.FixRegionalDecimal(trz(1))
+                        downloadedStationsStructArray(iaPTR).Latitude = CSng(trz(1))
                         trz(2) = AvMath.LLFuncs.FixRegionalDecimal(trz(2))
-                        downloadedStationsStructArray(iaPTR).Latitude = CSng(trz(2))
-                        trz(4) = AvMath.LLFuncs.FixRegionalDecimal(trz(4))
-                        downloadedStationsStructArray(iaPTR).Longitude = CSng(trz(4))
-                        trz(6) = AvMath.LLFuncs.FixRegionalDecimal(trz(6))
-                        downloadedStationsStructArray(iaPTR).ElevationFt = CSng(trz(6))
-                        downloadedStationsStructArray(iaPTR).Name = trz(8)
+                        downloadedStationsStructArray(iaPTR).Longitude = CSng(trz(2))
+                        trz(3) = AvMath.LLFuncs.FixRegionalDecimal(trz(3))
+                        downloadedStationsStructArray(iaPTR).ElevationFt = CSng(trz(3))
+                        downloadedStationsStructArray(iaPTR).Name = trz(4)
                         downloadedStationsStructArray(iaPTR).wasOriginal = 0
                         downloadedStationsStructArray(iaPTR).Disabled = 0
                         iaPTR = iaPTR + 1
@@ -577,7 +578,7 @@ Public Class ASA_DataFilesWorker
         End If
     End Sub
     ''' <summary>
-    ''' Uses the even positions 0 to 12, with wasOriginal at 10 and Disabled at 12. The disabled
+    ''' Uses the positions 0 to 6, with wasOriginal at 5 and Disabled at 6. The disabled
     ''' list is replaced by a new empty list before reading, so a failed read leaves it empty or
     ''' partly filled. IDs are added in file order, and duplicates are kept.
     ''' </summary>
@@ -612,15 +613,15 @@ Public Class ASA_DataFilesWorker
                 If trz IsNot Nothing Then
                     ReDim Preserve downloadedStationsStructArray(iaPTR)
                     downloadedStationsStructArray(iaPTR).ICAOID = trz(0)
+                    trz(1) = AvMath.LLFuncs.FixRegionalDecimal(trz(1))
+                    downloadedStationsStructArray(iaPTR).Latitude = CSng(trz(1))
                     trz(2) = AvMath.LLFuncs.FixRegionalDecimal(trz(2))
-                    downloadedStationsStructArray(iaPTR).Latitude = CSng(trz(2))
-                    trz(4) = AvMath.LLFuncs.FixRegionalDecimal(trz(4))
-                    downloadedStationsStructArray(iaPTR).Longitude = CSng(trz(4))
-                    trz(6) = AvMath.LLFuncs.FixRegionalDecimal(trz(6))
-                    downloadedStationsStructArray(iaPTR).ElevationFt = CSng(trz(6))
-                    downloadedStationsStructArray(iaPTR).Name = trz(8)
-                    downloadedStationsStructArray(iaPTR).wasOriginal = CInt(trz(10))
-                    downloadedStationsStructArray(iaPTR).Disabled = CInt(trz(12))
+                    downloadedStationsStructArray(iaPTR).Longitude = CSng(trz(2))
+                    trz(3) = AvMath.LLFuncs.FixRegionalDecimal(trz(3))
+                    downloadedStationsStructArray(iaPTR).ElevationFt = CSng(trz(3))
+                    downloadedStationsStructArray(iaPTR).Name = trz(4)
+                    downloadedStationsStructArray(iaPTR).wasOriginal = CInt(trz(5))
+                    downloadedStationsStructArray(iaPTR).Disabled = CInt(trz(6))
                     If downloadedStationsStructArray(iaPTR).Disabled <> 0 Then
                         ASA_Data.DownloadStationsDisabledList.Add(downloadedStationsStructArray(iaPTR).ICAOID)
                     End If
@@ -788,8 +789,8 @@ Public Class ASA_DataFilesWorker
         sPath = ASA_Data.ASAAppData & "VORStations.dat"
 
         Dim iPTR As Integer
-        Dim srin As System.IO.BinaryReader
-        Dim fs As FileStream
+        Dim srin As System.IO.BinaryReader = Nothing
+        Dim fs As FileStream = Nothing
         Try
             If File.Exists(sPath) Then
                 fs = New FileStream(sPath, FileMode.Open, FileAccess.Read, FileShare.Read)
@@ -844,6 +845,8 @@ Public Class ASA_DataFilesWorker
                 End If
             End If
         Catch ex As Exception
+            If srin IsNot Nothing Then srin.Close()
+            If fs IsNot Nothing Then fs.Close()
             PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "ReadVORStations: Error Message = " & ex.Message, "ASA", True, True)
         End Try
     End Sub
@@ -920,7 +923,7 @@ Public Class ASA_DataFilesWorker
         Dim targPath As String = Nothing
         targPath = ASA_Data.ASAAppPath & "VORStations.dat"
         Try
-            Dim fs As New FileStream(targPath, FileMode.OpenOrCreate, FileAccess.Write, FileShare.Write)
+            Dim fs As New FileStream(targPath, FileMode.Create, FileAccess.Write, FileShare.Write)
             Dim bw As New BinaryWriter(fs)
             If vorStationsStructArray IsNot Nothing Then
                 For iRead As Integer = 0 To vorStationsStructArray.Length - 1
@@ -1179,7 +1182,7 @@ Public Class ASA_DataFilesWorker
         Dim targPath As String = Nothing
         targPath = ASA_Data.ASAAppPath & "NDBStations.dat"
         Try
-            Dim fs As New FileStream(targPath, FileMode.OpenOrCreate, FileAccess.Write, FileShare.Write)
+            Dim fs As New FileStream(targPath, FileMode.Create, FileAccess.Write, FileShare.Write)
             Dim bw As New BinaryWriter(fs)
             If ndbStationsStructArray IsNot Nothing Then
                 For iRead As Integer = 0 To ndbStationsStructArray.Length - 1
@@ -1379,11 +1382,11 @@ Public Class ASA_DataFilesWorker
         Dim sPath As String = Nothing
         ' Use the appropriate weather mapping file for FS9 or FSX.
         If ASA_Data.fsVersion = "FSX" Then
-            ' FSX reads wxplatformmapping.gen_edit and other versions read wxmapping.gen_edit,
-            ' both in the root of the data folder.
-            sPath = ASA_Data.ASAAppData & "wxplatformmapping.gen_edit"
+            ' FSX reads FlightSimX\wxplatformmapping.gen_edit and other versions read
+            ' FlightSim9\wxplatformmapping.gen_edit, the paths WritewxmappingEditFile writes.
+            sPath = ASA_Data.ASAAppData & "FlightSimX\wxplatformmapping.gen_edit"
         Else
-            sPath = ASA_Data.ASAAppData & "wxmapping.gen_edit"
+            sPath = ASA_Data.ASAAppData & "FlightSim9\wxplatformmapping.gen_edit"
         End If
 
         Dim wxMppingCounter As Integer
@@ -1775,7 +1778,7 @@ Public Class ASA_DataFilesWorker
 
 
         Try
-            Dim fs As New FileStream(sPath, FileMode.OpenOrCreate, FileAccess.Write, FileShare.Write)
+            Dim fs As New FileStream(sPath, FileMode.Create, FileAccess.Write, FileShare.Write)
             Dim bw As New BinaryWriter(fs)
             If wxMappingStructArray IsNot Nothing Then
                 For iRead As Integer = 0 To wxMappingStructArray.Length - 1
@@ -1881,6 +1884,7 @@ Public Class ASA_DataFilesWorker
                             ' more records than the array, the index runs past the end; the inner
                             ' Catch logs it and the rewrite stays selected.
                             If wxMappingStructArray(iCounter).Disabled = 0 Then
+                                matchFound = False
                                 DTRZ_3(0) = srin.ReadByte
                                 DTRZ_3(1) = srin.ReadByte
                                 DTRZ_3(2) = srin.ReadByte
@@ -2065,11 +2069,11 @@ Public Class ASA_DataFilesWorker
             If Not theAppPath Is Nothing Then
                 File.Copy(fs9wxmappingPath, theAppPath, True)
                 PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "FS9 wxmapping.gen replaced to " & theAppPath & " .gen", "ASA", True, True)
-                If IO.File.Exists(ASA_Data.ASAAppData & "FlightSim9\" & ASA_Data.fsVersion & "wxplatformmapping.gen_edit") Then
-                    Kill(ASA_Data.ASAAppData & "FlightSim9\" & ASA_Data.fsVersion & "wxplatformmapping.gen_edit")
+                If IO.File.Exists(ASA_Data.ASAAppData & "FlightSim9\" & "wxplatformmapping.gen_edit") Then
+                    Kill(ASA_Data.ASAAppData & "FlightSim9\" & "wxplatformmapping.gen_edit")
                 End If
-                If IO.File.Exists(ASA_Data.ASAAppData & "FlightSimX\" & ASA_Data.fsVersion & "wxplatformmapping.gen_edit") Then
-                    Kill(ASA_Data.ASAAppData & "FlightSimX\" & ASA_Data.fsVersion & "wxplatformmapping.gen_edit")
+                If IO.File.Exists(ASA_Data.ASAAppData & "FlightSimX\" & "wxplatformmapping.gen_edit") Then
+                    Kill(ASA_Data.ASAAppData & "FlightSimX\" & "wxplatformmapping.gen_edit")
                 End If
             End If
         Catch ex As Exception
