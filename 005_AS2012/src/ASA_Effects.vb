@@ -94,11 +94,11 @@ Public Class ASA_Effects
     Select Case thistemp
       Case Is <= 0
         thisalt = thisalt * 0.2
-      Case 1 To 10
+      Case Is <= 10
         thisalt = thisalt * 0.5
-      Case 11 To 20
+      Case Is <= 20
         thisalt = thisalt * 1
-      Case Is >= 21
+      Case Else
         thisalt = thisalt * 1.5
     End Select
 
@@ -124,16 +124,16 @@ Public Class ASA_Effects
     thisnewthermal.BaseAlt = FS_Elevation + SynRand.Next(400, 1000)
     thisnewthermal.UpperAlt = thisnewthermal.BaseAlt + SynRand.Next(1000, 10000)
 
-    ' The temperature factor scales the whole UpperAlt figure, not only the depth above BaseAlt.
+    ' The temperature factor scales only the depth above BaseAlt.
     Select Case thistemp
       Case Is <= 0
-        thisnewthermal.UpperAlt = thisnewthermal.UpperAlt * 0.2
-      Case 1 To 10
-        thisnewthermal.UpperAlt = thisnewthermal.UpperAlt * 0.5
-      Case 11 To 20
-        thisnewthermal.UpperAlt = thisnewthermal.UpperAlt * 1
-      Case Is >= 21
-        thisnewthermal.UpperAlt = thisnewthermal.UpperAlt * 1.5
+        thisnewthermal.UpperAlt = thisnewthermal.BaseAlt + (thisnewthermal.UpperAlt - thisnewthermal.BaseAlt) * 0.2
+      Case Is <= 10
+        thisnewthermal.UpperAlt = thisnewthermal.BaseAlt + (thisnewthermal.UpperAlt - thisnewthermal.BaseAlt) * 0.5
+      Case Is <= 20
+        thisnewthermal.UpperAlt = thisnewthermal.BaseAlt + (thisnewthermal.UpperAlt - thisnewthermal.BaseAlt) * 1
+      Case Else
+        thisnewthermal.UpperAlt = thisnewthermal.BaseAlt + (thisnewthermal.UpperAlt - thisnewthermal.BaseAlt) * 1.5
     End Select
 
     If Not TempThermalData Is Nothing Then
@@ -210,6 +210,10 @@ Public Class ASA_Effects
     Dim windtrack As Integer = 0
     thisweather = NewGetInterpolatedWx(thisnewthermal.Lat, thisnewthermal.Lon, Nothing, False, False)
 
+    If thisweather.Layers Is Nothing OrElse thisweather.Layers.Length < 12 Then
+      Exit Sub
+    End If
+
     Dim altindex As Integer = 0
 
     ' Each altitude band picks one wind layer, indices 1 to 11, so Layers needs at least 12
@@ -258,6 +262,7 @@ Public Class ASA_Effects
       ' The -180 terms cancel, leaving |heading - wind direction|. A value of 90 or less means the
       ' aircraft heads within 90° of the wind direction.
       calctrk = Math.Abs(FS_True_Heading - 180 - (windtrack - 180)) 'use all -180 in order to make the up/down vertical decision easier to read (not required though)
+      If calctrk > 180 Then calctrk = 360 - calctrk
       If calctrk <= 90 Then 'if the aircraft heading is between 180 and 90 of the wind heading, then its a downslope
         isdowndraft = False
       Else
@@ -265,6 +270,7 @@ Public Class ASA_Effects
       End If
     Else
       calctrk = Math.Abs(FS_True_Heading - 180 - (windtrack - 180))
+      If calctrk > 180 Then calctrk = 360 - calctrk
       If calctrk <= 90 Then
         isdowndraft = True
       Else 'otherwise its an updraft
@@ -398,8 +404,10 @@ Public Class ASA_Effects
         newthermstrength = 0
       Case 0 To radPoint
         newthermstrength = newthermstrength * ((relAlt * radPoint) / 100)
-      Case stopPoint To radPoint
+      Case stopPoint To 100
         newthermstrength = newthermstrength * (1 - ((relAlt - stopPoint) * (100 / (100 - stopPoint))) / 100)
+      Case Is > 100
+        newthermstrength = 0
     End Select
 
     'newthermstrength now holds the altered strength, so now let's send it to Flight Simulator
