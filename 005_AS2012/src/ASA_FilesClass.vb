@@ -83,7 +83,7 @@ Public Class ASA_FilesClass
                 If devMachine Then
                     message2 = "Program File x86(32Bit) or \Program Files\Lockheed Martin\Prepar3D v3"
                 Else
-                    message2 = "Program Files\Microsoft Games\Flight Simulator X"
+                    message2 = "Program Files\Lockheed Martin\Prepar3D v3"
                 End If
 
                 regpath = "Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files"
@@ -516,7 +516,7 @@ Public Class ASA_FilesClass
 
             Else
 
-                tpath += "My Documents\Prepar3D v3\"
+                tpath += "My Games\Prepar3D v3\"
 
             End If
 
@@ -751,6 +751,7 @@ Public Class ASA_FilesClass
                 Catch ex As Exception
 
                     HiFi_Logging.LogMessage(AppDataPath, "Invalid station extras file format in FS version " & ASA_Data.fsVersion & ".  Report this on the Yahoo User Group.", "Failure", False, True)
+                    Exit While
 
                 End Try
 
