@@ -247,8 +247,8 @@ Public Class ASA_FilesDB
                 ' FileMode.CreateNew throws if the file exists, so the old file has to be deleted
                 ' first.
                 If Dir(FSDBFile) <> String.Empty Then Kill(FSDBFile)
-                Dim fs As New FileStream(FSDBFile, FileMode.CreateNew)
-                Dim fw As New BinaryWriter(fs)
+                Using fs As New FileStream(FSDBFile, FileMode.CreateNew)
+                Using fw As New BinaryWriter(fs)
 
                 Dim SID
                 Dim Lat As Single
@@ -279,6 +279,8 @@ Public Class ASA_FilesDB
                     End If
                 Next i1
                 fw.Close() : fs.Close()
+                End Using
+                End Using
                 LogMessage(ASA_Data.ASAAppData, IIf(ASA_Data.fsVersion = "FS9", "FS9", "FSX") & " Database File Updated Successfully.", LogTypes.Critical, False, True)
                 ' The start-up notice appears only if the simulator was found running during the
                 ' wait.
@@ -383,6 +385,7 @@ Public Class ASA_FilesDB
             Try
                 key = CurrentUser.OpenSubKey("Environment", False)
                 FSPath = key.GetValue("Environment", "")
+                key.Close()
             Catch ex As Exception
                 ' Any registry failure, including a missing key, leaves the path empty. The check
                 ' below then looks for "\ElbeVelDLL.dll" at the root of the current drive.
