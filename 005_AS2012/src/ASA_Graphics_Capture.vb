@@ -52,11 +52,12 @@ Public Class ASA_Graphics_Capture
     ' Screenshot from Clipboard
     '
     Public Shared Sub GetScreenshot(ByVal captureName As String)
-        Dim g As Graphics
-        Dim srcImage As Image
+        Dim g As Graphics = Nothing
+        Dim srcImage As Image = Nothing
         Dim pic As PictureBox
+        Dim clipImage As Image = Nothing
 
-        Dim scrImage As Image
+        Dim scrImage As Image = Nothing
 
         Try
 
@@ -67,7 +68,8 @@ Public Class ASA_Graphics_Capture
             scrImage = Nothing
 
             ' We don’t need to instantiate the image. Just assign it to it's proper image control.
-            pic.Image = Clipboard.GetImage()
+            clipImage = Clipboard.GetImage()
+            pic.Image = clipImage
 
             If pic.Image IsNot Nothing Then
 
@@ -92,7 +94,7 @@ Public Class ASA_Graphics_Capture
 
                 ' The screenshot sits directly in ASASnapshotPath next to the collection folders,
                 ' named after the capture. An existing file of that name is deleted first.
-                pic.Image.Save(ASASnapshotPath & "\" & captureName & ".jpg")
+                pic.Image.Save(ASASnapshotPath & "\" & captureName & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
 
 
                 pic.Dispose()
@@ -101,7 +103,9 @@ Public Class ASA_Graphics_Capture
                 g.Dispose()
                 g = Nothing
 
+                srcImage.Dispose()
                 srcImage = Nothing
+                scrImage.Dispose()
                 scrImage = Nothing
 
             End If                                          ' screenshot  not nothing
@@ -111,6 +115,11 @@ Public Class ASA_Graphics_Capture
             ' Errors are only logged. With no image on the clipboard, nothing is saved and nothing
             ' is reported.
             LogMessage(ASAAppData, "Form_AirportDiagram/GetScreenshot: " & ex.Message)
+        Finally
+            If g IsNot Nothing Then g.Dispose()
+            If srcImage IsNot Nothing Then srcImage.Dispose()
+            If scrImage IsNot Nothing Then scrImage.Dispose()
+            If clipImage IsNot Nothing Then clipImage.Dispose()
         End Try
 
     End Sub
@@ -195,6 +204,8 @@ Public Class ASA_Graphics_Capture
                 LogMessage(ASAAppData, "Form_AirportDiagram/CaptureCurrentFSFiles: " & ex.Message)
             End Try
 
+        Else
+            CaptureTimer.Stop()
         End If
 
     End Sub
@@ -319,6 +330,7 @@ Public Class ASA_Graphics_Capture
         End If
         ' The capture timer only sees completion once this line runs.
         mCaptureComplete = mWorkerComplete
+        If mCaptureComplete = False Then CaptureTimer.Stop()
     End Sub
 
 
@@ -398,6 +410,8 @@ Public Class ASA_Graphics_Capture
 
         End If
 
+        myMsg.Dispose()
+
     End Sub
 
 
@@ -448,7 +462,6 @@ Public Class ASA_Graphics_Capture
             If captureName <> Nothing Then
 
                 mProgress = New HiFi_Util_Msg(autoScaleSize)
-                mProgress = New HiFi_Util_Msg(autoScaleSize)
                 mProgress.Title = "Installing the Base ASA Config Files"
                 mProgress.MessageIcon = HiFi_Util_Msg.eMessageIcon.eNone
                 mProgress.ProgressStyle = True
@@ -467,6 +480,8 @@ Public Class ASA_Graphics_Capture
                 InstallThread.WorkerReportsProgress = True
                 InstallThread.RunWorkerAsync()
 
+            Else
+                InstallTimer.Stop()
             End If
 
 
@@ -636,6 +651,7 @@ Public Class ASA_Graphics_Capture
 
         ' The install timer sees completion only once this line runs.
         mCaptureComplete = mWorkerComplete
+        If mCaptureComplete = False Then InstallTimer.Stop()
 
     End Sub
 
@@ -719,7 +735,7 @@ Public Class ASA_Graphics_Capture
                         ' is still cleared below, so the prompt is not offered again this session.
                         If ASA_Data.mReports IsNot Nothing Then
                             ' free old message box from memory
-                            If myMsg IsNot Nothing Then myMsg = Nothing
+                            If myMsg IsNot Nothing Then myMsg.Dispose()
 
                             myMsg = New HiFi_Util_Msg(autoScaleSize)
                             message = "Did you wish to install the latest GEPRO Texture files to your system ?"
@@ -749,6 +765,8 @@ Public Class ASA_Graphics_Capture
             End If                                  ' capture detection
 
         End If
+
+        myMsg.Dispose()
 
     End Sub
 
@@ -984,6 +1002,8 @@ Public Class ASA_Graphics_Capture
             System.IO.Directory.CreateDirectory(ASASnapshotPath & "\" & explorationFileName & "\GPS_Points")
             System.IO.Directory.CreateDirectory(ASASnapshotPath & "\" & explorationFileName & "\Rwy_Probes")
             System.IO.Directory.CreateDirectory(ASASnapshotPath & "\" & explorationFileName & "\Sim_Config")
+            System.IO.Directory.CreateDirectory(ASASnapshotPath & "\" & explorationFileName & "\Texture")
+            System.IO.Directory.CreateDirectory(ASASnapshotPath & "\" & explorationFileName & "\Earth_WX_Data")
 
             Return True
 
