@@ -379,8 +379,8 @@ Public Class ASA_Hurricanes
         ia = offset
 
 
-        x = Math.Sqrt(rs - iy) + offset2 / 2
-        y = Math.Sqrt(rs - ia) + offset / 2
+        x = Math.Sqrt(rs - iy * iy) + offset2 / 2
+        y = Math.Sqrt(rs - ia * ia) + offset / 2
 
         ' Each pass adds twelve points mirrored into all four quadrants: (±ia, ±y), (±iy, ±x) and
         ' (±x, ±iy). ia grows by rad/2 and iy by rad/4 each pass.
@@ -546,8 +546,8 @@ Public Class ASA_Hurricanes
             ia += offset
             iy += offset2
 
-            y = Math.Sqrt((rs = ia * ia) = True) + offset / 2
-            x = Math.Sqrt((rs = ia * ia) = True) + offset2 / 2
+            y = Math.Sqrt(rs - ia * ia) + offset / 2
+            x = Math.Sqrt(rs - iy * iy) + offset2 / 2
 
         End While
 
