@@ -32,11 +32,11 @@ Public Class ASA_InitialiseFSInterface
                 End If
 
                 If ProblemFlag = False Then
-                    ' The minor part must be at least 7, and at exactly 7 the build must be at
-                    ' least 5.
-                    If ModuleVersion.FileMinorPart < 7 Then
+                    ' At major part 3 the minor part must be at least 7, and at exactly 7 the
+                    ' build must be at least 5.
+                    If ModuleVersion.FileMajorPart = 3 AndAlso ModuleVersion.FileMinorPart < 7 Then
                         ProblemFlag = True
-                    ElseIf ModuleVersion.FileMinorPart = 7 And ModuleVersion.FileBuildPart < 5 Then
+                    ElseIf ModuleVersion.FileMajorPart = 3 AndAlso ModuleVersion.FileMinorPart = 7 And ModuleVersion.FileBuildPart < 5 Then
                         ProblemFlag = True
                     End If
                 End If
