@@ -273,6 +273,7 @@ Public Class ASA_Interpolation
                 ' reporting station is also the nearest one, the two terms cancel.
                 Dim htoffset As Integer = CInt(Station.IndexedStationData(InterpVals.LIndex).StationData(InterpVals.SIndex).ElevationM)
                 If (Not InterpVals.Clouds Is Nothing) Then
+                    InterpVals.Clouds = CType(InterpVals.Clouds.Clone(), Weather.CloudType())
                     For c As Integer = 0 To UBound(InterpVals.Clouds)
                         Dim bfl As Integer = InterpVals.Clouds(c).BaseAltitudeFT + AvMath.Conversion.MetersToFeet(htoffset)
                         Dim bagl As Integer = bfl - AvMath.Conversion.MetersToFeet(ElevM)
@@ -812,7 +813,10 @@ Public Class ASA_Interpolation
                         Dim htstart As Integer = CInt(Int(elevft / 100) * 100)
                         If usehurr > -1 Then
                             Try
-                                newwx.Clouds = quadwx(usehurr).SurfaceData.Clouds 'EXPERIMENTAL
+                                If cl = 0 Then
+                                    newwx.Clouds = quadwx(usehurr).SurfaceData.Clouds 'EXPERIMENTAL
+                                    If newwx.Clouds IsNot Nothing Then newwx.Clouds = CType(newwx.Clouds.Clone(), Weather.CloudType())
+                                End If
                             Catch ex As Exception
                                 Dim tempss As Integer = 0
                             End Try
