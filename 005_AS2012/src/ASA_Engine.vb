@@ -803,6 +803,7 @@ Public Class ASA_Engine
             ASA_Data.mMainUI.Controls.Add(ASA_Data.mMap)
             ASA_Data.mMap.LoadWeather()
             ASA_Data.mMap.WeatherMap_UI_Loadit(noseek)
+            If ASA_Data.ASAOptions.SavedZoomLevel >= 0 Then ASA_Data.mMap.ZoomBar.Value = ASA_Data.ASAOptions.SavedZoomLevel
         End If
     End Sub
 

@@ -7,6 +7,7 @@ Public Class ASA_Options
 
     Private pOptionsFilePath As String = Nothing
     Private pConfigFilePath As String = Nothing
+    Public SavedZoomLevel As Integer = -1
 
     Public Structure OptionItemsStruct
         Dim Name As String
@@ -37,12 +38,12 @@ Public Class ASA_Options
         If pOptionsFilePath Is Nothing Then Exit Sub
         If currOptionsFile Is Nothing Then Exit Sub
         'First, make sure optsataus file exists
-        If File.Exists(pOptionsFilePath & currOptionsFile & ".ini") = False Then
+        If File.Exists(pOptionsFilePath & "\" & currOptionsFile & ".ini") = False Then
             DefaultOptions()
         End If
 
 
-        If Dir(pOptionsFilePath, vbNormal) = String.Empty Then Exit Sub
+        If File.Exists(pOptionsFilePath & "\" & currOptionsFile & ".ini") = False Then Exit Sub
 
         Try
             fnum = FreeFile()
@@ -159,6 +160,7 @@ Public Class ASA_Options
 
             FileClose(fnum)
         Catch excp As Exception
+            LogMessage(ASAAppData, "Config Saving Problem: " & excp.Message)
         End Try
     End Sub
 
@@ -167,8 +169,8 @@ Public Class ASA_Options
         If currOptionsFile Is Nothing Then Exit Sub
         If pOptions Is Nothing Then Exit Sub
 
+        Dim fnum As Integer = 0
         Try
-            Dim fnum As Integer
             Dim i As Integer
             fnum = FreeFile()
             FileOpen(fnum, pOptionsFilePath & "\" & currOptionsFile & ".ini", OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
@@ -182,6 +184,8 @@ Public Class ASA_Options
             FileClose(fnum)
 
         Catch excp As Exception
+            LogMessage(ASAAppData, "Options Saving Problem: " & excp.Message)
+            If fnum > 0 Then FileClose(fnum)
         End Try
 
 
@@ -278,8 +282,8 @@ Public Class ASA_Options
 
         IsFsX = False
 
+        Dim rKeyx As Microsoft.Win32.RegistryKey = Nothing
         Try
-            Dim rKeyx As Microsoft.Win32.RegistryKey
 
             ' If the key or one of these values is missing, this probe throws and the key is
             ' created with CreateSubKey below.
@@ -291,6 +295,7 @@ Public Class ASA_Options
             rKeyx.Close()
         Catch e As Exception
             IsFsX = False
+            If rKeyx IsNot Nothing Then rKeyx.Close()
         End Try
 
         rKey = Nothing
@@ -373,7 +378,7 @@ Public Class ASA_Options
         Dim yPos As Integer
         Dim intval As Integer
         Dim intspd As Integer
-        Dim dKey As RegistryKey
+        Dim dKey As RegistryKey = Nothing
         Dim sVal As String
         'Load registry values and set saved preferences
 
@@ -446,8 +451,11 @@ Public Class ASA_Options
             intval = dKey.GetValue("SyncRealTime", 0)
             If intval = 0 Then mMainUI.opt_SyncReal.Checked = False Else mMainUI.opt_SyncReal.Checked = True
 
-            intval = dKey.GetValue("ZoomLevel", 0)
+            ' The map is made later, by LoadMapControl, which applies the saved zoom.
+            SavedZoomLevel = dKey.GetValue("ZoomLevel", -1)
         Catch e As Exception
+        Finally
+            If dKey IsNot Nothing Then dKey.Close()
         End Try
 
     End Sub
