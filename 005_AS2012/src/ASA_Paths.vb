@@ -70,7 +70,7 @@ Public Class ASA_Paths
                 If Not myKey Is Nothing Then
                     FSXInst = myKey.GetValue(g.av(1018837670), Nothing)
                 End If
-                myKey.Close()
+                If Not myKey Is Nothing Then myKey.Close()
                 If Not FSXInst Is Nothing Then
                     FSX_MSCE_Installed = True
                 End If
@@ -91,7 +91,7 @@ Public Class ASA_Paths
                 If Not myKey Is Nothing Then
                     FSXInst = myKey.GetValue(g.av(1018837663), Nothing)
                 End If
-                myKey.Close()
+                If Not myKey Is Nothing Then myKey.Close()
                 If Not FSXInst Is Nothing Then
                     P3D_Installed = True
                 End If
@@ -169,7 +169,7 @@ Public Class ASA_Paths
             Dim ppkey As RegistryKey
             ' Writes back to the same key read at startup, so next time the stored path picks the
             ' simulator without asking.
-            ppkey = Registry.CurrentUser.OpenSubKey(g.av(1018835503), True)
+            ppkey = Registry.CurrentUser.CreateSubKey(g.av(1018835503))
             ppkey.SetValue(g.av(1018847691), ASA_Data.FSXPath, RegistryValueKind.String)
             ppkey.SetValue(g.av(1018847407), ASA_Data.FSXAppDataPath, RegistryValueKind.String)
             ppkey.Close()
