@@ -63,6 +63,7 @@ Public Class ASA_SCAccess
     Public Shared AddLock As Boolean = False
     Public Shared RemoveLock As Boolean = False
     Public Shared ReadLock As Boolean = False
+    Private Shared ReadOnly QueueSync As New Object()
     Public Shared DWC_Dir As Integer = 0
     Public Shared DWC_Speed As Integer = 0
     Public Shared DVC_Vis As Single = 0
@@ -99,14 +100,19 @@ Public Class ASA_SCAccess
             End If
         End While
     End Sub
+    Private Shared Sub SetLockFlag(ByRef LockFlag As Boolean, ByVal receiveflag As Boolean)
+        SyncLock QueueSync
+            WaitForFreeLock(receiveflag)
+            LockFlag = True
+        End SyncLock
+    End Sub
     ''' <summary>
     ''' PriorityHigh is set from TopPriority and the queue length, overwriting whatever the caller
     ''' put in it.
     ''' </summary>
     Public Shared Sub Add_To_Queue(ByVal InItem As SCQueueStruct, Optional ByVal TopPriority As Boolean = False)
         Try
-            WaitForFreeLock(False)
-            AddLock = True
+            SetLockFlag(AddLock, False)
             ' IDs rise by 0.0000001 per added item, so the Nth item gets about N × 0.0000001; 10
             ' items give about 0.000001.
             RunningIDTotal = RunningIDTotal + 0.0000001
@@ -135,8 +141,7 @@ Public Class ASA_SCAccess
     End Sub
     Public Shared Sub Remove_From_Queue(ByVal index As Integer)
         Try
-            WaitForFreeLock(True)
-            RemoveLock = True
+            SetLockFlag(RemoveLock, True)
             SCQueue.RemoveAt(index)
             RemoveLock = False
         Catch ex As Exception
@@ -172,8 +177,7 @@ Public Class ASA_SCAccess
         Do Until SCQueue.Count = 0
             Try
                 InsertBack = False
-                WaitForFreeLock(True)
-                ReadLock = True
+                SetLockFlag(ReadLock, True)
                 Select Case SCQueue(0).QType
                     Case Qtypes.SendThermal
                         Select Case ASA_Data.fsVersion
@@ -242,13 +246,16 @@ Public Class ASA_SCAccess
                             Case "FS9"
                                 If ASA_Data.FS_Connected = True Then
                                     Dim Waited As Integer = 0
-                                    ' ReadLock stays set during this wait, so Add_To_Queue callers
-                                    ' block for up to about 10 seconds (10 sleeps of 1000 ms). The
-                                    ' wait message is logged once, on the first pass.
+                                    ' ReadLock is released during each sleep and taken again
+                                    ' afterwards, so Add_To_Queue callers are not held for this
+                                    ' wait (10 sleeps of 1000 ms). The wait message is logged
+                                    ' once, on the first pass.
                                     While ASA_Data.FS_SimIsRunning = False And Waited < 10
                                         If Waited = 0 Then PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "**Wait for FS** (write weather)", "_DebugMessageBox.txt", True)
                                         Waited = Waited + 1
+                                        ReadLock = False
                                         Thread.Sleep(1000)
+                                        SetLockFlag(ReadLock, True)
                                     End While
                                     If ASA_Data.FS_SimIsRunning = True Then
                                         Dim EffectNearStations As Boolean = CBool(ASA_Data.ASAOptions(60))
@@ -369,9 +376,8 @@ Public Class ASA_SCAccess
                 ReadLock = False
                 PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Flight Sim Issue:" & ex.Message & "--X-- Restart FS --X--", "_DebugMessageBox.txt", False)
                 Thread.Sleep(50)
-                ' A failing item is removed here without Remove_From_Queue's lock wait, and it is
-                ' not retried.
-                SCQueue.RemoveAt(0)
+                ' A failing item is removed here through Remove_From_Queue, and it is not retried.
+                Remove_From_Queue(0)
             End Try
             ' DisableRepeatingWeather is only ever set True in this method, so for FS9 this
             ' branch is always taken. The simulator is then pumped at most once every 5 seconds,
