@@ -90,8 +90,8 @@ Public Class ASA_Smoothing
         If waypointDist > 10.0F And waypointDist Mod 10.0F > 0.0F Then
             stationcount = stationcount + 1
         End If
-        ' For a leg of 10 or less that rounds to 0 stations, e.g. 4, this divides by zero without
-        ' an exception and the loop below does not run.
+        ' A leg that rounds to 0 stations, e.g. 4, still gets one station at its far end.
+        If stationcount < 1 Then stationcount = 1
         modulus = waypointDist / stationcount
 
         ' pi / 10800 is one arc-minute in radians, so the spacing is taken as nautical miles on
@@ -594,9 +594,9 @@ Public Class ASA_Smoothing
         Else
             windiv_rate = 0.7
         End If
-        ' The target is refreshed on every sixth call, once vctr reaches vlmt. Between refreshes
-        ' the easing below still runs.
-        If vctr >= vlmt Then
+        ' The target is refreshed on the first call and on every sixth call, once vctr reaches
+        ' vlmt. Between refreshes the easing below still runs.
+        If vctr >= vlmt Or firstsetv = True Then
             vctr = 0
             thiswx = ASA_Interpolation.NewGetInterpolatedWx(FS_Latitude, FS_Longitude, WorldData.Station.ClosestStations.Closest.ICAOID, False, False)
             '***
