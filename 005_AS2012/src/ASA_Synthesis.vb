@@ -271,6 +271,7 @@ Public Class ASA_Synthesis
                             If tp > 2000 Then tp = 2000
                             inwx.Clouds(0).Coverage = 8
                             inwx.Clouds(0).ThicknessFT = (tp) - 10
+                            If inwx.Clouds(0).ThicknessFT < 1 Then inwx.Clouds(0).ThicknessFT = 1
                             If nofogpref Then
                                 inwx.Clouds(0).TypeCloud = 8
                             Else
@@ -315,10 +316,10 @@ Public Class ASA_Synthesis
         Dim Cloud_First_upperlimit As Integer = 4
         If to_CAVOKCloudGeneration > 0 Then
             ' Example: a setting of 30 lets rolls 0–29 through, a 30% chance. A failed roll
-            ' returns here, before the CAVOK visibility and thunderstorm handling at the end.
-            If SynRand.Next(0, 100) >= to_CAVOKCloudGeneration Then Return inwx
+            ' skips generation, but not the CAVOK visibility and thunderstorm handling at the end.
+            Dim genroll As Boolean = SynRand.Next(0, 100) < to_CAVOKCloudGeneration
             ' continue with generation.
-            If inwx.SourceStrings.METAR_IsCAVOK Then
+            If inwx.SourceStrings.METAR_IsCAVOK And genroll Then
                 ' Any clouds decoded for a CAVOK report are discarded before generation.
                 Erase inwx.Clouds
                 ' select the lower and upper limits for number of clouds based on the cloud probability option setting.
@@ -935,7 +936,7 @@ Public Class ASA_Synthesis
 
         If Not inwx.Clouds Is Nothing Then
             ' cirrus thicknesses are fixed. 
-            Dim rp As New Random
+            Dim rp As Random = SynRand
             For cloudi As Long = 0 To UBound(inwx.Clouds)
                 ' set cloud thickness for cirrus - fixed at between 20 and 200 feet.
                 Select Case inwx.Clouds(cloudi).TypeCloud
@@ -1278,18 +1279,18 @@ Public Class ASA_Synthesis
                         iciprob = 0
                     Case 0 To 5
                         iciprob = 5
-                    Case -5 To -1
+                    Case -5 To 0
                         iciprob = 7
                     Case Else
                         iciprob = 0
                 End Select
 
                 ' if cumulonimbus just set top layer to maximum icing.
-                If inwx.Clouds(0).TypeCloud = WorldData.Weather.CloudTypes.ctCumulonimbus Then
+                If inwx.Clouds(i).TypeCloud = WorldData.Weather.CloudTypes.ctCumulonimbus Then
                     iciprob = 10
                 End If
                 ' dont set icing on top of cirrus layers.
-                If inwx.Clouds(0).TypeCloud = WorldData.Weather.CloudTypes.ctCirrus Then
+                If inwx.Clouds(i).TypeCloud = WorldData.Weather.CloudTypes.ctCirrus Then
                     iciprob = 0
                 End If
 
