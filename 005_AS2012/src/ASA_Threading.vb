@@ -110,8 +110,8 @@ Public Class ASA_Threading
         End While
 
         ' Reached only after ForceShutDown. Forms are disposed first, then each worker is aborted
-        ' and its field cleared. All steps share one Try, so an exception skips every step after
-        ' it.
+        ' and its field cleared; this thread itself ends by returning, and wxt stays set for
+        ' ASA_Engine.CleanUp. All steps share one Try, so an exception skips every step after it.
         Try
 
             If Not mOptions Is Nothing Then mOptions.Dispose()
@@ -146,8 +146,8 @@ Public Class ASA_Threading
             If Not omt Is Nothing Then omt = Nothing
             If scq.IsAlive Then scq.Abort()
             If Not scq Is Nothing Then scq = Nothing
-            If wxt.IsAlive Then wxt.Abort()
-            If Not wxt Is Nothing Then wxt = Nothing
+            If wxt.IsAlive AndAlso Not wxt Is Thread.CurrentThread Then wxt.Abort()
+            If Not wxt Is Nothing AndAlso Not wxt Is Thread.CurrentThread Then wxt = Nothing
 
             If Not mMainUI.IsDisposed Then
                 mMainUI.Close()
@@ -271,7 +271,7 @@ Public Class ASA_Threading
             ' StartDB is local, so a start request never carries over to the next pass.
             If StartDB = True Then
                 StartDB = False
-                Start_SynthesisThread()
+                If syt Is Nothing OrElse (syt.ThreadState And ThreadState.Unstarted) <> 0 Then Start_SynthesisThread()
                 HiFi_Logging.LogMessage(ASAAppData, g.av(1018861274), g.av(1018827939), True, True)
             End If
             Thread.Sleep(1000)
