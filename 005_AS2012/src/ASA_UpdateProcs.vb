@@ -44,6 +44,8 @@ Public Class ASA_UpdateProcs
         End If
 
 
+        If FS_Latitude = 0 And FS_Longitude = 0 Then Exit Sub
+
         ' Seed from the first real fix so it isn't read as a jump from 0,0.
         If LastLat = 0 And LastLon = 0 Then
             If FS_Latitude <> 0 Or FS_Longitude <> 0 Then
