@@ -1,6 +1,7 @@
 Public Class ASA_WakeSimulation
     Public Shared WakeData() As AllType = Nothing
     Public Shared tempwakedata() As AllType = Nothing
+    Private Shared LastSinkTime As Date
 
     Public Structure WWPtype
 
@@ -115,13 +116,13 @@ Public Class ASA_WakeSimulation
                         If intensity < 0 Then intensity = 0
                         If intensity > 10 Then intensity = 10
 
-                        ' Returns at the first point inside the zone even when intensity is 0, so
-                        ' no other point is tried on this pass.
-                        If intensity <= 0 Then Exit Sub
+                        ' A point inside the zone with intensity 0 is skipped, so the other
+                        ' points are still tried on this pass.
+                        If intensity > 0 Then
+                            ASA_Effects.Activate_Wake_Effect(intensity)
 
-                        ASA_Effects.Activate_Wake_Effect(intensity)
-
-                        Exit Sub 'Only one hit needed :)
+                            Exit Sub 'Only one hit needed :)
+                        End If
                     End If
 
                 Next
@@ -195,6 +196,8 @@ Public Class ASA_WakeSimulation
 
         'Keep only the recent points and let them sink
 
+        Dim secsincesink As Long = DateDiff(DateInterval.Second, LastSinkTime, Date.Now, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+        LastSinkTime = Date.Now
         Dim conedr As Integer
         If WakeData Is Nothing = False Then
             For conedr = 0 To UBound(WakeData)
@@ -218,12 +221,12 @@ Public Class ASA_WakeSimulation
                                 .SampleTime = WakeData(conedr).Points(confour).SampleTime
                             End With
                             Dim sectimepassed As Integer = DateDiff(DateInterval.Second, newwake(UBound(newwake)).SampleTime, Date.Now, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
-                            Dim mintimepassed As Single = sectimepassed / 60
+                            Dim mintimepassed As Single = Math.Min(sectimepassed, secsincesink) / 60
 
                             'Sink rate scales with the aircraft weight
                             Dim maxlen As Single = (WakeData(conedr).Weight / 500000) * 300
 
-                            Dim newalt As Single = (newwake(UBound(newwake)).Altitude - maxlen)
+                            Dim newalt As Single = (newwake(UBound(newwake)).Altitude - maxlen * mintimepassed)
 
                             ' Points never sink below FS_Elevation plus 15.
                             If newalt < ASA_Data.FS_Elevation + 15 Then newalt = ASA_Data.FS_Elevation + 15
