@@ -114,8 +114,10 @@ Public Class ASA_WxInfluenced
                 Vals.SurfaceWindSpeed = CInt(WxData.Layers(0).SpeedKT / 50 * 10)
                 If Vals.SurfaceWindSpeed > 10 Then Vals.SurfaceWindSpeed = 10
                 ' Layer 6 is treated as aloft, where 100 knots maps to 10 before the cap.
-                Vals.AloftWindSpeed = CInt(WxData.Layers(6).SpeedKT / 100 * 10)
-                If Vals.AloftWindSpeed > 10 Then Vals.AloftWindSpeed = 10
+                If WxData.Layers.Length > 6 Then
+                    Vals.AloftWindSpeed = CInt(WxData.Layers(6).SpeedKT / 100 * 10)
+                    If Vals.AloftWindSpeed > 10 Then Vals.AloftWindSpeed = 10
+                End If
 
                 ' Only one of rain or snow can be set, since there is a single precip type. A rate
                 ' of 5 maps to 10; for example, 2.5 gives 5.
@@ -296,7 +298,7 @@ Public Class ASA_WxInfluenced
 
             AvailableCount = AvailableNumbers.Length
             SelectedNumber = RandomizeSingleNumber(AvailableCount)
-            TempNumbers(CountRand) = If(SelectedNumber > 0, AvailableNumbers(SelectedNumber - 1), AvailableNumbers(SelectedNumber))
+            TempNumbers(CountRand) = AvailableNumbers(SelectedNumber)
 
 
             ' When one number is left it is the final pick, so the pool is not rebuilt.
@@ -451,7 +453,7 @@ Public Class ASA_WxInfluenced
             Dim linkTexFile As String = regGEPROPath & stringtable.LinkTex
             If File.Exists(linkTexFile) Then
                 Dim NewProcess As New System.Diagnostics.Process
-                NewProcess.StartInfo.UseShellExecute = False
+                NewProcess.StartInfo.UseShellExecute = True
                 NewProcess.StartInfo.Verb = stringtable.runas
                 NewProcess.StartInfo.FileName = linkTexFile
                 NewProcess.StartInfo.Arguments = Args
