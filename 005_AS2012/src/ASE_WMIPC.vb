@@ -254,6 +254,7 @@ Public Class ASE_WMIPC
         'Build the struct
         sendStruct = New IPCStruct
 
+        Free_Mem()
         ipcToReceiver = AllocHGlobal(SizeOf(sendStruct))
         lpDataPtr = AllocHGlobal(SizeOf(ipcStruct_Data))
         StructureToPtr(ipcStruct_Data, lpDataPtr, True)
@@ -305,6 +306,8 @@ Public Class ASE_WMIPC
         'call this at app deinit
         FreeHGlobal(FreeMemPtr1)
         FreeHGlobal(FreeMemPtr2)
+        FreeMemPtr1 = IntPtr.Zero
+        FreeMemPtr2 = IntPtr.Zero
     End Sub
     Public Sub Init_IPC()
         hServerWnd = CreateCommunicationWindowServer()
