@@ -291,11 +291,13 @@ Partial Public Class Briefing_Control
         Dim g As Graphics = ex.Graphics
 
         ' Draw the background with the fixed background color.
-        g.FillRectangle(New SolidBrush(dataGridView.ColumnHeadersDefaultCellStyle.BackColor), ex.CellBounds)
+        Using backBrush As New SolidBrush(dataGridView.ColumnHeadersDefaultCellStyle.BackColor)
+            g.FillRectangle(backBrush, ex.CellBounds)
+        End Using
 
         ' Draw the background image.
         If Not backgroundImage Is Nothing Then
-            g.DrawImage(backgroundImage, ex.CellBounds.X, ex.CellBounds.Y, ex.ClipBounds.Width, ex.CellBounds.Height)
+            g.DrawImage(backgroundImage, ex.CellBounds.X, ex.CellBounds.Y, ex.CellBounds.Width, ex.CellBounds.Height)
         End If
 
         ' If the contents of the cell is empty, then exit.
@@ -340,7 +342,9 @@ Partial Public Class Briefing_Control
 
             ' Draw the cell contents.
             With dataGridView.ColumnHeadersDefaultCellStyle
-                g.DrawString(ex.Value.ToString, .Font, New SolidBrush(.ForeColor), ex.CellBounds, stringFormat)
+                Using textBrush As New SolidBrush(.ForeColor)
+                    g.DrawString(ex.Value.ToString, .Font, textBrush, ex.CellBounds, stringFormat)
+                End Using
             End With
 
         End Using
