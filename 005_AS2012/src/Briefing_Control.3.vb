@@ -510,7 +510,7 @@ Skip_Metar:
 
                 'Convert back to decimal
                 Dim WindHW As Single = AvMath.Conversion.LLRadiansToDecimal(LWindHWr)
-                wp(Counter).HW = CInt(-WindHW)
+                wp(Counter).HW = CInt(WindHW)
 
                 ' Legs ending at a node with the alternate's ID stay out of the headwind and
                 ' temperature totals used for the averages.
@@ -610,12 +610,12 @@ Skip_Metar:
                 'Add TOC
                 'Make its distance the remaining climb distance from the previous node
                 wp2(TOCptr).Dist = TOC_MHTF - CD
-                wp2(TOCptr).GS = Calculate_GroundSpeed(wp(TOCptr).TrueCourse, TOC_GS, wp(TOCptr).WindDir, wp(TOCptr).WindSpeed)
+                wp2(TOCptr).GS = Calculate_GroundSpeed(wp(TOCptr).TrueCourse, TOC_GS, wp(TOCptr - 1).WindDir, wp(TOCptr - 1).WindSpeed)
                 wp2(TOCptr).ETE = CInt(Int(wp2(TOCptr).Dist / wp2(TOCptr).GS * 60))
                 wp2(TOCptr).HW = wp(TOCptr).HW
                 wp2(TOCptr).ID = "TOC"
 
-                Dim TOCpoint As LLFuncs.LLCoords = Calculate_RNAVCoords(wp(TOCptr - 1).Lat, wp(TOCptr - 1).Lon, TOC_MHTF, wp(TOCptr - 1).TrueCourse)
+                Dim TOCpoint As LLFuncs.LLCoords = Calculate_RNAVCoords(wp(TOCptr - 1).Lat, wp(TOCptr - 1).Lon, TOC_MHTF - CD, wp(TOCptr).TrueCourse)
                 wp2(TOCptr).Lat = TOCpoint.latitude
                 wp2(TOCptr).Lon = TOCpoint.longitude
                 wp2(TOCptr).MagCourse = wp(TOCptr).MagCourse
@@ -625,7 +625,7 @@ Skip_Metar:
                 wp2(TOCptr).WindDir = wp(TOCptr).WindDir
                 wp2(TOCptr).WindSpeed = wp(TOCptr).WindSpeed
                 wp2(TOCptr).Temp = wp(TOCptr).Temp
-                wp2(TOCptr).MHTF = CInt(Calculate_HTF(wp2(TOCptr).TrueCourse, wp2(TOCptr).TAS, wp2(TOCptr).WindDir, wp2(TOCptr).WindSpeed) - wp2(TOCptr).MagVar)
+                wp2(TOCptr).MHTF = CInt(Calculate_HTF(wp2(TOCptr).TrueCourse, wp2(TOCptr).TAS, wp(TOCptr - 1).WindDir, wp(TOCptr - 1).WindSpeed) - wp2(TOCptr).MagVar)
 
                 'Ensure -ve MHTF converted to +ve
                 If wp2(TOCptr).MHTF < 0 Then wp2(TOCptr).MHTF += 360
@@ -706,7 +706,7 @@ Skip_Metar:
                 wp3(TODptr).HW = wp(TODptr).HW
                 wp3(TODptr).ID = "TOD"
 
-                Dim TODpoint As LLFuncs.LLCoords = Calculate_RNAVCoords(wp(TODptr - 1).Lat, wp(TODptr - 1).Lon, TOC_MHTF, wp(TODptr - 1).TrueCourse)
+                Dim TODpoint As LLFuncs.LLCoords = Calculate_RNAVCoords(wp(TODptr - 1).Lat, wp(TODptr - 1).Lon, CurrentDistance - (TOC_MHTF - CD2), wp(TODptr).TrueCourse)
                 wp3(TODptr).Lat = TODpoint.latitude
                 wp3(TODptr).Lon = TODpoint.longitude
                 wp3(TODptr).MagCourse = wp(TODptr).MagCourse
