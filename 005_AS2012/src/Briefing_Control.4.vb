@@ -40,25 +40,24 @@ Partial Public Class Briefing_Control
     ''' <summary>
     ''' Draws the footer block inside the bottom margin: footer text and print time 7 units below
     ''' the margin, the page index 31 units below. j is the number of rows printed on the page and
-    ''' must be above zero.
+    ''' must be above zero on every page but the final one.
     ''' </summary>
     Private Sub PrintImage(ByVal e As PrintPageEventArgs, ByVal j As Integer)
 
         Dim PageIndex As String
 
-        ' 50 rows at 20 per page gives Ceiling(2.5) = 3, reduced to 2 by the next step; a single
-        ' page stays at 1.
-        Dim PageCount As Integer = CInt(Math.Ceiling(AS_BriefingDataGrid.Rows.Count / j))
+        ' 50 rows at 20 per page gives Ceiling(2.5) = 3; the final page uses its own page number.
+        Dim PageCount As Integer = CurPage
 
-        If PageCount > 1 Then
+        If AS_BriefingDataGrid_Print_Row < AS_BriefingDataGrid.Rows.Count Then
 
-            PageCount = PageCount - 1
+            PageCount = CInt(Math.Ceiling(AS_BriefingDataGrid.Rows.Count / j))
 
         End If
 
         PageIndex = CurPage.ToString & " of " & PageCount.ToString
 
-        e.Graphics.DrawString(BriefingFooter, AS_BriefingDataGrid.Font, Brushes.Black, e.MarginBounds.Left + (e.MarginBounds.Width - e.Graphics.MeasureString(PageIndex, AS_BriefingDataGrid.Font, e.MarginBounds.Width).Width), e.MarginBounds.Top + e.MarginBounds.Height + 7)
+        e.Graphics.DrawString(BriefingFooter, AS_BriefingDataGrid.Font, Brushes.Black, e.MarginBounds.Left + (e.MarginBounds.Width - e.Graphics.MeasureString(BriefingFooter, AS_BriefingDataGrid.Font, e.MarginBounds.Width).Width), e.MarginBounds.Top + e.MarginBounds.Height + 7)
 
         e.Graphics.DrawString(DateAndTime.Now.ToLongDateString & " " & DateAndTime.Now.ToShortTimeString, AS_BriefingDataGrid.Font, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top + e.MarginBounds.Height + 7)
 
@@ -90,7 +89,7 @@ Partial Public Class Briefing_Control
 
                             Dim m As Integer = l
 
-                            Do While m > 8
+                            Do While m >= 8
 
                                 m = m - 8
 
@@ -191,6 +190,8 @@ Partial Public Class Briefing_Control
             mGeneralMessage.MessageIcon = PeldaTo.DraroFen_Util_Msg.eMessageIcon.Exclamation
 
             mGeneralMessage.ShowDialog()
+
+            mGeneralMessage.Dispose()
 
             Exit Sub
 
@@ -346,6 +347,8 @@ Partial Public Class Briefing_Control
         ' cancelled.
         ASA_Data.PlanSpeed = fpUI.mPlanSpeed
 
+        fpUI.Dispose()
+
         If FlightPlan.FlightPlanCancelled = True Then
 
             Exit Sub
@@ -458,6 +461,12 @@ Partial Public Class Briefing_Control
 
         'A left-justified StringFormat object
         'used for left-aligning data in the cells.
+
+        If sfLeft IsNot Nothing Then sfLeft.Dispose()
+        If sfCenter IsNot Nothing Then sfCenter.Dispose()
+        If btnCell IsNot Nothing Then btnCell.Dispose()
+        If cbCell IsNot Nothing Then cbCell.Dispose()
+        If cmbCell IsNot Nothing Then cmbCell.Dispose()
 
         sfLeft = New StringFormat()
         sfLeft.Alignment = StringAlignment.Near
@@ -575,7 +584,7 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
             ' Checked before the row is drawn. The row index is not advanced, so a row that does
             ' not fit starts the next page.
-            If RowTop + CellHeight >= e.MarginBounds.Height + e.MarginBounds.Top Then
+            If RowTop + CellHeight * 2 > e.MarginBounds.Height + e.MarginBounds.Top Then
 
                 PrintImage(e, RowsOnPage)
 
@@ -592,10 +601,13 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
             If NewPage = True Then
 
                 ' The title sits above the top margin and is repeated on every page.
+                Dim TitleFont As New Font(AS_BriefingDataGrid.Font, FontStyle.Bold)
+
                 e.Graphics.DrawString(BriefingTitle,
-                New Font(AS_BriefingDataGrid.Font, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top -
-                e.Graphics.MeasureString(BriefingTitle, New Font(AS_BriefingDataGrid.Font,
-                FontStyle.Bold), e.MarginBounds.Width).Height - 13)
+                TitleFont, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top -
+                e.Graphics.MeasureString(BriefingTitle, TitleFont, e.MarginBounds.Width).Height - 13)
+
+                TitleFont.Dispose()
 
                 ' Headers take the first CellHeight slot at the top margin, and data rows follow
                 ' below.
@@ -606,13 +618,13 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
                 'These are the headers for the columns
                 For Each GridColumn As DataGridViewColumn In AS_BriefingDataGrid.Columns
 
-                    e.Graphics.FillRectangle(New SolidBrush(Color.LightGray),
+                    e.Graphics.FillRectangle(Brushes.LightGray,
                     New Rectangle(CInt(columnLefts(ColumnIndex)), RowTop, CInt(columnWidths(ColumnIndex)), CellHeight))
 
                     e.Graphics.DrawRectangle(Pens.Black,
                     New Rectangle(CInt(columnLefts(ColumnIndex)), RowTop, CInt(columnWidths(ColumnIndex)), CellHeight))
 
-                    e.Graphics.DrawString(GridColumn.HeaderText, GridColumn.InheritedStyle.Font, New SolidBrush(Color.Black),
+                    e.Graphics.DrawString(GridColumn.HeaderText, GridColumn.InheritedStyle.Font, Brushes.Black,
                     New RectangleF(CSng(columnLefts(ColumnIndex)), RowTop, CSng(columnWidths(ColumnIndex)), CellHeight), sfLeft)
 
                     ColumnIndex += 1
@@ -637,7 +649,7 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
                     If Not Cel.Value Is Nothing Then
 
-                        e.Graphics.DrawString(Cel.Value.ToString, Cel.InheritedStyle.Font, New SolidBrush(Color.Black),
+                        e.Graphics.DrawString(Cel.Value.ToString, Cel.InheritedStyle.Font, Brushes.Black,
                         New RectangleF(CSng(columnLefts(ColumnIndex)), RowTop, CSng(columnWidths(ColumnIndex)), CellHeight), sfLeft)
 
                     End If
@@ -653,6 +665,8 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
                     btnCell.DrawToBitmap(ButtonBmp, New Rectangle(0, 0, ButtonBmp.Width, ButtonBmp.Height))
 
                     e.Graphics.DrawImage(ButtonBmp, New Point(CInt(columnLefts(ColumnIndex)), RowTop))
+
+                    ButtonBmp.Dispose()
 
                 ElseIf columnTypes(ColumnIndex) Is GetType(DataGridViewCheckBoxColumn) Then
 
@@ -672,6 +686,10 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
                     e.Graphics.DrawImage(CheckBoxBmp, New Point(CInt(columnLefts(ColumnIndex)), RowTop))
 
+                    CheckBoxGraphics.Dispose()
+
+                    CheckBoxBmp.Dispose()
+
                 ElseIf columnTypes(ColumnIndex) Is GetType(DataGridViewComboBoxColumn) Then
 
                     cmbCell.Size = New Size(CInt(columnWidths(ColumnIndex)), CellHeight)
@@ -682,9 +700,11 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
                     e.Graphics.DrawImage(ComboBoxBmp, New Point(CInt(columnLefts(ColumnIndex)), RowTop))
 
+                    ComboBoxBmp.Dispose()
+
                     ' The text rectangle is 16 units narrower than the cell, keeping the text
                     ' clear of the combo's right edge.
-                    e.Graphics.DrawString(Cel.Value.ToString, Cel.InheritedStyle.Font, New SolidBrush(Color.Black),
+                    e.Graphics.DrawString(Cel.Value.ToString, Cel.InheritedStyle.Font, Brushes.Black,
                     New RectangleF(CSng(columnLefts(ColumnIndex) + 1), RowTop, CSng(columnWidths(ColumnIndex) - 16), CellHeight), sfCenter)
 
                 ElseIf columnTypes(ColumnIndex) Is GetType(DataGridViewImageColumn) Then
