@@ -57,9 +57,13 @@ Partial Public Class Briefing_Control
         ' And binds tighter than Or, so a map selection alone (isMapBox) is enough to continue,
         ' whatever the state of this control's own list.
         If Not Me.WaypointListBox.SelectedRows Is Nothing And Me.Visible Or isMapBox Then
-            Dim newwaypoint As New NewWaypoint
+            Using newwaypoint As New NewWaypoint
 
             If ASA_Data.mMap Is Nothing Then
+                If Me.WaypointListBox.SelectedRows.Count = 0 Then
+                    ShowErrorWindow()
+                    Exit Sub
+                End If
                 If Me.WaypointListBox.SelectedRows(0).Cells(1).Value Is Nothing Or Me.WaypointListBox.SelectedRows(0).Cells(0).Value Is Nothing Then
                     ShowErrorWindow()
                     Exit Sub
@@ -192,11 +196,12 @@ Partial Public Class Briefing_Control
                 Else
                     Dim wpIdent As Integer = 0
                     ' When several beacons share the ident, the one nearest the waypoint before
-                    ' the insertion point is taken. Because the test is strictly less-than, a tie
+                    ' the insertion point (or the first waypoint when inserting at the start) is
+                    ' taken. Because the test is strictly less-than, a tie
                     ' goes to the earlier entry, so a VOR beats an NDB at equal distance.
                     If vorNAvlist.Length > 1 Then
-                        Dim tlat As Single = FlightPlan.FlightPlanData.Waypoints(wIndex - 1).DecLat
-                        Dim tlon As Single = FlightPlan.FlightPlanData.Waypoints(wIndex - 1).DecLon
+                        Dim tlat As Single = FlightPlan.FlightPlanData.Waypoints(Math.Max(wIndex - 1, 0)).DecLat
+                        Dim tlon As Single = FlightPlan.FlightPlanData.Waypoints(Math.Max(wIndex - 1, 0)).DecLon
                         ' Starting bound for the search. Any real distance below it replaces it.
                         Dim bestdist As Single = 9999999
 
@@ -233,6 +238,7 @@ Partial Public Class Briefing_Control
             End If
 
             Insert_Waypoint(wpNewWaypoint, wIndex)
+            End Using
         End If
     End Sub
 
@@ -346,6 +352,10 @@ Partial Public Class Briefing_Control
             '###################################
             'Check for possible errors
             If ASA_Data.mMap Is Nothing Then
+                If Me.WaypointListBox.SelectedRows.Count = 0 Then
+                    ShowErrorWindow()
+                    Exit Sub
+                End If
                 If Me.WaypointListBox.SelectedRows(0).Cells(1).Value Is Nothing Or Me.WaypointListBox.SelectedRows(0).Cells(0).Value Is Nothing Then
                     ShowErrorWindow()
                     Exit Sub
@@ -387,7 +397,7 @@ Partial Public Class Briefing_Control
             '###################################
             Dim wpIndex As Integer = 0
             If ASA_Data.mMap Is Nothing Then
-                wpIndex = CInt(Me.WaypointListBox.CurrentRow.Cells(0).Value)
+                wpIndex = CInt(Me.WaypointListBox.SelectedRows(0).Cells(0).Value)
             Else
                 wpIndex = CInt(ASA_Data.mMap.WaypointListBox.SelectedRows(0).Cells(0).Value)
             End If
@@ -422,7 +432,7 @@ Partial Public Class Briefing_Control
         If FlightPlan.FlightPlanData.Waypoints(selectedindex).ICAO.StartsWith("DCT") Then
             Dim tmpCustIndex As String = FlightPlan.FlightPlanData.Waypoints(selectedindex).ICAO
             If tmpCustIndex.Length = 5 Then
-                tmpCustIndex = tmpCustIndex.Substring(2, 3)
+                tmpCustIndex = tmpCustIndex.Substring(3, 2)
                 If IsNumeric(tmpCustIndex) Then
                     FlightPlan.CustomWaypointCounter -= 1
                 End If
@@ -503,6 +513,7 @@ Partial Public Class Briefing_Control
         ' under the headline.
         m.Graphics.DrawString(String.Empty, MyBoldFont, Brushes.Black, Leftmargin, thepos, New StringFormat())
         num += 1
+        MyBoldFont.Dispose()
         '-----------------------------------------------------------
 
         While num < maxlines
