@@ -133,6 +133,7 @@ Partial Public Class Briefing_Control
             msg.Close()
             msg.Dispose()
             msg = Nothing
+            wxSaveFD.Dispose()
         Else
             wxSaveFD.Dispose()
         End If
