@@ -93,8 +93,9 @@ Partial Public Class Briefing_Control
            Dim keyPath As String = ""
            Dim valueName As String = ""
            Dim installPath As String = Nothing
+           Dim regKey As RegistryKey = Nothing
            Try
-               Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey(keyPath)
+               regKey = Registry.LocalMachine.OpenSubKey(keyPath)
                installPath = CStr(regKey.GetValue(valueName))
                If Not installPath.EndsWith("") Then
                    installPath &= ""
@@ -102,6 +103,10 @@ Partial Public Class Briefing_Control
                regKey.Close()
            Catch ex As Exception
                installPath = Nothing
+           Finally
+               If regKey IsNot Nothing Then
+                   regKey.Close()
+               End If
            End Try
        End If
        ' m_Initializing stays True for the whole constructor body and is cleared only as its last
