@@ -244,18 +244,24 @@ Public Class Download_Control
 
     Private Sub btn_Download_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Download.Click
         dgDownload.EndEdit()
+        If dgDownload.Rows.Count = 0 Then Exit Sub
         Dim datetext As String
-        ' Only the last row's date and hour are checked against the allowed window here. The hour
+        ' Every row's date and hour are checked against the allowed window here. The hour
         ' is taken from the first two characters of the hour cell.
-        datetext = CDate(dgDownload.Rows(dgDownload.Rows.Count - 1).Cells(0).Value).ToLongDateString
-        datetext += g.av(1018828199) & Mid(dgDownload.Rows(dgDownload.Rows.Count - 1).Cells(1).Value, 1, 2) & g.av(1018874719)
-        Dim thedat As Date = CDate(datetext)
-
-        Dim comparedat As Date = thedat
+        Dim outofwindow As Boolean = False
+        Dim thedat As Date
+        Dim comparedat As Date
         Dim compareagainst As Date = Now.ToUniversalTime
+        For r = 0 To dgDownload.Rows.Count - 1
+            datetext = CDate(dgDownload.Rows(r).Cells(0).Value).ToLongDateString
+            datetext += g.av(1018828199) & Mid(dgDownload.Rows(r).Cells(1).Value, 1, 2) & g.av(1018874719)
+            thedat = CDate(datetext)
+            comparedat = thedat
+            ' Rejects a time later than now in UTC or earlier than the fixed lower bound.
+            If DateTime.Compare(comparedat, compareagainst) > 0 Or DateTime.Compare(comparedat, CDate(g.av(1018874538))) < 0 Then outofwindow = True
+        Next
 
-        ' Rejects a time later than now in UTC or earlier than the fixed lower bound.
-        If DateTime.Compare(comparedat, compareagainst) > 0 Or DateTime.Compare(comparedat, CDate(g.av(1018874538))) < 0 Then
+        If outofwindow Then
             Dim msg As New PeldaTo.HiFi_Util_Msg(ASA_Data.autoScaleSize)
             msg.StartPosition = FormStartPosition.CenterScreen
             msg.Message = g.av(1018874502)
@@ -390,10 +396,6 @@ Public Class Download_Control
             Dim infile As String = ASA_Data.ASAAppData & g.av(1018885556) & datestodownload(i).thedate.ToString(g.av(1018885508)) & g.av(1018844598) & datestodownload(i).thehour.ToString(g.av(1018842983)) & g.av(1018885531)
             ASA_FilesDB.Save_Weather_File(infile)
         Next
-        ' DownloadWeather runs off the UI thread, so it only raises this flag. Timer1, which ticks
-        ' on the UI thread every 500 ms, sees it, re-enables the controls and closes the wait
-        ' message.
-        HasCompletedDownloads = True
         ' ShowDialog blocks this thread until the user closes the message. CancelDownload is reset
         ' and the weather refreshed only after that.
         Dim completed As New PeldaTo.HiFi_Util_Msg(ASA_Data.autoScaleSize)
@@ -407,6 +409,10 @@ Public Class Download_Control
         completed.Dispose()
         ASA_WxDownload.CancelDownload = False
         ASA_Synthesis.RefreshWx(False)
+        ' DownloadWeather runs off the UI thread, so it only raises this flag. Timer1, which ticks
+        ' on the UI thread every 500 ms, sees it, re-enables the controls and closes the wait
+        ' message.
+        HasCompletedDownloads = True
     End Sub
 
     Private Sub btn_delete_row_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_delete_row.Click
