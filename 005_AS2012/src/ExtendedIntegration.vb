@@ -446,10 +446,10 @@ Public Class ExtendedIntegration
         ' generates it. Each set therefore waits at least one extra interval.
         If Alternateflag = True Then
           Alternateflag = False
-          StatMessage.Message = g.av(1018887547) & (mThisSet + 1).ToString & g.av(1018871717) & txt_NumberofSets.Text & g.av(1018841766)
-          ' Example: set 2 of 4 gives 2 / 4 * 100 = 50. The cap at 99 keeps the bar below 100
+          StatMessage.Message = g.av(1018887547) & mThisSet.ToString & g.av(1018871717) & txt_NumberofSets.Text & g.av(1018841766)
+          ' Example: set 2 of 4 gives (2 - 1) / 4 * 100 = 25. The cap at 99 keeps the bar below 100
           ' until the completion dialog.
-          Dim pctComplete As Integer = CInt((mThisSet / Val(txt_NumberofSets.Text)) * 100)
+          Dim pctComplete As Integer = CInt(((mThisSet - 1) / Val(txt_NumberofSets.Text)) * 100)
           If pctComplete > 99 Then pctComplete = 99
           StatMessage.updateProgress(pctComplete, StatMessage.Message)
           StatMessage.Update()
@@ -499,7 +499,7 @@ Public Class ExtendedIntegration
         Timer1.Stop()
         Timer1.Start()
         ' The final set closes the whole form after the completion dialog, so no later tick runs.
-        If mThisSet = Val(txt_NumberofSets.Text) Then
+        If mThisSet >= Int(Val(txt_NumberofSets.Text)) Then
           mThisSet = 1
           Timer1.Stop()
           Timer2.Stop()
@@ -521,6 +521,7 @@ Public Class ExtendedIntegration
         End If
       End If
     Catch ex As Exception
+      Timer2.Stop()
       StatMessage.Close()
       StatMessage = New HiFi_Util_Msg(ASA_Data.autoScaleSize)
       StatMessage.StartPosition = FormStartPosition.CenterScreen
