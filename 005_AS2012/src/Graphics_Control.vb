@@ -55,12 +55,14 @@ Public Class Graphics_Control
 
         SetDefaultDescription()
 
-        ' A VB string compared with = Nothing is also true for "", so the buttons are enabled only
-        ' when the selected capture is a non-empty name other than NONE.
+        ' A VB string compared with = Nothing is also true for "", so install and relink are enabled
+        ' only when the selected capture is a non-empty name other than NONE. The selected capture
+        ' here is the installed one, which cannot be deleted.
         If Not (Me.selectedCapture = NONE) And (Not Me.selectedCapture = Nothing) Then
+            chk_autoselect.Visible = False
             btn_install_capture.Enabled = True
             btn_reassign_wxinf.Enabled = True
-            btn_delete_capture.Enabled = True
+            btn_delete_capture.Enabled = False
 
         Else
             chk_autoselect.Visible = False
@@ -248,12 +250,17 @@ Public Class Graphics_Control
 
                 'save the resized image
                 pic_screenshot.SizeMode = PictureBoxSizeMode.StretchImage
+                If Not pic_screenshot.Image Is Nothing Then pic_screenshot.Image.Dispose()
                 pic_screenshot.Image = bmp
             Else
 
                 If System.IO.File.Exists(ASA_Data.ASAAppData & "\contrib\preview.jpg") Then
                     pic_screenshot.SizeMode = PictureBoxSizeMode.StretchImage
-                    pic_screenshot.Image = System.Drawing.Image.FromFile(ASA_Data.ASAAppData & "\contrib\preview.jpg")
+                    Using fallback As Image = System.Drawing.Image.FromFile(ASA_Data.ASAAppData & "\contrib\preview.jpg")
+                        Dim fallbackCopy As Image = New Bitmap(fallback)
+                        If Not pic_screenshot.Image Is Nothing Then pic_screenshot.Image.Dispose()
+                        pic_screenshot.Image = fallbackCopy
+                    End Using
                 End If
             End If
             pic_screenshot.Refresh()
@@ -389,7 +396,7 @@ Public Class Graphics_Control
 
         sApplicationForm.ShowDialog()
 
-        sApplicationForm.Close()
+        sApplicationForm.Dispose()
 
     End Sub
 
