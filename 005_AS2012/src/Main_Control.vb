@@ -106,7 +106,7 @@ Public Class Main_Control
             totalstr = totalstr.Substring(0, totalstr.Length - 2)
             tstart = totalstr.LastIndexOf(vbCrLf)
             If tstart < 0 Then
-                tstart = 0
+                tstart = -2
             End If
             tstart = totalstr.Length - tstart
             tstart = TextBox_ASLog.Text.Length - tstart
