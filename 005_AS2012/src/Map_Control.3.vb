@@ -216,12 +216,13 @@ Partial Public Class Map_Control
         Dim g As Drawing.Graphics = e.Graphics
 
         'fill the header cell:
-        Dim sBrush As New Drawing.SolidBrush(grid.ColumnHeadersDefaultCellStyle.BackColor)
-        g.FillRectangle(sBrush, e.CellBounds)
+        Using sBrush As New Drawing.SolidBrush(grid.ColumnHeadersDefaultCellStyle.BackColor)
+            g.FillRectangle(sBrush, e.CellBounds)
+        End Using
 
         'fill the header cell with the gradient / background image:
         If ColorBmp IsNot Nothing Then
-            g.DrawImage(ColorBmp, e.CellBounds.X, e.CellBounds.Y, e.ClipBounds.Width, e.CellBounds.Height)
+            g.DrawImage(ColorBmp, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width, e.CellBounds.Height)
         End If
 
         ' A header without a value still gets its background, and Handled is set so default
@@ -272,9 +273,11 @@ Partial Public Class Map_Control
             End With
 
             With grid.ColumnHeadersDefaultCellStyle
-                g.DrawString(e.Value.ToString, .Font, _
-                             New Drawing.SolidBrush(.ForeColor), e.CellBounds, _
-                             oFormat)
+                Using tBrush As New Drawing.SolidBrush(.ForeColor)
+                    g.DrawString(e.Value.ToString, .Font, _
+                                 tBrush, e.CellBounds, _
+                                 oFormat)
+                End Using
             End With
 
         End Using
@@ -536,10 +539,10 @@ Partial Public Class Map_Control
                                         DataGridView_Waypoints.Rows(DataGridView_Waypoints.Rows.Count - 1).DefaultCellStyle.Font = New Drawing.Font(gs(1018835022), 9, Drawing.FontStyle.Bold)
                                         DataGridView_Waypoints.Rows(DataGridView_Waypoints.Rows.Count - 1).DefaultCellStyle.ForeColor = Drawing.Color.White
                                         DataGridView_Waypoints.Rows(DataGridView_Waypoints.Rows.Count - 1).DefaultCellStyle.BackColor = Drawing.Color.FromArgb(255, 60, 70, 80)
-                                        ' The destination row is read only when m + 2 is below the
+                                        ' The destination row is read only when m + 2 is not past the
                                         ' last source index. Otherwise the loop ends with just the
                                         ' marker row.
-                                        If ASA_Data.mBriefing.ASA_WaypointGrid.Rows.Count - 1 <= m + 2 Then Exit For 'do nothing more...
+                                        If ASA_Data.mBriefing.ASA_WaypointGrid.Rows.Count - 1 < m + 2 Then Exit For 'do nothing more...
                                         If ASA_Data.mBriefing.ASA_WaypointGrid.Rows(m + 2).Cells(0).Value.ToString.ToUpper = gs(1018876059) Then
                                             Row = New String(4) {}
                                             Row(0) = gs(1018876059)  'row mode flag for the grid.
