@@ -396,7 +396,7 @@ Partial Public Class Map_Control
                 Next
             End If
 
-            If ASA_Data.ASAMapImage.Toggle_Stations Then
+            If ASA_Data.ASAMapImage.Toggle_Stations AndAlso ASA_Data.ASAMapImage.ActiveDTL.Items IsNot Nothing Then
                 For i = 0 To UBound(ASA_Data.ASAMapImage.ActiveDTL.Items)
                     If Abs(ASA_Data.ASAMapImage.ActiveDTL.Items(i).RenderedPosition.X - e.X) <= ASA_Data.ASAMapImage.ActiveDTL.ClickSize.Width And _
                         Abs(ASA_Data.ASAMapImage.ActiveDTL.Items(i).RenderedPosition.Y - e.Y) <= ASA_Data.ASAMapImage.ActiveDTL.ClickSize.Height Then
@@ -455,7 +455,7 @@ Partial Public Class Map_Control
 
             Dim tFPData As FlightPlan.FPStruct = FlightPlan.FlightPlanData
             With tFPData
-                If .Destination.AirportICAO IsNot Nothing Then
+                If .Departure.AirportICAO IsNot Nothing Then
 
                     'Determine the point clicked on the map
                     Dim tcoords As LLCoords = ASA_Data.ASAMapImage.Get_Coords_From_Clickspot(lastmousex, lastmousey, MapImage.Width, MapImage.Height)
