@@ -476,6 +476,7 @@ Partial Public Class Map_Control
                         ' both only advance when a background is actually built.
                         lastrefreshtime = Now()
                         lastreffheading = CInt(FS_True_Heading)
+                        Dim oldmap As Bitmap = backgroundmap
                         backgroundmap = New Bitmap(ASAMapImage.ThisImage.Width, ASAMapImage.ThisImage.Height)
                         'define other variables
                         Dim mapdarkensetting As Single = CSng(tracbar_MapIntensity.Value * 0.025)
@@ -508,9 +509,12 @@ Partial Public Class Map_Control
                         g.FillRectangle(shadowBrush, New Rectangle(CInt(backgroundmap.Width - 40.0! * autoScaleSize), CInt(30.0! * autoScaleSize), CInt(30.0! * autoScaleSize), CInt(backgroundmap.Height - 65.0! * autoScaleSize))) 'right
                         g.Dispose()
                         g = Nothing
+                        shadowBrush.Dispose()
+                        attributes.Dispose()
 
 
                         PictureBox1.BackgroundImage = backgroundmap
+                        If oldmap IsNot Nothing Then oldmap.Dispose()
                         Me.PictureBox1.Update()
                         ' Clearing RequestComplete stops this block from rebuilding the same image
                         ' on every tick.
@@ -526,6 +530,8 @@ Partial Public Class Map_Control
                         ASAMapImage.RequestComplete = True
                     End If
                 Catch Ex As Exception
+                    HiFi_Logging.LogMessage(ASAAppData, "Building Darkened Map Background failed: " & Ex.Message, "Darkenmapbackground", False, True)
+                    ASAMapImage.RequestComplete = False
                 End Try
             End If
             If Not (mConnect Is Nothing) AndAlso FS_Connected = True Then
