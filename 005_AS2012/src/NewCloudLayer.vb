@@ -403,6 +403,8 @@ Public Class NewCloudLayer
             End With
         End If
 
+        msg.Dispose()
+
     End Sub
 
     Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
@@ -416,7 +418,7 @@ Public Class NewCloudLayer
 
         If Not IsNumeric(e.KeyChar) And Not e.KeyChar = g.av(1018903384) Then
             ' Replacing the key with Chr(0) discards it. Pasted text bypasses this handler, so
-            ' TextChanged repeats the IsNumeric check before calling CInt.
+            ' TextChanged repeats the IsNumeric check before converting it.
             e.KeyChar = Chr(0)
             Beep()
         End If
@@ -425,15 +427,17 @@ Public Class NewCloudLayer
 
     Private Sub txt_CloudAlt_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_CloudAlt.TextChanged
 
-        ' Blank text leaves layerAlt at its previous value.
+        ' Blank text clears layerAlt, so checkArray reports it as missing.
         If Not txt_CloudAlt.Text.Trim.Length = 0 Then
-            If IsNumeric(txt_CloudAlt.Text.Trim) AndAlso CInt(txt_CloudAlt.Text.Trim) > 99999 Then
+            If IsNumeric(txt_CloudAlt.Text.Trim) AndAlso Math.Round(CDbl(txt_CloudAlt.Text.Trim)) > 99999 Then
                 ' For example, 100000 is above 99999 and gets replaced, while 99999 is kept.
                 ' Setting Text raises TextChanged again, and the nested call stores the replaced
                 ' value.
                 txt_CloudAlt.Text = g.av(1018903200)
             End If
             layerAlt = txt_CloudAlt.Text.Trim
+        Else
+            layerAlt = Nothing
         End If
 
     End Sub
@@ -452,10 +456,12 @@ Public Class NewCloudLayer
         If Not txt_CloudThickness.Text.Trim.Length = 0 Then
             ' For example, 90001 is above the 90000 thickness cap and gets replaced, while 90000
             ' is kept.
-            If IsNumeric(txt_CloudThickness.Text.Trim) AndAlso CInt(txt_CloudThickness.Text.Trim) > 90000 Then
+            If IsNumeric(txt_CloudThickness.Text.Trim) AndAlso Math.Round(CDbl(txt_CloudThickness.Text.Trim)) > 90000 Then
                 txt_CloudThickness.Text = g.av(1018903212)
             End If
             layerThickness = txt_CloudThickness.Text.Trim
+        Else
+            layerThickness = Nothing
         End If
 
     End Sub
