@@ -35,9 +35,9 @@ Public Class NewPirep
         str = str & g.av(1018857799) & NorroVia.HiFi_License.LC.Generate_MachineCode(ASA_Data.ASAAppData)
         str = str & g.av(1018897456) & pirep.Latitude.ToString(g.av(1018897415))
         str = str & g.av(1018897425) & pirep.Longitude.ToString(g.av(1018897415))
-        str = str & g.av(1018897511) & pirep.LocationText
-        str = str & g.av(1018897530) & pirep.AicraftType
-        str = str & g.av(1018897485) & pirep.PirepString
+        str = str & g.av(1018897511) & Uri.EscapeDataString(pirep.LocationText)
+        str = str & g.av(1018897530) & Uri.EscapeDataString(pirep.AicraftType)
+        str = str & g.av(1018897485) & Uri.EscapeDataString(pirep.PirepString)
 
         dl = Nothing
         confirmed = False
