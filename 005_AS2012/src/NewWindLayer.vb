@@ -169,7 +169,7 @@ Public Class NewWindLayer
             Else
                 ' OrElse order matters here. CDbl on slot 0 runs only after slot 0 has passed the
                 ' empty checks on the first pass.
-                If layerArray(iLoop) Is Nothing OrElse layerArray(iLoop) = String.Empty OrElse layerArray(iLoop) = g.av(1018824395) OrElse CDbl(layerArray(0)) < 3000 Then
+                If layerArray(iLoop) Is Nothing OrElse layerArray(iLoop) = String.Empty OrElse layerArray(iLoop) = g.av(1018824395) OrElse Not IsNumeric(layerArray(0)) OrElse CDbl(layerArray(0)) < 3000 Then
                     isPopulated = False
                     Exit For
                 End If
@@ -216,6 +216,7 @@ Public Class NewWindLayer
                 End If
             End With
         End If
+        updateMsg.Dispose()
     End Sub
     Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
         Me.DialogResult = DialogResult.Cancel
@@ -281,8 +282,10 @@ Public Class NewWindLayer
             If CInt(txt_WindSpd.Text.Trim) > 200 Then
                 txt_WindSpd.Text = g.av(1018896445)
             End If
-            ' Clearing the box skips this line, so layerSpeed keeps its last value.
+            ' Clearing the box skips this line, and the Else branch empties layerSpeed.
             layerSpeed = txt_WindSpd.Text.Trim
+        Else
+            layerSpeed = String.Empty
         End If
     End Sub
 
