@@ -530,6 +530,8 @@ Partial Class Options_Control
                 PopFSPaths()
 
             Catch ex As Exception
+                Me.Cursor = Cursors.Default
+                LogMessage(ASAAppData, "Simulator paths could not be set for " + fsVersion + ": " + ex.Message, MESSAGE_CAPTION, True, True)
                 ' Setting SelectedIndex to the other entry raises this handler again.
                 If cbo_FSVersion.SelectedIndex = 0 Then
                     cbo_FSVersion.SelectedIndex = 1
