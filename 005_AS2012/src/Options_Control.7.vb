@@ -146,7 +146,7 @@ Partial Public Class Options_Control
                 ' EndsWith here is case-sensitive, so a profile whose extension differs in case is
                 ' not compared.
                 If f.Name.EndsWith(".asa2k14_cfg") Then
-                    oName = Mid(f.Name, 1, f.Name.Length - 4)
+                    oName = Mid(f.Name, 1, f.Name.Length - 12)
                     If oName = NewName Then
                         Exists = True
                         Exit For
@@ -598,6 +598,7 @@ Partial Public Class Options_Control
             Else
                 CreateEditFile()
             End If
+            m.Dispose()
         Else
             CreateEditFile()
         End If
@@ -710,6 +711,7 @@ Partial Public Class Options_Control
                 m.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
                 m.ShowDialog()
                 m.Close()
+                m.Dispose()
             ElseIf fsVersion = "FSX" Then
                 RestoreFSXDisableHazeLayerTexture()
                 Dim m As New HiFi_Util_Msg(autoScaleSize)
@@ -720,6 +722,7 @@ Partial Public Class Options_Control
                 m.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
                 m.ShowDialog()
                 m.Close()
+                m.Dispose()
 
             End If
             ' Under P3D nothing is installed. The user is only advised, and only when visibility
@@ -733,6 +736,7 @@ Partial Public Class Options_Control
                 m.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
                 m.ShowDialog()
                 m.Close()
+                m.Dispose()
             End If
         End If
 
