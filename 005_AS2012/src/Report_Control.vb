@@ -41,13 +41,14 @@ Public Class Report_Control
             ' Any failure opening the key or reading the value lands in the Catch and leaves
             ' xSimVariable Nothing, which hides both controls.
             Try
-                Dim x As RegistryKey = Registry.LocalMachine.OpenSubKey(xGlobalRoot)
-                xSimVariable = CStr(x.GetValue(xSRoot))
+                Using x As RegistryKey = Registry.LocalMachine.OpenSubKey(xGlobalRoot)
+                    xSimVariable = CStr(x.GetValue(xSRoot))
 
-                If Not xSimVariable.EndsWith("\") = True Then
-                    xSimVariable = xSimVariable & "\"
-                End If
-                x.Close()
+                    If Not xSimVariable.EndsWith("\") = True Then
+                        xSimVariable = xSimVariable & "\"
+                    End If
+                    x.Close()
+                End Using
 
             Catch ex As Exception
                 xSimVariable = Nothing
@@ -254,8 +255,8 @@ Public Class Report_Control
                     End If
 
                     If synt.PrecipType > 0 Then
-                        ' A rate word is written only for rates 1 to 5. The type suffix is
-                        ' appended to whatever the label then holds.
+                        ' A rate word is written only for rates 1 to 5; other rates clear the
+                        ' label. The type suffix is then appended.
                         Select Case synt.PrecipRate
                             Case 1, 2
                                 Label_Precip.Text = "FEW"
@@ -263,6 +264,8 @@ Public Class Report_Control
                                 Label_Precip.Text = "MOD"
                             Case 4, 5
                                 Label_Precip.Text = "HEAVY"
+                            Case Else
+                                Label_Precip.Text = ""
                         End Select
                         Select Case synt.PrecipType
                             Case 1
@@ -345,13 +348,13 @@ Public Class Report_Control
             Else
                 HeadingUse = HeadingUse - 180
             End If
-            ' Exact quarter headings are shifted before rotating: 0 becomes 359, 90 becomes 79,
+            ' Exact quarter headings are shifted before rotating: 0 becomes 359, 90 becomes 89,
             ' 180 becomes 179 and 270 becomes 269.
             If HeadingUse = 0 Then
                 HeadingUse = 359
             End If
             If HeadingUse = 90 Then
-                HeadingUse = 79
+                HeadingUse = 89
             End If
             If HeadingUse = 180 Then
                 HeadingUse = 179
@@ -359,9 +362,11 @@ Public Class Report_Control
             If HeadingUse = 270 Then
                 HeadingUse = 269
             End If
-            winddirFrame = ASA_Imagery.Free_Rotate(winddirFrame, 0 - HeadingUse)
+            Dim srcFrame As Drawing.Bitmap = winddirFrame
+            winddirFrame = ASA_Imagery.Free_Rotate(srcFrame, 0 - HeadingUse)
+            srcFrame.Dispose()
             canvas.DrawImage(winddirFrame, 0, 0, sz.Width, sz.Height)
-            PictureBox_WindDir.Image = newFrame
+            SetPictureImage(PictureBox_WindDir, newFrame)
             canvas.Dispose()
             winddirFrame.Dispose()
             bg.Dispose()
@@ -382,18 +387,20 @@ Public Class Report_Control
             PicFilePath &= ".png"
             newFrame = New Bitmap(sz.Width, sz.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             canvas = Drawing.Graphics.FromImage(newFrame)
-            canvas.DrawImage(System.Drawing.Image.FromFile(PicFilePath), 0, 0, sz.Width, sz.Height)
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(PicFilePath)
+                canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
+            End Using
             canvas.Dispose()
             PictureBox_Wind.Image = newFrame
 
             ' draw the surface visibility
             PicFilePath = ASA_Data.ASAAppPath & "Include\ExpressionImages\Radar\visibility"
-            ' Under 3 takes C, 3 to 5 takes G and 6 to 10 takes M. Anything else takes H,
-            ' including values between 5 and 6 and 10.1.
+            ' Under 3 takes C, 3 to under 6 takes G and 6 to 10 takes M. Anything else takes H,
+            ' including 10.1.
             Select Case synt.VisibilitySM
                 Case Is < 3.0
                     PicFilePath &= "C.gif"
-                Case 3.0 To 5.0
+                Case Is < 6.0
                     PicFilePath &= "G.gif"
                 Case 6 To 10
                     PicFilePath &= "M.gif"
@@ -403,7 +410,9 @@ Public Class Report_Control
             PicFilePath &= ".png"
             newFrame = New Bitmap(sz.Width, sz.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             canvas = Drawing.Graphics.FromImage(newFrame)
-            canvas.DrawImage(System.Drawing.Image.FromFile(PicFilePath), 0, 0, sz.Width, sz.Height)
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(PicFilePath)
+                canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
+            End Using
             canvas.Dispose()
             Me.PictureBox_Vis.Image = newFrame
 
@@ -433,7 +442,9 @@ Public Class Report_Control
             PicFilePath &= ".png"
             newFrame = New Bitmap(sz.Width, sz.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             canvas = Drawing.Graphics.FromImage(newFrame)
-            canvas.DrawImage(System.Drawing.Image.FromFile(PicFilePath), 0, 0, sz.Width, sz.Height)
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(PicFilePath)
+                canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
+            End Using
             canvas.Dispose()
             Me.PictureBox_Clouds.Image = newFrame
 
@@ -463,7 +474,9 @@ Public Class Report_Control
             PicFilePath &= ".png"
             newFrame = New Bitmap(sz.Width, sz.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             canvas = Drawing.Graphics.FromImage(newFrame)
-            canvas.DrawImage(System.Drawing.Image.FromFile(PicFilePath), 0, 0, sz.Width, sz.Height)
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(PicFilePath)
+                canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
+            End Using
             canvas.Dispose()
             PictureBox_Precip.Image = newFrame
 
@@ -489,7 +502,7 @@ Public Class Report_Control
                         HeadingUse = 359
                     End If
                     If HeadingUse = 90 Then
-                        HeadingUse = 79
+                        HeadingUse = 89
                     End If
                     If HeadingUse = 180 Then
                         HeadingUse = 179
@@ -497,50 +510,52 @@ Public Class Report_Control
                     If HeadingUse = 270 Then
                         HeadingUse = 269
                     End If
-                    winddirFrame = New Bitmap(PicFilePath)
-                    winddirFrame = ASA_Imagery.Free_Rotate(winddirFrame, 0 - HeadingUse)
+                    srcFrame = New Bitmap(PicFilePath)
+                    winddirFrame = ASA_Imagery.Free_Rotate(srcFrame, 0 - HeadingUse)
+                    srcFrame.Dispose()
                     canvas.DrawImage(winddirFrame, 0, 0, picsizeArrow.Width, picsizeArrow.Height)
-                    ' Each band picture box gets the rotated arrow bitmap itself, mapped by the
+                    ' Each band picture box gets the composed frame, mapped by the
                     ' same 1 to 11 index as the band labels.
                     Select Case i
                         Case 1
-                            Me.PictureBox_3K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_3K, newFrame)
                         Case 2
-                            Me.PictureBox_6K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_6K, newFrame)
                         Case 3
-                            Me.PictureBox_9K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_9K, newFrame)
                         Case 4
-                            Me.PictureBox_12K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_12K, newFrame)
                         Case 5
-                            Me.PictureBox_18K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_18K, newFrame)
                         Case 6
-                            Me.PictureBox_24K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_24K, newFrame)
                         Case 7
-                            Me.PictureBox_30K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_30K, newFrame)
                         Case 8
-                            Me.PictureBox_34K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_34K, newFrame)
                         Case 9
-                            Me.PictureBox_39K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_39K, newFrame)
                         Case 10
-                            Me.PictureBox_44K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_44K, newFrame)
                         Case 11
-                            Me.PictureBox_49K.Image = winddirFrame
+                            SetPictureImage(Me.PictureBox_49K, newFrame)
                     End Select
                     canvas.Dispose()
                     bg.Dispose()
+                    winddirFrame.Dispose()
                 Next
             End If
 
             ' draw the surface temperature
             PicFilePath = ASA_Data.ASAAppPath & "Include\ExpressionImages\Radar\TempSurface"
             Dim ValueSingle As Single = synt.Layers(0).Temperature
-            ' Bands are below 5, 5 to 10, 11 to 20 and 21 to 30, with everything else taking JF.
-            ' Values between bands, such as 10.5 or 20.5, also take JF.
+            ' Bands are below 5, 5 to under 11, 11 to under 21 and 21 to 30, with everything else
+            ' taking JF.
             If ValueSingle < 5.0 Then
                 PicFilePath &= "BF.gif"
-            ElseIf ValueSingle >= 5.0 AndAlso ValueSingle <= 10 Then
+            ElseIf ValueSingle >= 5.0 AndAlso ValueSingle < 11 Then
                 PicFilePath &= "CF.gif"
-            ElseIf ValueSingle >= 11 AndAlso ValueSingle <= 20 Then
+            ElseIf ValueSingle >= 11 AndAlso ValueSingle < 21 Then
                 PicFilePath &= "F.gif"
             ElseIf ValueSingle >= 21 AndAlso ValueSingle <= 30 Then
                 PicFilePath &= "HF.gif"
@@ -550,7 +565,9 @@ Public Class Report_Control
             PicFilePath &= ".png"
             newFrame = New Bitmap(sz.Width, sz.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             canvas = Drawing.Graphics.FromImage(newFrame)
-            canvas.DrawImage(System.Drawing.Image.FromFile(PicFilePath), 0, 0, sz.Width, sz.Height)
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(PicFilePath)
+                canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
+            End Using
             canvas.Dispose()
             Me.PictureBox_Temp.Image = newFrame
 
@@ -569,12 +586,22 @@ Public Class Report_Control
             PicFilePath &= ".png"
             newFrame = New Bitmap(sz.Width, sz.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             canvas = Drawing.Graphics.FromImage(newFrame)
-            canvas.DrawImage(System.Drawing.Image.FromFile(PicFilePath), 0, 0, sz.Width, sz.Height)
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(PicFilePath)
+                canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
+            End Using
             canvas.Dispose()
             canvas = Nothing
             Me.PictureBox_Pressure.Image = newFrame
         Catch ex As Exception
         End Try
+    End Sub
+
+    Private Sub SetPictureImage(ByVal box As PictureBox, ByVal img As System.Drawing.Image)
+        Dim old As System.Drawing.Image = box.Image
+        box.Image = img
+        If old IsNot Nothing AndAlso old IsNot img Then
+            old.Dispose()
+        End If
     End Sub
 
     Private Sub btn_InstallXGraphics_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_InstallXGraphics.Click
