@@ -36,14 +36,14 @@ Partial Public Class Wx_Config_Control
         If Temp_UnitBox.SelectedIndex = 0 Then 'Fahrenheit = 0
             Dim sTemp As String
             ' Val tolerates trailing text. "00" pads to two digits, so 5 gives "05".
-            sTemp = " M" & Val(Convert_Temperature_Text(yr)).ToString("00")
+            sTemp = If(Val(Convert_Temperature_Text(yr)) < 0, " M", " ") & Math.Abs(Val(Convert_Temperature_Text(yr))).ToString("00")
             ' The letters "a" and "b" are stripped from the converted Fahrenheit text before it
             ' goes into the report.
             sTemp = Replace(sTemp, "a", String.Empty)
             sTemp = Replace(sTemp, "b", String.Empty)
             yg = yg & sTemp
         Else 'Celcius =1 
-            yg = yg & " M" & Val(yr).ToString("00")
+            yg = yg & If(Val(yr) < 0, " M", " ") & Math.Abs(Val(yr)).ToString("00")
         End If
 
         ' While a decode triggered by the text box is running, the text box is only rewritten when
