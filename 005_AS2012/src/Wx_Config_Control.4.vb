@@ -105,7 +105,7 @@ Partial Public Class Wx_Config_Control
     If cb_vis_switch.SelectedIndex = 0 Then         'english
       GetMetricVisibility = vEnglish
     Else
-      GetMetricVisibility = SMToMeters(Val(vEnglish)).ToString("m")
+      GetMetricVisibility = SMToMeters(Val(vEnglish)).ToString("0")
     End If
   End Function
   Private Function GetEnglishVisibility(ByVal vMetric As String) As String
@@ -285,6 +285,7 @@ Partial Public Class Wx_Config_Control
       .ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.NoButtons
       .MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.None
       .ShowDialog()
+      .Dispose()
     End With
 
   End Sub
@@ -401,11 +402,11 @@ Partial Public Class Wx_Config_Control
 
     Catch ex As Exception
       txt_visibility.Text = "Unlimited"
-      myPointMetar.VisibilitySM = GetEnglishVisibility(txt_visibility.Text)
+      myPointMetar.VisibilitySM = Val(GetEnglishVisibility(txt_visibility.Text))
     End Try
 
 
-    myPointMetar.AltimeterQNH = GetEnglishAltimeter(Me.txt_altimeter.Text)
+    myPointMetar.AltimeterQNH = GetEnglishAltimeter(Me.txt_altimeter.Text.Replace("MB", ""))
 
     ' Index 1 is millibar mode, which is reported as QNH.
     If Me.txt_altswitch.SelectedIndex = 1 Then
@@ -419,7 +420,7 @@ Partial Public Class Wx_Config_Control
     myPointMetar.PrecipRate = GetWeatherPrimitiveRate(CStr(cb_ClearTurbulance.Items(cb_ClearTurbulance.SelectedIndex)))
     myPointMetar.PrecipType = GetFSStrings(CStr(cb_InCloudTurbulance.Items(cb_InCloudTurbulance.SelectedIndex)))
     myPointMetar.ThunderStorms = False
-    myPointMetar.ZuluValidTime = TimeOfDay
+    myPointMetar.ZuluValidTime = New DateTime(DateTime.UtcNow.TimeOfDay.Ticks)
     myPointMetar.SourceStrings.METAR = myWindMETAR
 
     If Me.cb_cloud.Items.Count > 0 Then
@@ -478,7 +479,7 @@ Partial Public Class Wx_Config_Control
                                 Handles cmd_reset_turb.Click
 
     ' The stored statute-mile value is converted back to the unit currently selected.
-    Me.txt_visibility.Text = Val(GetMetricVisibility(myVisibility)).ToString("m")
+    Me.txt_visibility.Text = Val(GetMetricVisibility(myVisibility)).ToString("0")
 
     Me.ValidateControls()
 
