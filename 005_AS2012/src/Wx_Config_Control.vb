@@ -392,10 +392,10 @@ Partial Public Class Wx_Config_Control
             If i <> index Then
                 ReDim Preserve newClouds(i)
                 For j = 0 To UBound(WxConfiginterpwx.Clouds)
-                    ' Rows are matched to stored layers by base altitude, and the first stored
-                    ' layer with that altitude wins. Two layers sharing a base both receive a copy
-                    ' of the earlier one. A row with no match is left as a default CloudType.
-                    If CInt(lb_cloudlayers.Items(i)) = WxConfiginterpwx.Clouds(j).BaseAltitudeFT Then
+                    ' Rows are matched to stored layers by position. Rows before index take the
+                    ' stored layer at the same position, and rows after it take the one before, so
+                    ' layers sharing a base each keep their own settings.
+                    If (i < index And j = i) Or (i > index And j = i - 1) Then
                         newClouds(i).BaseAltitudeFT = WxConfiginterpwx.Clouds(j).BaseAltitudeFT
                         newClouds(i).Coverage = WxConfiginterpwx.Clouds(j).Coverage
                         newClouds(i).IcingRate = WxConfiginterpwx.Clouds(j).IcingRate
@@ -409,16 +409,15 @@ Partial Public Class Wx_Config_Control
                 Next
             Else
                 ReDim Preserve newClouds(i)
-                ' Only this slot is filled from the layer strings. These fields are converted
-                ' without blank-field defaults, so every entry of layer must hold a convertible
-                ' value.
-                newClouds(i).BaseAltitudeFT = CInt(layer(0))
-                newClouds(i).ThicknessFT = CInt(layer(1))
-                newClouds(i).Turbulence = ParseTurbulence(layer(2))
-                newClouds(i).Coverage = ParseCoverage(layer(3))
-                newClouds(i).TypeCloud = ParseCloudType(layer(4))
-                newClouds(i).Shear = ParseShear(layer(5))
-                newClouds(i).IcingRate = ParseIcing(layer(6))
+                ' Only this slot is filled from the layer strings. Blank fields take the same
+                ' defaults as AppendCloudLayer.
+                newClouds(i).BaseAltitudeFT = If(String.IsNullOrEmpty(layer(0)), 0, CInt(layer(0)))
+                newClouds(i).ThicknessFT = If(String.IsNullOrEmpty(layer(1)), 0, CInt(layer(1)))
+                newClouds(i).Turbulence = If(String.IsNullOrEmpty(layer(2)), 0, ParseTurbulence(layer(2)))
+                newClouds(i).Coverage = If(String.IsNullOrEmpty(layer(3)), 1, ParseCoverage(layer(3)))
+                newClouds(i).TypeCloud = If(String.IsNullOrEmpty(layer(4)), 1, ParseCloudType(layer(4)))
+                newClouds(i).Shear = If(String.IsNullOrEmpty(layer(5)), 0, ParseShear(layer(5)))
+                newClouds(i).IcingRate = If(String.IsNullOrEmpty(layer(6)), 0, ParseIcing(layer(6)))
             End If
         Next
         WxConfiginterpwx.Clouds = Nothing
@@ -508,10 +507,12 @@ Partial Public Class Wx_Config_Control
             Next
             WxConfiginterpwx.Clouds = Nothing
             WxConfiginterpwx.Clouds = newClouds
-            ' After the first row is deleted nothing is reselected, so the editors keep showing
-            ' the removed layer's values.
+            ' After the first row is deleted the new first row is selected, so the editors show
+            ' a remaining layer's values.
             If index > 0 Then
                 SelectCloudLayer(index - 1)
+            Else
+                SelectCloudLayer(0)
             End If
         Else
             ClearCloudLayers()
