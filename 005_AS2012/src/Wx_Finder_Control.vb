@@ -316,7 +316,7 @@ Public Class Wx_Finder_Control
             Next
             lbl_message.Text = String.Empty
             lbl_message.Refresh()
-            If matching_results.Length < 1 Then
+            If matching_results.Length < 2 Then
                 lbl_message.Text = g.av(1018932097)
             Else
                 ' This branch runs when more matches were found than the limit allowed into the
