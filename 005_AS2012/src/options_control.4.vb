@@ -2,6 +2,7 @@ Partial Public Class Options_Control
     Inherits System.Windows.Forms.UserControl
 
 #Region "Global Variables"
+    Private stationEditSaveFailed As Boolean
 #End Region
 
     '*************************************************************************************
@@ -78,6 +79,7 @@ Partial Public Class Options_Control
         'These functions are called to save or update the Current Edit array before adding a new row or loading a new edit array
         '************************************************************************************************************************
 
+        stationEditSaveFailed = False
         Select Case selectedEditFile
             Case UGA_file
                 saveAirportEditFile()                       'Saves changes to the Airport Array
@@ -95,6 +97,7 @@ Partial Public Class Options_Control
                 saveWxMappingEditFile()
 
         End Select
+        If stationEditSaveFailed Then Exit Sub
         ' This runs after the edit array is rebuilt, because each dat writer works from that
         ' array.
         WriteNewDatFile()
@@ -104,8 +107,8 @@ Partial Public Class Options_Control
         ucMsg.Title = "dat File Updated"
         ucMsg.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.btnOK
         ucMsg.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgInfo
-        ' This notice shows even if a save routine above logged an error, because those routines
-        ' catch their own exceptions.
+        ' The airport and weather-mapping saves skip this notice when they fail. The other save
+        ' routines catch their own exceptions, so it can still show after a logged error.
         ucMsg.ShowDialog()
         ucMsg.Close()
         ucMsg.Dispose()
@@ -138,10 +141,11 @@ Partial Public Class Options_Control
     ''' none, the array stays Nothing.
     ''' </summary>
     Private Sub saveAirportEditFile()
+        Dim previousAirports = ASA_DataFilesWorker.airportsStructArray
         If ASA_DataFilesWorker.airportsStructArray IsNot Nothing Then
             ReDim ASA_DataFilesWorker.airportsStructArray(0)
             ' The array is Nothing before the copy starts, so grid rows that were deleted do not
-            ' survive. If the copy fails partway, the array keeps only the rows copied so far.
+            ' survive. If the copy fails partway, the previous array is put back.
             ASA_DataFilesWorker.airportsStructArray = Nothing 'Releases the memory back to system
         End If
         'Make sure there are Rows to save
@@ -171,6 +175,8 @@ Partial Public Class Options_Control
             WriteAirportsEditFile()
         Catch ex As Exception
             PeldaTo.HiFi_Logging.LogMessage(ASAAppData, "Error Adding Value to airportsStructArray: " & ex.Message, Options_Control_Error, True, True)
+            ASA_DataFilesWorker.airportsStructArray = previousAirports
+            stationEditSaveFailed = True
             lbl_wait_msg.Text = String.Empty
             lbl_wait_msg.Refresh()
         End Try
@@ -341,6 +347,7 @@ Partial Public Class Options_Control
         '***************************************************
         'The fisrt few lines is used for Garbage Collection
         '***************************************************
+        Dim previousWxMapping = wxMappingStructArray
         If wxMappingStructArray IsNot Nothing Then
             ReDim wxMappingStructArray(0)
             wxMappingStructArray = Nothing 'Releases the memory back to system
@@ -377,6 +384,8 @@ Partial Public Class Options_Control
             WritewxmappingEditFile()
         Catch ex As Exception
             PeldaTo.HiFi_Logging.LogMessage(ASAAppData, "Error Adding Value to airportsStructArray: " & ex.Message, Options_Control_Error, True, True)
+            wxMappingStructArray = previousWxMapping
+            stationEditSaveFailed = True
             lbl_wait_msg.Text = String.Empty
             lbl_wait_msg.Refresh()
         End Try
@@ -396,9 +405,9 @@ Partial Public Class Options_Control
             Case UGA_file                   'Airport Loaded
                 'Assign values to new row for airport station
                 If addRow = True Then
-                    ' A new row gets six values by position, and mElevation goes in as passed.
-                    ' Only the update path below converts it from meters to feet.
-                    dg_station_edit.Rows.Add(mId, mLatitude, mLongitude, mElevation, False, False) 'Add New Station to Grid
+                    ' A new row gets six values by position, and mElevation is converted from
+                    ' meters to feet as on the update path below.
+                    dg_station_edit.Rows.Add(mId, mLatitude, mLongitude, AvMath.Conversion.MetersToFeet(CInt(mElevation)), False, False) 'Add New Station to Grid
                 Else
                     'edit row based on rowIndex Passed
                     dg_station_edit.Rows(rowIndex).Cells("mStationID").Value = mId
@@ -417,7 +426,7 @@ Partial Public Class Options_Control
             Case Download_Stations_file     'Download Stations Loaded
                 'Assign values to new row for downloaded station
                 If addRow = True Then
-                    dg_station_edit.Rows.Add(mId, mLatitude, mLongitude, mElevation, mStation, False, False) 'Add New Station to Grid
+                    dg_station_edit.Rows.Add(mId, mLatitude, mLongitude, AvMath.Conversion.MetersToFeet(CInt(mElevation)), mStation, False, False) 'Add New Station to Grid
                 Else
                     'Edit row based on rowIfex passed to Function
                     dg_station_edit.Rows(rowIndex).Cells("mStationID").Value = mId
@@ -447,9 +456,12 @@ Partial Public Class Options_Control
 
                 'Assign values to new row for Radio Beacon Station
                 If addRow = True Then
-                    ' A new row gets only six positional values. Frequency, nav level and type
-                    ' stay empty until the row is edited.
-                    dg_station_edit.Rows.Add(mId, mLatitude, mLongitude, mElevation, False, False) 'Add New Station to Grid
+                    ' A new row gets six positional values, then frequency, nav level and type
+                    ' are set by column name.
+                    Dim newRowIndex As Integer = dg_station_edit.Rows.Add(mId, mLatitude, mLongitude, AvMath.Conversion.MetersToFeet(CInt(mElevation)), False, False) 'Add New Station to Grid
+                    dg_station_edit.Rows(newRowIndex).Cells("mFrequency").Value = mFrequency
+                    dg_station_edit.Rows(newRowIndex).Cells("mVORNDBStationNavLevel").Value = mStationType
+                    dg_station_edit.Rows(newRowIndex).Cells("mVORNDBStationType").Value = mBaseType
                 Else
                     'Edit row based on rowIndex passed to us
                     dg_station_edit.Rows(rowIndex).Cells("mStationID").Value = mId
