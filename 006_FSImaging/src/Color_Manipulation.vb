@@ -454,8 +454,8 @@ Public Class Color_Manipulation
             outColor.Green = (CSng(V * 255))
             outColor.Blue = (CSng(V * 255))
         Else
-            Dim fhue = CSng(H * 6)
-            ' i is the hue sector, 0-5 for hues below 360; f is the position within it.
+            Dim fhue = CSng((H * 6) Mod 6)
+            ' i is the hue sector, 0-5, with a hue of 360 wrapped to 0; f is the position within it.
             Dim i = CSng(Math.Floor(fhue))
             Dim f = CSng(fhue - i)
             Dim p = CSng(V * (1 - S))
