@@ -13,37 +13,43 @@ Public Class Crypt
             Dim outfile As String = file.Substring(0, file.Length - 3)
             Dim fsin As New System.IO.FileStream(file, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
             Dim ff As Byte()
-            ReDim ff(fsin.Length - 1)
-            Dim fdec As Byte()
-            ' The upper bound is 20, so this array has 21 elements and only its length is used.
-            fdec = New Byte(20) {}
-            fsin.Position = 0
-            For i As Integer = 0 To fdec.Length - 1
-                Dim bb As Byte = fsin.ReadByte()
-                ' Adding 112 modulo 256 undoes the shift applied when packing, e.g. a stored 200
-                ' becomes 56.
-                Dim rb As Integer = bb + 112
-                If rb > 255 Then rb -= 256
-                bb = CByte(rb)
-                ff(i) = bb
-            Next
-            fsin.Position = fdec.Length
-            fsin.Read(ff, fdec.Length, fsin.Length - fdec.Length)
-            fsin.Close()
+            Try
+                ReDim ff(fsin.Length - 1)
+                Dim fdec As Byte()
+                ' The upper bound is 20, so this array has 21 elements and only its length is used.
+                fdec = New Byte(20) {}
+                fsin.Position = 0
+                For i As Integer = 0 To fdec.Length - 1
+                    Dim bb As Byte = fsin.ReadByte()
+                    ' Adding 112 modulo 256 undoes the shift applied when packing, e.g. a stored 200
+                    ' becomes 56.
+                    Dim rb As Integer = bb + 112
+                    If rb > 255 Then rb -= 256
+                    bb = CByte(rb)
+                    ff(i) = bb
+                Next
+                fsin.Position = fdec.Length
+                fsin.Read(ff, fdec.Length, fsin.Length - fdec.Length)
+            Finally
+                fsin.Close()
+            End Try
             Dim ms As IO.MemoryStream = New IO.MemoryStream(ff)
             Dim decstream As IO.Compression.GZipStream = New IO.Compression.GZipStream(ms, IO.Compression.CompressionMode.Decompress)
             Dim buffer As Integer = 1000
             Dim data(buffer - 1) As Byte
             Dim filedata() As Byte = Nothing
             Dim fs As New System.IO.FileStream(outfile, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.Write)
-            Dim bytes As Long
-            ' The loop ends once Read returns 0; that final zero-length write adds nothing.
-            Do
-                bytes = decstream.Read(data, 0, buffer)
-                fs.Write(data, 0, CInt(bytes))
-            Loop While bytes >= 1
-            decstream.Close()
-            fs.Close()
+            Try
+                Dim bytes As Long
+                ' The loop ends once Read returns 0; that final zero-length write adds nothing.
+                Do
+                    bytes = decstream.Read(data, 0, buffer)
+                    fs.Write(data, 0, CInt(bytes))
+                Loop While bytes >= 1
+            Finally
+                decstream.Close()
+                fs.Close()
+            End Try
             filedata = Nothing
             decstream = Nothing
             ' The logging flag only gates success messages; failures are always logged.
@@ -84,8 +90,11 @@ Public Class Crypt
             ' which Convert_GFX_to_Native turns back into a.bmp); the source is left unchanged.
             Dim outfile As String = file & "gfx"
             Dim fs As New System.IO.FileStream(outfile, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.Write)
-            fs.Write(filedata2, 0, filedata2.Length)
-            fs.Close()
+            Try
+                fs.Write(filedata2, 0, filedata2.Length)
+            Finally
+                fs.Close()
+            End Try
             ms.Close()
             filedata = Nothing
             filedata2 = Nothing
