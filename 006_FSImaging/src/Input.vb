@@ -8,8 +8,9 @@ Public Class Input
     ''' </summary>
     Public Shared Function Read_DXT(ByVal Infile As String, ByVal DXTType As FSImaging.DXT.DXT_Format) As Drawing.Bitmap
         Dim returnimage As Bitmap = Nothing
+        Dim InStream As Integer = -1
         Try ' if any error occurs
-            Dim InStream As Integer = FileSystem.FreeFile ' open stream
+            InStream = FileSystem.FreeFile ' open stream
             Dim headertest As New FSImaging.Output.BitMapHeader
             Dim FSheadertest As New FSImaging.Output.FSBitMapHeader
             FileSystem.FileOpen(InStream, Infile, OpenMode.Binary)
@@ -19,6 +20,7 @@ Public Class Input
             ' 256 x 256 gives 32768 bytes. The / operator is floating division, so an odd pixel
             ' count is rounded when stored in the Long.
             Dim lengthtest As Long = (headertest.biHeight * headertest.biWidth) / 2
+            If DXTType <> FSImaging.DXT.DXT_Format.DXT1 Then lengthtest = CLng(headertest.biHeight) * headertest.biWidth
             returnimage = New Bitmap(headertest.biWidth, headertest.biHeight, Imaging.PixelFormat.Format32bppArgb)
             Dim dxtbytes(lengthtest - 1) As Byte
             ' With ArrayIsDynamic set to False no array descriptor is read, so exactly
@@ -26,8 +28,10 @@ Public Class Input
             FileSystem.FileGet(InStream, dxtbytes, 75, False, False)
             FileSystem.FileClose(InStream)
             Dim newstream As New MemoryStream(dxtbytes)
-            returnimage = FSImaging.DXT.Convert_From_DXT_Stream(newstream, FSImaging.DXT.DXT_Format.DXT1)
+            returnimage = FSImaging.DXT.Convert_From_DXT_Stream(newstream, DXTType)
         Catch ex As Exception
+            If InStream > 0 Then FileSystem.FileClose(InStream)
+            If returnimage IsNot Nothing Then returnimage.Dispose() : returnimage = Nothing
             MsgBox("Error in opening DXT file. " & ex.Message)
         End Try
         Return returnimage
@@ -38,21 +42,24 @@ Public Class Input
     ''' type.
     ''' </summary>
     Public Shared Function Read_DXT_Raw(ByVal Infile As String, ByVal DXTType As FSImaging.DXT.DXT_Format) As Output.RawBMPStreamStruct
+        Dim InStream As Integer = -1
         Try ' if any error occurs
-            Dim InStream As Integer = FileSystem.FreeFile ' open stream
+            InStream = FileSystem.FreeFile ' open stream
             Dim headertest As New FSImaging.Output.BitMapHeader
             Dim FSheadertest As New FSImaging.Output.FSBitMapHeader
             FileSystem.FileOpen(InStream, Infile, OpenMode.Binary)
             FileSystem.FileGet(InStream, headertest, 1)
             FileSystem.FileGet(InStream, FSheadertest, 55)
             Dim lengthtest As Long = (headertest.biHeight * headertest.biWidth) / 2
+            If DXTType <> FSImaging.DXT.DXT_Format.DXT1 Then lengthtest = CLng(headertest.biHeight) * headertest.biWidth
             Dim dxtbytes(lengthtest - 1) As Byte
             FileSystem.FileGet(InStream, dxtbytes, 75, False, False) ' accounting for starting after fileheader
             FileSystem.FileClose(InStream)
             Dim newstream As New MemoryStream(dxtbytes)
-            Dim rawstream As FSImaging.Output.RawBMPStreamStruct = FSImaging.DXT.Convert_From_DXT_Stream_To_Raw_Stream(newstream, FSImaging.DXT.DXT_Format.DXT1)
+            Dim rawstream As FSImaging.Output.RawBMPStreamStruct = FSImaging.DXT.Convert_From_DXT_Stream_To_Raw_Stream(newstream, DXTType)
             Return rawstream
         Catch ex As Exception
+            If InStream > 0 Then FileSystem.FileClose(InStream)
             MsgBox("Error in opening DXT file. " & ex.Message)
             Return Nothing
         End Try
