@@ -444,8 +444,10 @@ Public Class Manipulate
         Dim tempColor As Color
         Dim tempWorkColor As Color
 
-        'Loop through the newly filled byte array by the sum of the height * stride
-        For x = 0 To bytes.Length - 1 Step _pixelBytes
+        'Loop through the newly filled byte array row by row; each row starts one stride further on
+        For row = 0 To outImage.Height - 1
+        For px = 0 To outImage.Width - 1
+            Dim x As Integer = row * Math.Abs(_bitmapData.Stride) + px * _pixelBytes
 
             ' In memory each pixel is stored blue first, so bytes(x) is blue and bytes(x + 3)
             ' alpha.
@@ -485,6 +487,7 @@ Public Class Manipulate
                 bytes(x) = tempB
             End If
 
+        Next
         Next
 
         'Copy data from the temp byte array back to _pointer
