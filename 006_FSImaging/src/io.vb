@@ -119,12 +119,12 @@ Public Class Output
             ' four leaves MipCount at 0, so only the headers are written.
             Select Case inImages.RGBImage.Width
                 Case 4096 'Find the image size and fill in the appropriate header information based on the given size
-                    NewHeader.bfSize = 26563998
+                    NewHeader.bfSize = 89478558
                     NewHeader.biWidth = 4096
                     NewHeader.biHeight = 4096
                     MipCount = 13
                 Case 2048
-                    NewHeader.bfSize = 9786782
+                    NewHeader.bfSize = 22369694
                     NewHeader.biWidth = 2048
                     NewHeader.biHeight = 2048
                     MipCount = 12
@@ -156,7 +156,13 @@ Public Class Output
             Width = NewHeader.biWidth
             For i = 0 To MipCount - 1 'resize each image and store a .net bitmap object in a memorystream within the array
                 MipImages(i) = New System.IO.MemoryStream
-                Manipulate.Merge_Alpha(Manipulate.Resize_Image(inImages.RGBImage, Width, Width), Manipulate.Resize_Image(inImages.AlphaImage, Width, Width)).Save(MipImages(i), System.Drawing.Imaging.ImageFormat.Bmp)
+                Dim RGBLevel As Bitmap = Manipulate.Resize_Image(inImages.RGBImage, Width, Width)
+                Dim AlphaLevel As Bitmap = Manipulate.Resize_Image(inImages.AlphaImage, Width, Width)
+                Dim MergedLevel As Bitmap = Manipulate.Merge_Alpha(RGBLevel, AlphaLevel)
+                MergedLevel.Save(MipImages(i), System.Drawing.Imaging.ImageFormat.Bmp)
+                MergedLevel.Dispose()
+                RGBLevel.Dispose()
+                AlphaLevel.Dispose()
                 ' Widths here are powers of two, so halving stays exact down to 1.
                 Width = Width / 2
             Next
@@ -175,7 +181,7 @@ Public Class Output
                 ' Each level is copied without its first 54 bytes, the length of a BMP file header
                 ' plus info header, so only pixel data follows the FS header.
                 MipImages(M).Position = 54
-                ReDim PBuffer(MipImages(M).Length - 54)
+                ReDim PBuffer(MipImages(M).Length - 55)
                 MipImages(M).Read(PBuffer, 0, MipImages(M).Length - 54) 'read the stream
                 FilePut(FH, PBuffer, F)
                 ' F is 1-based and moves past the bytes read, so the next level starts right after
@@ -244,7 +250,7 @@ Public Class Output
             If DXTType = DXT.DXT_Format.DXT5 Then
                 NewHeader.biCompression = 894720068
             Else
-                NewHeader.biCompression = 894720068
+                NewHeader.biCompression = 827611204
             End If
             Dim FSHeader As FSBitMapHeader = New FSBitMapHeader 'Create the FS header information
             FSHeader.ID1 = 70
@@ -264,24 +270,27 @@ Public Class Output
 
             If Dir(OutFile, FileAttribute.Normal) <> String.Empty Then Kill(OutFile)
             FileOpen(FH, OutFile, OpenMode.Binary)
-            FilePut(FH, NewHeader, 1)
-            FilePut(FH, FSHeader, 55) 'we must do this because the structure has variable length and filling the structure with filler characters would take way too much work
-            F = 75
-            For M = 0 To MipCount - 1
-                ' Each pass shrinks the image left by the previous pass, so lower levels come from
-                ' already reduced images. The first pass resizes to the full width.
-                inImages.RGBImage = Manipulate.Resize_Image(inImages.RGBImage, Width, Width)
-                inImages.AlphaImage = Manipulate.Resize_Image(inImages.AlphaImage, Width, Width)
-                MipImages = DXT.Convert_To_DXT_Stream_FAST(inImages, DXTType)
-                ' The read starts at the current position, so the stream is rewound first.
-                MipImages.Position = 0
-                ReDim PBuffer(MipImages.Length)
-                MipImages.Read(PBuffer, 0, MipImages.Length) 'read the stream
-                FilePut(FH, PBuffer, F)
-                F = F + MipImages.Length
-                Width = Width / 2
-            Next
-            FileClose(FH)
+            Try
+                FilePut(FH, NewHeader, 1)
+                FilePut(FH, FSHeader, 55) 'we must do this because the structure has variable length and filling the structure with filler characters would take way too much work
+                F = 75
+                For M = 0 To MipCount - 1
+                    ' Each pass shrinks the image left by the previous pass, so lower levels come from
+                    ' already reduced images. The first pass resizes to the full width.
+                    inImages.RGBImage = Manipulate.Resize_Image(inImages.RGBImage, Width, Width)
+                    inImages.AlphaImage = Manipulate.Resize_Image(inImages.AlphaImage, Width, Width)
+                    MipImages = DXT.Convert_To_DXT_Stream_FAST(inImages, DXTType)
+                    ' The read starts at the current position, so the stream is rewound first.
+                    MipImages.Position = 0
+                    ReDim PBuffer(MipImages.Length - 1)
+                    MipImages.Read(PBuffer, 0, MipImages.Length) 'read the stream
+                    FilePut(FH, PBuffer, F)
+                    F = F + MipImages.Length
+                    Width = Width / 2
+                Next
+            Finally
+                FileClose(FH)
+            End Try
             'clean up
             Return "Completed Successfully"
         Catch ex As Exception
