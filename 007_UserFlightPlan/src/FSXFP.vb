@@ -66,7 +66,7 @@ Public Class FSXFP
                 If curline.Contains("<Departure") Then
                     ' curICAO is cut from the text after "ID=" with the last two characters of the
                     ' line dropped, so it depends on the exact layout of the Departure line.
-                    curICAO = curline.Substring(curline.IndexOf("ID=") + 2)
+                    curICAO = curline.Substring(curline.IndexOf("ID=") + 3)
                     curICAO = curICAO.Substring(0, curICAO.Length - 2)
                 End If
                 If curline.Contains("<Waypoint ") Then
@@ -309,7 +309,7 @@ Public Class FSXFP
                     pWaypoint.wpType = FlightPlan.WPTypes.Airport
                 Case "VOR"
                     pWaypoint.wpType = FlightPlan.WPTypes.VOR
-                Case "NBD"
+                Case "NDB"
                     pWaypoint.wpType = FlightPlan.WPTypes.NDB
                 Case "INT"
                     pWaypoint.wpType = FlightPlan.WPTypes.Intersection
