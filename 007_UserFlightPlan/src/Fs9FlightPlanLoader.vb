@@ -5,8 +5,8 @@ Public Class Fs9FlightPlanLoader
 #Region "Declarations"
 
     ''' <summary>
-    ''' All loader state is Shared, so each load overwrites the same record, and fields a later load
-    ''' does not set keep values from an earlier one.
+    ''' All loader state is Shared; the record is cleared at the start of each load, while fields of
+    ''' the airport and waypoint buffers that a later load does not set keep values from an earlier one.
     ''' </summary>
     Private Shared strcFP As FlightPlan.FPStruct
     Private Shared strcWP As FlightPlan.Waypoint
@@ -55,6 +55,7 @@ Public Class Fs9FlightPlanLoader
 
         ' Dir returns an empty string when no matching normal file exists, so a missing file or a
         ' Nothing name returns quietly without logging.
+        strcFP = New FlightPlan.FPStruct()
         If FPName Is Nothing OrElse Dir(FPName, FileAttribute.Normal) = String.Empty Then Exit Sub
 
         Try
@@ -255,8 +256,8 @@ Public Class Fs9FlightPlanLoader
     End Sub
 
     Private Shared Sub ParseAltIcaoData(ByVal sSource As String, ByVal strAirportName As String)
-        ' With no alternate line, strcFP.Alternate is not touched and keeps whatever an earlier
-        ' load stored.
+        ' With no alternate line, strcFP.Alternate is not touched and keeps the empty value set
+        ' at the start of the load.
         If Not sSource Is Nothing Then
             strcAltInfo.AirportName = strAirportName
 
@@ -308,8 +309,8 @@ Public Class Fs9FlightPlanLoader
                 ' create new waypoint(s) in FP struct
                 If n = 0 Then
                     ' The first waypoint resets the array, so waypoints from an earlier load are
-                    ' dropped; later ones grow it by one with Preserve. With no route lines the
-                    ' old waypoints stay.
+                    ' dropped; later ones grow it by one with Preserve. With no route lines no
+                    ' waypoints are stored.
                     ReDim strcFP.Waypoints(0)
                 Else
                     ReDim Preserve strcFP.Waypoints(n)
