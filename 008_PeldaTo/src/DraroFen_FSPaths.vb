@@ -160,12 +160,13 @@ Public Class DraroFen_FSPaths
     Private Shared Function GetRegKeyValue(ByVal logPath As String, ByVal valueName As String, ByVal subKeyPath As String, ByVal rootKey As RegistryKey) As String
         Dim ret As String
         Try
-            Dim Begin As RegistryKey = rootKey.OpenSubKey(subKeyPath, False)
-            If Not Begin Is Nothing Then
-                ret = CStr(Begin.GetValue(valueName))
-            Else
-                ret = Nothing
-            End If
+            Using Begin As RegistryKey = rootKey.OpenSubKey(subKeyPath, False)
+                If Not Begin Is Nothing Then
+                    ret = CStr(Begin.GetValue(valueName))
+                Else
+                    ret = Nothing
+                End If
+            End Using
 
         Catch exc As Exception
             LogMessage(logPath, exc.Message, "UtilErrors.txt", False, True)
@@ -214,7 +215,7 @@ Public Class DraroFen_FSPaths
             If Dir(assemblypath, FileAttribute.Directory) <> String.Empty Then
                 ' Version folders under an assembly folder are named with the version followed by
                 ' "__".
-                assemblypath = assemblypath & "\" & assemblyversion & "__"
+                assemblypath = assemblypath & "\" & assemblyversion & "__*"
                 If Dir(assemblypath, FileAttribute.Directory) <> String.Empty Then
                     Return True
 
