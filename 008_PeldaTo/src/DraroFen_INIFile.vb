@@ -62,8 +62,7 @@ Public Class DraroFen_INIFile
 
         Dim bufferstr() As String = Nothing
 
-        ' Any error here is caught and dropped, so the caller cannot tell whether the append
-        ' happened.
+        ' Any error here is passed on to the caller, so a failed append is not silent.
         Try
 
             ' The whole file is read, deleted and written back with the new lines after the old
@@ -117,6 +116,7 @@ Public Class DraroFen_INIFile
             End If
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -173,6 +173,9 @@ Public Class DraroFen_INIFile
                                 value = ReadStream.ReadLine
                                 If (value IsNot Nothing) Then
                                     Value_in_section = getSearchLineType(value.Trim())
+                                    If (Value_in_section = "Section") Then
+                                        Exit While
+                                    End If
                                     If (Value_in_section = "Key") Then
                                         Value_in_Key = getKeyName(value.Trim())
                                         ' Key names match the same way. The value is trimmed
@@ -248,6 +251,7 @@ Public Class DraroFen_INIFile
                 bValue = birAirFile.ReadByte
 
                 If (bValue = 5) Then
+                    Dim runNext As Long = birAirFile.BaseStream.Position
                     bValue = birAirFile.ReadByte
 
                     If (bValue = 1) Then
@@ -288,6 +292,7 @@ Public Class DraroFen_INIFile
                         End If
 
                     End If
+                    birAirFile.BaseStream.Position = runNext
                 End If
             End While
 
