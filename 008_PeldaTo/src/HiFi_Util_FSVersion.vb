@@ -20,12 +20,12 @@ Public Class HiFi_Util_FSVersion
         End Get
     End Property
     Public Sub PopFSVersionCombo(fsVersionArray() As String)
-        If Not (fsVersionArray Is Nothing) Then
+        If Not (fsVersionArray Is Nothing) AndAlso fsVersionArray.Length > 0 Then
             For arrayIndex As Integer = 0 To fsVersionArray.Length - 1
                 VersionCombo.Items.Add(fsVersionArray(arrayIndex))
             Next
             ' Setting the index raises SelectedIndexChanged, which stores the first entry as the
-            ' result. An empty array makes this throw because index 0 does not exist.
+            ' result. An empty array takes the default list below instead.
             VersionCombo.SelectedIndex = 0
         Else
             VersionCombo.Items.Add("FS2002")
