@@ -13,9 +13,9 @@ Public Class SelectAircraft
                 Dim [Variant] As System.IO.DirectoryInfo = Nothing
                 For Each [Variant] In Aircraft.GetDirectories
                     Try
-                        ' UCase makes the prefix match case-insensitive, so both "Model Info" and
-                        ' "MODEL INFO" folders count.
-                        If (UCase([Variant].Name)).StartsWith("MODEL INFO") Then
+                        ' UCase makes the prefix match case-insensitive, so both "Model" and
+                        ' "MODEL" folders count.
+                        If (UCase([Variant].Name)).StartsWith("MODEL") Then
                             ' Only folders holding a model.cfg are listed; any error while
                             ' checking one folder is swallowed and that folder is skipped.
                             If Dir([Variant].FullName & "\model.cfg") <> String.Empty Then
@@ -44,7 +44,7 @@ Public Class SelectAircraft
                 Dim [Variant] As System.IO.DirectoryInfo = Nothing
                 For Each [Variant] In Aircraft.GetDirectories
                     Try
-                        If (UCase([Variant].Name)).StartsWith("MODEL INFO") Then
+                        If (UCase([Variant].Name)).StartsWith("MODEL") Then
                             If Dir([Variant].FullName & "\model.cfg") <> String.Empty Then
                                 ' Scenery entries carry no folder suffix, so two matching folders
                                 ' under one scenery folder give two identical entries.
