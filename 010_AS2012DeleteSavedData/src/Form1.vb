@@ -15,8 +15,9 @@ Public Class Form1
 
     Private Sub CopyFolderFiles(ByVal sourceFolder As String, ByVal targetFolder As String)
 
-        ' Both folders must already exist. Otherwise nothing is copied and no error is raised.
-        If Directory.Exists(sourceFolder) And Directory.Exists(targetFolder) Then
+        ' The source folder must already exist. Otherwise nothing is copied and no error is raised.
+        If Directory.Exists(sourceFolder) Then
+            Directory.CreateDirectory(targetFolder)
             Dim folder As New DirectoryInfo(sourceFolder)
             Dim fileItem As IO.FileInfo
             ' Only top-level files are copied, not subfolders. Existing files in the target are
@@ -46,25 +47,28 @@ Public Class Form1
             frm.SetStyle(ProgressForm.ProgressIcon.Busy)
             frm.Show()
             frm.Refresh()
+            Try
 
-            ' How about some data first
-            CopyFolderFiles(dataFolder & "\Snapshots", GetDataFolder() & "\SBF_DataBackup\Snapshots")
-            frm.Refresh()
-            CopyFolderFiles(dataFolder & "\Backups", GetDataFolder() & "\SBF_DataBackup\Backups")
-            frm.Refresh()
-            CopyFolderFiles(dataFolder & "\GroupLayouts", GetDataFolder() & "\SBF_DataBackup\GroupLayouts")
-            frm.Refresh()
-            CopyFolderFiles(dataFolder & "\SavedData", GetDataFolder() & "\SBF_DataBackup\SavedData")
-            frm.Refresh()
-            CopyFolderFiles(dataFolder & "\TextureEditor", GetDataFolder() & "\SBF_DataBackup\TextureEditor")
-            frm.Refresh()
-            CopyFolderFiles(dataFolder & "\Wardrobe", GetDataFolder() & "\SBF_DataBackup\Wardrobe")
-            frm.Refresh()
-            CopyFolderFiles(dataFolder & "\DeviceSetups", GetDataFolder() & "\SBF_DataBackup\DeviceSetups")
-            frm.Refresh()
-            frm.Close()
-            frm.Dispose()
-            frm = Nothing
+                ' How about some data first
+                CopyFolderFiles(dataFolder & "\Snapshots", GetDataFolder() & "\SBF_DataBackup\Snapshots")
+                frm.Refresh()
+                CopyFolderFiles(dataFolder & "\Backups", GetDataFolder() & "\SBF_DataBackup\Backups")
+                frm.Refresh()
+                CopyFolderFiles(dataFolder & "\GroupLayouts", GetDataFolder() & "\SBF_DataBackup\GroupLayouts")
+                frm.Refresh()
+                CopyFolderFiles(dataFolder & "\SavedData", GetDataFolder() & "\SBF_DataBackup\SavedData")
+                frm.Refresh()
+                CopyFolderFiles(dataFolder & "\TextureEditor", GetDataFolder() & "\SBF_DataBackup\TextureEditor")
+                frm.Refresh()
+                CopyFolderFiles(dataFolder & "\Wardrobe", GetDataFolder() & "\SBF_DataBackup\Wardrobe")
+                frm.Refresh()
+                CopyFolderFiles(dataFolder & "\DeviceSetups", GetDataFolder() & "\SBF_DataBackup\DeviceSetups")
+                frm.Refresh()
+            Finally
+                frm.Close()
+                frm.Dispose()
+                frm = Nothing
+            End Try
 
         End If
 
