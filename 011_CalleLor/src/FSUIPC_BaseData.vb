@@ -11,7 +11,7 @@ Public Class FSUIPC_BaseData
     Private m_simdatetime_month As Byte
     Private m_simdatetime_year As Byte
     ''' <summary>
-    ''' Filled from offsets 569 and 571 respectively; FSUIPC_Update_Time combines them as minutes
+    ''' Filled from offsets 572 and 571 respectively; FSUIPC_Update_Time combines them as minutes
     ''' and hours.
     ''' </summary>
     Private m_simdatetime_time1 As Byte
@@ -93,7 +93,16 @@ Public Class FSUIPC_BaseData
 
         ' The two writes above are only queued; this FSUIPC_Process call is what sends them to the
         ' simulator.
-        gotB = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mres)
+        If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
+            gotB = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mres)
+            If gotB = False AndAlso mres = 0 Then mres = -1
+        End If
+
+        If mres <> 0 Then
+            If FSUIPC_Err_Handler.CheckFSUIPCError(mres, ".Process ") = False Then
+                RaiseEvent connectionClosed()
+            End If
+        End If
     End Sub
 
     ''' <summary>
@@ -121,11 +130,21 @@ Public Class FSUIPC_BaseData
         ' Every Read above only queues a request. This single FSUIPC_Process exchanges them all at
         ' once, so every Get call must come after it to see this poll's values as one consistent
         ' snapshot.
-        FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mres)
+        Dim processed As Boolean = False
+        If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
+            processed = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mres)
+        End If
+        If processed = False Then
+            If mres = 0 Then mres = -1
+            If FSUIPC_Err_Handler.CheckFSUIPCError(mres, ".Process ") = False Then
+                RaiseEvent connectionClosed()
+            End If
+            Return mres
+        End If
 
-        ' Each Get sets mres from a local that stays 0, so the code FSUIPC_Process left in mres is
-        ' replaced from here on. The value returned at the end does not carry the FSUIPC_Process
-        ' result; it reflects exceptions in the final Get calls.
+        ' A failed FSUIPC_Process has returned above. From here on each Get sets mres from a local
+        ' that stays 0, so the value returned at the end reflects exceptions in the final Get
+        ' calls.
         FSUIPCGetTitle()
         FSUIPCGet_LATITUDE()
         FSUIPCGet_LONGITUDE()
@@ -144,7 +163,7 @@ Public Class FSUIPC_BaseData
         FSUIPCGet_VORReceiverSelected()
         FSUIPCGet_NavOBS()
         ' Date and time are derived from fields the Gets above fill (year, day of year, offsets
-        ' 569 and 571), so these two calls must stay after them.
+        ' 572 and 571), so these two calls must stay after them.
         FSUIPC_Update_Date()
         FSUIPC_Update_Time()
 
@@ -970,7 +989,7 @@ Public Class FSUIPC_BaseData
         Dim mstrValue As String = Nothing
         Dim results As Boolean = False
         mintValue = 0
-        mintOffset = 569
+        mintOffset = 572
         mintLength = 1
         Dim buffersimdatetime_month As Integer = 0
         Try
@@ -1388,7 +1407,7 @@ Public Class FSUIPC_BaseData
 
     Private Sub FSUIPC_Update_Time()
         ' The byte from offset 571 (m_simdatetime_time2) is weighted as hours and the byte from
-        ' offset 569 (m_simdatetime_time1) as minutes, giving seconds since midnight. Example: 14
+        ' offset 572 (m_simdatetime_time1) as minutes, giving seconds since midnight. Example: 14
         ' and 30 give ((14 × 60) + 30) × 60 = 52200. The literal 60 is an Integer, so the Byte
         ' operands are widened and 23 and 59 give 86340 without overflow.
         FSUIPC_Data.mStruct1.simdatetime_time = ((m_simdatetime_time2 * 60) + m_simdatetime_time1) * 60
