@@ -24,7 +24,11 @@ Public Class FSUIPC_Comms
 
         ' Order matters: all three reads are queued first, this single Process serves them all,
         ' and the Converts that fetch the values must come after it.
-        FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mReturnCode)
+        Dim processCode As Integer = 0
+        If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
+            FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mReturnCode)
+            processCode = mReturnCode
+        End If
 
         Convert_COM1frequency()
         Convert_COM2frequency()
@@ -34,8 +38,9 @@ Public Class FSUIPC_Comms
         ' the previous tick.
         RaiseEvent sendData(FSUIPC_Data.mStruct9)
 
-        ' This reflects only the last step. The Converts set mReturnCode to 0 on a normal pass, so
-        ' an earlier nonzero code is not carried into this value.
+        ' A failed Process is returned. Otherwise this reflects only the last step: the Converts
+        ' set mReturnCode to 0 on a normal pass, so an earlier nonzero code is not carried into it.
+        If processCode <> 0 Then Return processCode
         Return mReturnCode
     End Function
 
@@ -88,7 +93,7 @@ Public Class FSUIPC_Comms
     End Sub
     Private Sub Convert_COM1frequency()
 
-        Dim processResult As Integer
+        Dim processResult As Integer = mReturnCode
         Dim strErr As String = Nothing
 
         Dim SDK_success As Boolean = False
@@ -101,8 +106,8 @@ Public Class FSUIPC_Comms
                 '4. retrieve the data for the request
                 SDK_success = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(mOffsets(0), result)
 
-                ' If the Get fails, com1frequency keeps its last value. processResult is never
-                ' assigned in this sub, so mReturnCode below is reset to 0 either way.
+                ' If the Get fails, com1frequency keeps its last value. processResult starts as the
+                ' code left by Process, so a Process failure is handled below.
                 If SDK_success Then
                     FSUIPC_Data.mStruct9.com1frequency = result
                 End If
@@ -184,8 +189,8 @@ Public Class FSUIPC_Comms
                 '4. retrieve the data for the request
                 SDK_success = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(mOffsets(1), result)
 
-                ' As with COM1: a failed Get keeps the old value, and mReturnCode ends at 0
-                ' because processResult is never assigned.
+                ' As with COM1, a failed Get keeps the old value. processResult is never
+                ' assigned here, so mReturnCode ends at 0.
                 If SDK_success Then
                     FSUIPC_Data.mStruct9.com2frequency = result
                 End If
