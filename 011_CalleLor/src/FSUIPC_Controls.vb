@@ -27,23 +27,23 @@ Public Class FSUIPC_Controls
         If mReturnCode = 0 Then
             Read_Num_Flap_Settings()
         Else
-            ' A reader that caught an exception has already raised connectionClosed itself, so one
-            ' failed tick can raise it twice.
-            RaiseEvent connectionClosed()
+            ' A reader that caught an exception has already raised connectionClosed itself and
+            ' left -1, so it is not raised again here.
+            If mReturnCode <> -1 Then RaiseEvent connectionClosed()
             Exit Sub
         End If
 
         If mReturnCode = 0 Then
             Read_Flap_Posn()
         Else
-            RaiseEvent connectionClosed()
+            If mReturnCode <> -1 Then RaiseEvent connectionClosed()
             Exit Sub
         End If
 
         If mReturnCode = 0 Then
             Read_GearPosn()
         Else
-            RaiseEvent connectionClosed()
+            If mReturnCode <> -1 Then RaiseEvent connectionClosed()
             Exit Sub
         End If
 
@@ -52,7 +52,7 @@ Public Class FSUIPC_Controls
         If mReturnCode = 0 Then
 
             RaiseEvent sendData(FSUIPC_Data.mStruct6)
-        Else
+        ElseIf mReturnCode <> -1 Then
             RaiseEvent connectionClosed()
         End If
 
@@ -107,7 +107,7 @@ Public Class FSUIPC_Controls
 
         Catch ex As Exception
             mReturnCode = -1 'set to error
-            ' Timer_tick raises connectionClosed again once it sees -1.
+            ' Timer_tick sees -1 and does not raise connectionClosed again.
             RaiseEvent connectionClosed()
         End Try
 
@@ -150,8 +150,12 @@ Public Class FSUIPC_Controls
                     numFlapSettings = result
                     ' The division runs before the +1 and is floating-point, and CInt then rounds.
                     ' Example: a raw 4096 gives 16383 / 4096 + 1 = 4.9998, stored as 5. A raw 0
-                    ' gives an infinite quotient, CInt overflows, and the Catch below sets -1.
-                    FSUIPC_Data.mStruct6.numFlapSettings = CInt(16383 / numFlapSettings + 1)
+                    ' means no flaps and stores 0.
+                    If numFlapSettings = 0 Then
+                        FSUIPC_Data.mStruct6.numFlapSettings = 0
+                    Else
+                        FSUIPC_Data.mStruct6.numFlapSettings = CInt(16383 / numFlapSettings + 1)
+                    End If
 
                 End If
 
