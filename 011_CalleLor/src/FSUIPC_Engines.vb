@@ -435,7 +435,7 @@ Public Class FSUIPC_Engines
                 returnCode = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Read(address, dataSize, FSUIPCMemory, fsuipcDataCode)
                 If returnCode Then returnCode = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(fsuipcDataCode)
                 If returnCode Then returnCode = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(FSUIPCMemory, returnValue)
-                If returnCode Then FSUIPC_Data.mStruct4.engineThrottleLeverPosn2 = CInt(returnValue * 100 / 16384)
+                If returnCode Then FSUIPC_Data.mStruct4.engineThrottleLeverPosn4 = CInt(returnValue * 100 / 16384)
                 _state = fsuipcDataCode
             End If
         Catch ex As System.Exception
