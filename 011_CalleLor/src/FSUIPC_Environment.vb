@@ -92,7 +92,7 @@ Public Class FSUIPC_Environment
         End If
         ' Only one wrap is applied, so the value has to be within one turn of the range: 370
         ' becomes 10 and -15 becomes 345.
-        If mStruct5.windDirection > 359.0 Then
+        If mStruct5.windDirection >= 360.0 Then
             mStruct5.windDirection -= 360
         ElseIf mStruct5.windDirection < 0.0 Then
             mStruct5.windDirection += 360
@@ -100,7 +100,7 @@ Public Class FSUIPC_Environment
 
         ' Magnetic heading from mh. Example: mh 5 and magVar 10 give -5, which wraps to 355.
         mStruct5.heading = mh - mStruct5.magVar
-        If mStruct5.heading > 359.0 Then
+        If mStruct5.heading >= 360.0 Then
             mStruct5.heading -= 360
         ElseIf mStruct5.heading < 0.0 Then
             mStruct5.heading += 360
@@ -109,7 +109,7 @@ Public Class FSUIPC_Environment
         ' The struct's trueheading is mh, the aircraft heading, not the private trueheading field
         ' that holds the wind direction.
         mStruct5.trueheading = mh
-        If mStruct5.trueheading > 359.0 Then
+        If mStruct5.trueheading >= 360.0 Then
             mStruct5.trueheading -= 360
         ElseIf mStruct5.trueheading < 0.0 Then
             mStruct5.trueheading += 360
@@ -606,13 +606,13 @@ Public Class FSUIPC_Environment
     End Sub
 
     ''' <summary>
-    ''' Queues 8 bytes at &amp;HE92 into slot 8, read back as a Long.
+    ''' Queues 2 bytes at &amp;HE92 into slot 8, read back as a Short.
     ''' </summary>
     Private Sub GetWindDirectionSub()
 
         Dim dwParam As Integer = Nothing
         Dim dwOffset As Integer = &HE92
-        Dim dwSize As Integer = 8
+        Dim dwSize As Integer = 2
 
         Dim lpNdx As Integer = Nothing
         Dim errorMsg As String = Nothing
@@ -641,14 +641,14 @@ Public Class FSUIPC_Environment
         Dim dwResult As Boolean = Nothing
         Dim errorMsg As String = Nothing
         Dim lpNdx As Integer = Nothing
-        Dim mDirection As Long
+        Dim mDirection As Short
 
         Try
             If Not mFSUIPCFunctions Is Nothing Then
                 dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(8), mDirection)
                 ' Raw * 360 / 65536. Example: 16384 gives 90 degrees. ProcessFSUIPC uses this
                 ' field as the wind direction.
-                If dwResult = True Then trueheading = CSng(CDec(mDirection) * 360 / 65536D)
+                If dwResult = True Then trueheading = CSng(CDec(CInt(mDirection) And &HFFFF) * 360 / 65536D)
                 mStatus = lpNdx
             End If
         Catch ex As System.Exception
