@@ -5,8 +5,8 @@ Option Explicit On
 ''' Queues nine reads, exchanges them in one FSUIPC_Process call, then collects each answer by its
 ''' token and raises sendData with mStruct3. Every Proc step must run before FSUIPC_Process and
 ''' every Fun step after it, because a Get only sees data the exchange has brought back. sendData is
-''' raised on every call, even after errors. A value whose Get failed keeps its previous content in
-''' mStruct3.
+''' raised on every call whose exchange succeeded, even after errors in a step. A value whose Get
+''' failed keeps its previous content in mStruct3.
 ''' </summary>
 Public Class FSUIPC_Instruments
 
@@ -88,6 +88,14 @@ Public Class FSUIPC_Instruments
         '-------------------------------------------------------------------------------------------------
         '--- Process FSUIPC requests ---
         Call mFSUIPCFunctions.FSUIPC_Process(FSUIPCReturnValue)
+        ' Handle a process error before the Get steps replace the code, and send no stale data
+        If FSUIPCReturnValue <> 0 Then
+            If Not FSUIPC_Err_Handler.FunE_ErrorHandler(FSUIPCReturnValue, "TEST05RW: FSUIPC Process Error") Then
+                ' Send Event
+                RaiseEvent connectionClosed()
+            End If
+            Return FSUIPCReturnValue
+        End If
 
         '-------------------------------------------------------------------------------------------------
         ' FSUIPC translations and processing
@@ -572,9 +580,9 @@ Public Class FSUIPC_Instruments
                 '   FSUIPC stallWarning Processing - Call the FSUIPC dll.
                 FSUIPCSuccess = mFSUIPCFunctions.FSUIPC_Get(FSUIPCGetData(5), FSUIPCStallWarning)
                 If FSUIPCSuccess Then
-                    ' Only exactly 1 gives True. Any other value, including other nonzero ones,
-                    ' gives False, unlike the parking brake test.
-                    mStruct3.stallWarning = CBool(IIf(FSUIPCStallWarning = 1, True, False))
+                    ' Only a low byte of exactly 1 gives True. Any other value, including other
+                    ' nonzero ones, gives False, unlike the parking brake test.
+                    mStruct3.stallWarning = CBool(IIf((FSUIPCStallWarning And &HFF) = 1, True, False))
                 End If
                 FSUIPCReturnValue = FSUIPCResult
             End If
