@@ -111,8 +111,10 @@ Public Class FSUIPC_Lights
                     mStruct2.lightsStates = LightsSwitches
                 End If
                 ' Process tests this code, not the Get success flag. When mFSUIPCFunctions is
-                ' Nothing the field is not written and keeps its previous value.
+                ' Nothing the field is set to -1 below.
                 FSUIPCReturnValue = FSUIPCResult
+            Else
+                FSUIPCReturnValue = -1
             End If
         Catch FSUIPCGetError As Exception
             ' Any exception maps to -1, which Process reports as connectionClosed.
