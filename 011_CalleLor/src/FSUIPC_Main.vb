@@ -110,8 +110,11 @@ Public Class FSUIPC_Main
     End Sub
 
     Public Sub Connect(ByVal manualReceive As Boolean)
-        ' Clears handles and buffers left from an earlier session, because FSUIPC_Open refuses to
-        ' run while m_pView is non-zero.
+        ' Releases a session still open, then clears handles and buffers, because FSUIPC_Open
+        ' refuses to run while m_pView is non-zero.
+        If FSUIPC_Data.m_atom <> 0 Or FSUIPC_Data.m_hMap <> 0 Or FSUIPC_Data.m_pView <> 0 Then
+            FSUIPC_Close()
+        End If
         Reset_data()
         Dim ret As Int32
         If FSUIPC_Open(0, ret) = False Then
@@ -317,7 +320,7 @@ Public Class FSUIPC_Main
             End If
 
             ' The library value is written only on the first pass.
-            If loops < 2 And Not FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(&H330A, 2, ValueLib, dwResult) Then
+            If loops < 2 AndAlso Not FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(&H330A, 2, ValueLib, dwResult) Then
                 FSUIPC_Close()
                 FSUIPC_Open = False
                 Exit Function
@@ -476,10 +479,10 @@ Public Class FSUIPC_Main
         End If
 
         For m1 As Integer = 0 To msgLength - 1
-            ' Convert.ToByte throws OverflowException for any character above code 255. Messages
+            ' Any character above code 255 is sent as "?". Messages
             ' over 128 characters are cut to 128, and shorter ones leave zero bytes after the
             ' text.
-            k(m1) = (Convert.ToByte(Convert.ToChar(Mid$(strMessage, m1 + 1, 1))))
+            k(m1) = (Convert.ToByte(If(AscW(strMessage.Chars(m1)) > 255, "?"c, strMessage.Chars(m1))))
         Next
         ' Always writes 128 bytes to &H3380, whatever the message length. The buffer has 129
         ' elements, and the last one is never sent.
