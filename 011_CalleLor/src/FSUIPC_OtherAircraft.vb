@@ -50,7 +50,7 @@ Public Class FSUIPC_OtherAircraft
             ReadEntrySize()
             _aircraftIds.Clear()
             If (Me._resultsSizeAircraft > 0) Then
-                For x As Int32 = 0 To Me._resultsSizeAircraft
+                For x As Int32 = 0 To Me._resultsSizeAircraft - 1
                     ' Each entry starts at &HF080 plus stride times index. With a stride of 40,
                     ' entry 2 starts at &HF0D0 and its latitude is read at &HF0D4.
                     Dim _additionaloffset As Int32 = &HF080 + (Me._resultsSize * x)
@@ -80,7 +80,7 @@ Public Class FSUIPC_OtherAircraft
                         End If
                         _tmpStruct.LAC_ATCID += Chr(_model(_tmpCounter))
                         _tmpCounter += 1
-                    Loop Until _tmpCounter > 15
+                    Loop Until _tmpCounter >= _model.Length
 
                     _tmpStruct.LAC_latitude = Me._LAT
                     _tmpStruct.LAC_longitude = Me._LON
