@@ -19,6 +19,7 @@ Public Class FSUIPC_Wx_Main
     ''' TSuipc1 attached to its Elapsed event.
     ''' </summary>
     Private WithEvents tstimer As Timers.Timer 'allows write to FSUPIC.
+    Private ReadOnly tickLock As New Object
     ''' <summary>
     ''' SignatureATLast is the signature captured just after a weather command is sent.
     ''' SignatureRead is set only by TSuipc1 and polled by the write loops. Two writes running at
@@ -32,20 +33,24 @@ Public Class FSUIPC_Wx_Main
     ''' and compares the value with SignatureATLast.
     ''' </summary>
     Private Sub TSuipc1(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tstimer.Elapsed 'allows write to FSUPIC.
-        'Reading FSUIPC offset for signature.
-        Dim Result As Int32, dwResult As UInt32, FSUIPCSignature As Int32 = 0
-        ' ReadSignature returns the read token, not the signature. The value is only available
-        ' through FSUIPC_Get after FSUIPC_Process.
-        FSUIPCSignature = ReadSignature() 'allows write to FSUPIC.
-        FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(Result) 'allows write to FSUPIC.
-        FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(FSUIPCSignature, dwResult) 'allows write to FSUPIC.
-        ' A change from the baseline means the command took effect. The timer is stopped here, and
-        ' SignatureRead releases the waiting loop.
-        If SignatureATLast <> dwResult Then 'allows write to FSUPIC.
-            tstimer.Stop()
-            SignatureRead = True
-            Exit Sub
-        End If
+        SyncLock tickLock
+            Dim tickTimer As Timers.Timer = DirectCast(sender, Timers.Timer)
+            If Not tickTimer.Enabled Then Exit Sub
+            'Reading FSUIPC offset for signature.
+            Dim Result As Int32, dwResult As UInt32, FSUIPCSignature As Int32 = 0
+            ' ReadSignature returns the read token, not the signature. The value is only available
+            ' through FSUIPC_Get after FSUIPC_Process.
+            FSUIPCSignature = ReadSignature() 'allows write to FSUPIC.
+            FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(Result) 'allows write to FSUPIC.
+            FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(FSUIPCSignature, dwResult) 'allows write to FSUPIC.
+            ' A change from the baseline means the command took effect. The timer is stopped here, and
+            ' SignatureRead releases the waiting loop.
+            If SignatureATLast <> dwResult Then 'allows write to FSUPIC.
+                tickTimer.Stop()
+                SignatureRead = True
+                Exit Sub
+            End If
+        End SyncLock
 
 
     End Sub
@@ -212,7 +217,9 @@ Public Class FSUIPC_Wx_Main
                     Thread.Sleep(50)
                 End While
 
-                tstimer.Stop()
+                SyncLock tickLock
+                    tstimer.Stop()
+                End SyncLock
                 tstimer.Dispose()
 
                 If SignatureRead = False Then
@@ -223,6 +230,7 @@ Public Class FSUIPC_Wx_Main
                     If counter > 5 Then
                         RaiseEvent FSUIPCErr("FSUIPC_Wx_Main", "Clear_FSUIPC_Weather_write", "Timeout loop in write new weather data to FS out- no signature change on activate weather command in 2 Sec.")
                         AvWriteAgain = False
+                        dwResult = UInt32.MaxValue
                         Return dwResult 'broke out of 'wait till changed' loop.
                     Else
                         AvWriteAgain = True
@@ -235,6 +243,7 @@ Public Class FSUIPC_Wx_Main
             End While 'Av loop end.
 
         Catch ex As Exception
+            If dwResult = 0 Then dwResult = UInt32.MaxValue
             If Not FSUIPC_Err_Handler.fsuipc_err(Result, "(0x43) FSUIPC initialization error reading weather data.- " & ex.Message) Then
                 RaiseEvent connectionClosed()
             End If
@@ -280,6 +289,7 @@ Public Class FSUIPC_Wx_Main
                 ' queued after it in the same batch, so their values replace those first six bytes
                 ' of bytearr. Keep them after this write. bytearr must hold at least 1023 bytes.
                 daResult = CInt(CBool(FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(&HC800, 1023, bytearr, actual, Result)))
+                dwResult = If(daResult = 0, If(Result <> 0, Result, -1), 0)
 
 
                 'write 8580 here !
@@ -319,13 +329,16 @@ Public Class FSUIPC_Wx_Main
                     Thread.Sleep(50)
                 End While
 
-                tstimer.Stop()
+                SyncLock tickLock
+                    tstimer.Stop()
+                End SyncLock
                 tstimer.Dispose()
 
                 If SignatureRead = False Then
                     If counter > 5 Then
                         RaiseEvent FSUIPCErr("FSUIPC_Wx_Main", "Clear_FSUIPC_Weather_write", "Timeout loop in write new weather data to FS out- no signature change on activate weather command in 2 Sec.")
                         AvWriteAgain = False
+                        If dwResult = 0 Then dwResult = -1
                         Return dwResult 'broke out of 'wait till changed' loop.
                     Else
                         AvWriteAgain = True
@@ -340,6 +353,7 @@ Public Class FSUIPC_Wx_Main
 
 
         Catch ex As Exception
+            If dwResult = 0 Then dwResult = -1
 
             If Not FSUIPC_Err_Handler.fsuipc_err(Result, "(0x43) FSUIPC initialization error reading weather data.- " & ex.Message) Then
                 RaiseEvent connectionClosed()
@@ -467,7 +481,7 @@ Public Class FSUIPC_Wx_Main
 
         Catch ex As Exception
             message = ex.Message
-            If result1 <> 0 Then
+            If result1 = 0 Then
                 result1 = -1
             End If
         End Try
