@@ -622,9 +622,8 @@ WeatherPart:
 
 #Region "FS9 Encoding"
     ''' <summary>
-    ''' Fills the binary record. Any exception returns a default-constructed record, which a caller
-    ''' cannot tell apart from a deliberate empty one. The arrays hold 24 entries (0..23), so more
-    ''' than 24 clouds or layers throws and takes that path.
+    ''' Fills the binary record. Any exception is passed on to the caller. The arrays hold 24
+    ''' entries (0..23), so more than 24 clouds or layers throws.
     ''' </summary>
     Public Shared Function EncodeforFS9(ByVal WxStruct As Weather.WeatherType, ByVal GlobalWrite As Boolean, ByVal elev As Single, ByVal MagVar As Single, Optional ByVal DisableHaze As Boolean = False, Optional ByVal windlockoption As Boolean = False, Optional ByVal LockWindDir As Integer = 0, Optional ByVal LockWindSpeed As Integer = 0) As FS9.Store_Type
         Try
@@ -649,7 +648,7 @@ WeatherPart:
             End If
 
             ' A thunderstorm replaces all reported clouds with one layer. Clouds(0) must exist, or
-            ' the exception path returns the empty record.
+            ' an exception is raised to the caller.
             If WxStruct.ThunderStorms = True Then
                 TempStruct.Wx_Data.nCloudsCtr = 1
                 If Not WxStruct.SourceStrings.METAR_Conditions Is Nothing Then
@@ -831,8 +830,7 @@ WeatherPart:
 
             Return TempStruct
         Catch ex As Exception
-            Dim emptyStruct As New FS9.Store_Type
-            Return emptyStruct
+            Throw
         End Try
     End Function
 #End Region
