@@ -173,22 +173,25 @@ Public Class Output
             ' longer old file would keep stale bytes past the new end.
             If Dir(OutFile, FileAttribute.Normal) <> String.Empty Then Kill(OutFile)
             FileOpen(FH, OutFile, OpenMode.Binary)
-            FilePut(FH, NewHeader, 1)
-            FilePut(FH, FSHeader, 55) 'we must do this because the structure has variable length and filling the structure with filler characters would take way too much work
-            ' 1-based position of file offset 74, right after both headers.
-            F = 75
-            For M = 0 To MipCount - 1
-                ' Each level is copied without its first 54 bytes, the length of a BMP file header
-                ' plus info header, so only pixel data follows the FS header.
-                MipImages(M).Position = 54
-                ReDim PBuffer(MipImages(M).Length - 55)
-                MipImages(M).Read(PBuffer, 0, MipImages(M).Length - 54) 'read the stream
-                FilePut(FH, PBuffer, F)
-                ' F is 1-based and moves past the bytes read, so the next level starts right after
-                ' this one.
-                F = F + MipImages(M).Length - 54
-            Next
-            FileClose(FH)
+            Try
+                FilePut(FH, NewHeader, 1)
+                FilePut(FH, FSHeader, 55) 'we must do this because the structure has variable length and filling the structure with filler characters would take way too much work
+                ' 1-based position of file offset 74, right after both headers.
+                F = 75
+                For M = 0 To MipCount - 1
+                    ' Each level is copied without its first 54 bytes, the length of a BMP file header
+                    ' plus info header, so only pixel data follows the FS header.
+                    MipImages(M).Position = 54
+                    ReDim PBuffer(MipImages(M).Length - 55)
+                    MipImages(M).Read(PBuffer, 0, MipImages(M).Length - 54) 'read the stream
+                    FilePut(FH, PBuffer, F)
+                    ' F is 1-based and moves past the bytes read, so the next level starts right after
+                    ' this one.
+                    F = F + MipImages(M).Length - 54
+                Next
+            Finally
+                FileClose(FH)
+            End Try
             'clean up
             ReDim MipImages(0)
             MipImages = Nothing
