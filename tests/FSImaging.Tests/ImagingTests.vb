@@ -56,7 +56,10 @@ Public Class ImagingTests
         Dim file = Path.Combine(tempDir, "cumulus01.bmp")
         Assert.Equal("Completed Successfully", Output.Output_DXT_Format(Sample(512), file, DXT.DXT_Format.DXT1))
         ' 74 header bytes, then the eight levels 512..4 at half a byte per texel.
-        Assert.InRange(New FileInfo(file).Length, 174834L, 174835L)
+        Dim bytes = System.IO.File.ReadAllBytes(file)
+        Assert.Equal(174834, bytes.Length)
+        ' The header's compression code names the format the blocks are in.
+        Assert.Equal("DXT1", Text.Encoding.ASCII.GetString(bytes, 30, 4))
         AssertClose(img, Input.Read_DXT(file, DXT.DXT_Format.DXT1), 24, False)
     End Sub
 
@@ -66,7 +69,7 @@ Public Class ImagingTests
         Assert.Equal("Completed Successfully", Output.Output_32BitBMP_FS_Format(Sample(512), file))
         Dim bytes = System.IO.File.ReadAllBytes(file)
         ' 74 header bytes, then 4 bytes a texel over the levels 512 down to 1.
-        Assert.InRange(bytes.Length, 1398174, 1398175)
+        Assert.Equal(1398174, bytes.Length)
         Assert.Equal(1398174, BitConverter.ToInt32(bytes, 2))
         ' Level 0 is stored bottom row first: its first texel is the bottom-left one, alpha 40.
         Assert.Equal(40, CInt(bytes(74 + 3)))
