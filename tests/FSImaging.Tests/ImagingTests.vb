@@ -64,6 +64,14 @@ Public Class ImagingTests
     End Sub
 
     <Fact>
+    Public Sub Dxt5_File_Written_Then_Read_Back()
+        Dim img = Sample(512)
+        Dim file = Path.Combine(tempDir, "cumulus01.bmp")
+        Assert.Equal("Completed Successfully", Output.Output_DXT_Format(Sample(512), file, DXT.DXT_Format.DXT5))
+        AssertClose(img, Input.Read_DXT(file, DXT.DXT_Format.DXT5), 24, True)
+    End Sub
+
+    <Fact>
     Public Sub Bitmap32_File_Holds_Every_Level_With_Alpha()
         Dim file = Path.Combine(tempDir, "cumulus01.bmp")
         Assert.Equal("Completed Successfully", Output.Output_32BitBMP_FS_Format(Sample(512), file))
