@@ -72,6 +72,26 @@ Public Class ImagingTests
     End Sub
 
     <Fact>
+    Public Sub Hsv_Colouring_Keeps_A_24Bit_Image_With_Padded_Rows()
+        ' A 24-bit row of 10 pixels takes 30 bytes, padded to 32.
+        Dim img As New Bitmap(10, 2, Imaging.PixelFormat.Format24bppRgb)
+        For y = 0 To 1
+            For x = 0 To 9
+                img.SetPixel(x, y, Color.FromArgb(255, x * 25, 200 - y * 100, 60))
+            Next
+        Next
+        Dim result = Manipulate.Color_Image_By_HSV(img, 1, 1, 1)
+        For y = 0 To 1
+            For x = 0 To 9
+                Dim e = img.GetPixel(x, y), a = result.GetPixel(x, y)
+                Assert.InRange(Math.Abs(CInt(e.R) - a.R), 0, 2)
+                Assert.InRange(Math.Abs(CInt(e.G) - a.G), 0, 2)
+                Assert.InRange(Math.Abs(CInt(e.B) - a.B), 0, 2)
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Bitmap32_File_Holds_Every_Level_With_Alpha()
         Dim file = Path.Combine(tempDir, "cumulus01.bmp")
         Assert.Equal("Completed Successfully", Output.Output_32BitBMP_FS_Format(Sample(512), file))
