@@ -40,9 +40,9 @@ Public Class FSUIPC_Environment
 
 #Region "------------------------------------ ProcessFSUIPC ------------------------------------"
     ''' <summary>
-    ''' Returns the last status written. Every step overwrites mStatus, so an early failure is
-    ''' reported through procError when it happens but is not returned unless a later step also
-    ''' fails.
+    ''' Returns the code of a failed exchange, sending nothing, or else the last status written.
+    ''' Every step overwrites mStatus, so an early failure is reported through procError when it
+    ''' happens but is not returned unless a later step also fails.
     ''' </summary>
     Friend Function ProcessFSUIPC() As Integer
 
@@ -62,7 +62,7 @@ Public Class FSUIPC_Environment
         GetTimeOfDay()
 
         ' Actually get data and place in FSUIPC = APP
-        mFSUIPCFunctions.FSUIPC_Process(mStatus)
+        If Not mFSUIPCFunctions.FSUIPC_Process(mStatus) Then Return mStatus
 
         ' Fill in windspeed, etc...
         GetLatitudeMain()
