@@ -211,4 +211,14 @@ Public Class FSUIPCMainTests
         Assert.Equal(1700.0, BitConverter.ToDouble(Peek(&H1330, 8), 0))
         Assert.Equal(2090.0, BitConverter.ToDouble(Peek(&H30C0, 8), 0))
     End Sub
+
+    <Fact>
+    Public Sub SendTime_ThenReceive_ReportsTheTimeThatWasSet()
+        Dim gen As New FSUIPC_Structs.Struct1
+        AddHandler main.sendGeneralData, Sub(v) gen = v
+        Assert.True(Connected())
+        main.SendTime(14 * 3600 + 45 * 60)
+        main.Receive()
+        Assert.Equal(14 * 3600 + 45 * 60, gen.simdatetime_time)
+    End Sub
 End Class
