@@ -221,4 +221,18 @@ Public Class FSUIPCMainTests
         main.Receive()
         Assert.Equal(14 * 3600 + 45 * 60, gen.simdatetime_time)
     End Sub
+
+    <Fact>
+    Public Sub Receive_HeadingJustBelowNorth_AndWindDirection_StayInRange()
+        Poke(&H580, BitConverter.GetBytes(CLng(359.5 * 65536.0 * 65536.0 / 360.0)))
+        Poke(&HE92, BitConverter.GetBytes(CUShort(270.0 * 65536.0 / 360.0)))
+        Poke(&HE94, BitConverter.GetBytes(CUShort(5))) ' the value stored after the wind direction
+        Dim env As New FSUIPC_Structs.Struct5
+        AddHandler main.sendEnvironmentData, Sub(v) env = v
+        Assert.True(Connected())
+        main.Receive()
+        Assert.Equal(359.5F, env.trueheading, 2)
+        ' Above the surface layer the direction is magnetic: 270 less the stand-in's variation.
+        Assert.Equal(270.0F - env.magVar, env.windDirection, 1)
+    End Sub
 End Class
