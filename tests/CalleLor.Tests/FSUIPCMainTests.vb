@@ -235,4 +235,27 @@ Public Class FSUIPCMainTests
         ' Above the surface layer the direction is magnetic: 270 less the stand-in's variation.
         Assert.Equal(270.0F - env.magVar, env.windDirection, 1)
     End Sub
+
+    <Fact>
+    Public Sub RequestLocalAC_LeavesOutTheSlotPastTheTrafficCount()
+        PutAircraft(47.449, -122.3093)
+        ' A nearby aircraft in the slot after the two the table counts.
+        Dim slot As Integer = &HF080 + 2 * 40
+        Poke(slot, BitConverter.GetBytes(103))
+        Poke(slot + 4, BitConverter.GetBytes(47.46F))
+        Poke(slot + 8, BitConverter.GetBytes(-122.31F))
+        Poke(slot + 12, BitConverter.GetBytes(900.0F))
+        Poke(slot + 22, Encoding.ASCII.GetBytes("N55LFT" & ChrW(0)))
+        Try
+            Assert.True(Connected())
+            main.Receive()
+            Dim seen As New List(Of String)
+            AddHandler main.sendLocalAC, Sub(v) seen.Add(v.LAC_ATCID)
+            main.Request_LocalAC()
+            Assert.Contains("ASA512", seen)
+            Assert.DoesNotContain("N55LFT", seen)
+        Finally
+            Poke(slot, New Byte(39) {})
+        End Try
+    End Sub
 End Class
