@@ -258,4 +258,11 @@ Public Class FSUIPCMainTests
             Poke(slot, New Byte(39) {})
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ScrollMessage_WithCharacterAbove255_IsSent()
+        Assert.True(Connected())
+        main.SendScrollMessage("Wind 270/12 " & ChrW(&H2013) & " gusts")
+        Assert.Equal("Wind 270/12 ? gusts", Encoding.ASCII.GetString(Peek(&H3380, 19)))
+    End Sub
 End Class
