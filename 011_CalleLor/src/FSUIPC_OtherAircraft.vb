@@ -32,7 +32,8 @@ Public Class FSUIPC_OtherAircraft
 
     ''' <summary>
     ''' Any exception ends the pass silently, so neither the remaining traffic events nor the
-    ''' own-aircraft event are raised.
+    ''' own-aircraft event are raised. A failed exchange of the table header ends it the same way,
+    ''' after the error handler.
     ''' </summary>
     Friend Sub Read()
         Try
@@ -41,7 +42,10 @@ Public Class FSUIPC_OtherAircraft
             ' and the two map calls must come after it.
             ReadSizeAll()
             ReadNumberAircraft()
-            FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(Me._resultCode)
+            If Not FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(Me._resultCode) Then
+                If FSUIPC_Err_Handler.HandleError(Me._resultCode, "PROCESS_STATICS: ") = False Then RaiseEvent connectionClosed()
+                Exit Sub
+            End If
             ' Takes the word read from &HF000 into _resultsSize, which is used as the byte stride
             ' between table entries.
             ReadSizeOneAircraft()
