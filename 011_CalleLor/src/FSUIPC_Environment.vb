@@ -355,13 +355,13 @@ Public Class FSUIPC_Environment
 
     End Sub
     ''' <summary>
-    ''' Queues 8 bytes at &amp;H580 into slot 4, read back as a Long for mh.
+    ''' Queues the 4 bytes of the heading at &amp;H580 into slot 4, read back as a Long for mh.
     ''' </summary>
     Private Sub GetSkid123Sub()
 
         Dim dwParam As Integer = Nothing
         Dim dwOffset As Integer = &H580
-        Dim dwSize As Integer = 8
+        Dim dwSize As Integer = 4
 
         Dim lpNdx As Integer = Nothing
         Dim errorMsg As String = Nothing
