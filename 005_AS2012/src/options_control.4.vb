@@ -72,7 +72,8 @@ Partial Public Class Options_Control
 #Region "Save Array to Edit Array"
     ''' <summary>
     ''' Rebuilds the array for the loaded file and writes its edit file, then writes the dat file,
-    ''' then shows a notice. If selectedEditFile matches no case, neither file is written.
+    ''' then shows a notice. If selectedEditFile matches no case, neither file is written; if the
+    ''' rebuild fails, the dat file and the notice are skipped.
     ''' </summary>
     Private Sub saveStationEditChanges()
         '************************************************************************************************************************
@@ -107,8 +108,7 @@ Partial Public Class Options_Control
         ucMsg.Title = "dat File Updated"
         ucMsg.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.btnOK
         ucMsg.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgInfo
-        ' The airport and weather-mapping saves skip this notice when they fail. The other save
-        ' routines catch their own exceptions, so it can still show after a logged error.
+        ' A save routine that fails logs the error and skips the dat file and this notice.
         ucMsg.ShowDialog()
         ucMsg.Close()
         ucMsg.Dispose()
@@ -194,9 +194,10 @@ Partial Public Class Options_Control
         '***************************************************
         'The fisrt few lines is used for Garbage Collection
         '***************************************************
+        Dim previousDownloaded = downloadedStationsStructArray
         If downloadedStationsStructArray IsNot Nothing Then
             ReDim downloadedStationsStructArray(0)
-            ' Once this is Nothing, any failure in the loop leaves a partly filled array behind.
+            ' If the copy fails partway, the previous array is put back.
             downloadedStationsStructArray = Nothing 'Releases the memory back to system
         End If
         '************************************************************************************
@@ -226,6 +227,8 @@ Partial Public Class Options_Control
             WriteDownloadStationsEditFile()
         Catch ex As Exception
             PeldaTo.HiFi_Logging.LogMessage(ASAAppData, "Error Adding Value to downloadedStationsStructArray: " & ex.Message, Options_Control_Error, True, True)
+            downloadedStationsStructArray = previousDownloaded
+            stationEditSaveFailed = True
             lbl_wait_msg.Text = String.Empty
             lbl_wait_msg.Refresh()
         End Try
@@ -244,6 +247,7 @@ Partial Public Class Options_Control
         '***************************************************
         'The fisrt few lines is used for Garbage Collection
         '***************************************************
+        Dim previousVOR = vorStationsStructArray
         If vorStationsStructArray IsNot Nothing Then
             ReDim vorStationsStructArray(0)
             vorStationsStructArray = Nothing 'Releases the memory back to system
@@ -278,6 +282,8 @@ Partial Public Class Options_Control
             WriteVORStationsEditFile()
         Catch ex As Exception
             PeldaTo.HiFi_Logging.LogMessage(ASAAppData, "Error Adding Value to vorStationsStructArray: " & ex.Message, Options_Control_Error, True, True)
+            vorStationsStructArray = previousVOR
+            stationEditSaveFailed = True
             lbl_wait_msg.Text = String.Empty
             lbl_wait_msg.Refresh()
         End Try
@@ -295,6 +301,7 @@ Partial Public Class Options_Control
         '***************************************************
         'The fisrt few lines is used for Garbage Collection
         '***************************************************
+        Dim previousNDB = ndbStationsStructArray
         If ndbStationsStructArray IsNot Nothing Then
             ReDim ndbStationsStructArray(0)
             ndbStationsStructArray = Nothing 'Releases the memory back to system
@@ -330,6 +337,8 @@ Partial Public Class Options_Control
             WriteNDBStationsEditFile()
         Catch ex As Exception
             PeldaTo.HiFi_Logging.LogMessage(ASAAppData, "Error Adding Value to ndbStationsStructArray: " & ex.Message, Options_Control_Error, True, True)
+            ndbStationsStructArray = previousNDB
+            stationEditSaveFailed = True
             lbl_wait_msg.Text = String.Empty
             lbl_wait_msg.Refresh()
         End Try
