@@ -391,7 +391,7 @@ Public Class Report_Control
                 canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
             End Using
             canvas.Dispose()
-            PictureBox_Wind.Image = newFrame
+            SetPictureImage(PictureBox_Wind, newFrame)
 
             ' draw the surface visibility
             PicFilePath = ASA_Data.ASAAppPath & "Include\ExpressionImages\Radar\visibility"
@@ -414,7 +414,7 @@ Public Class Report_Control
                 canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
             End Using
             canvas.Dispose()
-            Me.PictureBox_Vis.Image = newFrame
+            SetPictureImage(Me.PictureBox_Vis, newFrame)
 
             ' draw the surface clouds
             PicFilePath = ASA_Data.ASAAppPath & "Include\ExpressionImages\Radar\clouds"
@@ -446,7 +446,7 @@ Public Class Report_Control
                 canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
             End Using
             canvas.Dispose()
-            Me.PictureBox_Clouds.Image = newFrame
+            SetPictureImage(Me.PictureBox_Clouds, newFrame)
 
             ' draw the surface precipitation
             PicFilePath = ASA_Data.ASAAppPath & "Include\ExpressionImages\Radar\precip"
@@ -478,7 +478,7 @@ Public Class Report_Control
                 canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
             End Using
             canvas.Dispose()
-            PictureBox_Precip.Image = newFrame
+            SetPictureImage(PictureBox_Precip, newFrame)
 
             ' create the wind arrows
             Dim picsizeArrow As Drawing.Size = Me.PictureBox_3K.Size
@@ -569,7 +569,7 @@ Public Class Report_Control
                 canvas.DrawImage(img, 0, 0, sz.Width, sz.Height)
             End Using
             canvas.Dispose()
-            Me.PictureBox_Temp.Image = newFrame
+            SetPictureImage(Me.PictureBox_Temp, newFrame)
 
             ' draw the surface Pressure
             PicFilePath = ASA_Data.ASAAppPath & "Include\ExpressionImages\Radar\altimeter"
@@ -591,7 +591,7 @@ Public Class Report_Control
             End Using
             canvas.Dispose()
             canvas = Nothing
-            Me.PictureBox_Pressure.Image = newFrame
+            SetPictureImage(Me.PictureBox_Pressure, newFrame)
         Catch ex As Exception
         End Try
     End Sub
