@@ -396,6 +396,7 @@ Partial Class Options_Control
         umsg.MessageIcon = 0
         umsg.ShowDialog()
         umsg.Close()
+        umsg.Dispose()
 
     End Sub
 

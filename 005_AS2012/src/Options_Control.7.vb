@@ -215,6 +215,7 @@ Partial Public Class Options_Control
                 m.ButtonStyle = ElbeVel.FSXE_Msg.eButtonStyle.OK
                 m.ShowDialog()
                 m.Close()
+                m.Dispose()
                 m = Nothing
             End If
         End If
