@@ -127,6 +127,20 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub WxConfig_ALayerInsertedBelowTwoLayersOfOneBase_LeavesEachItsOwnSettings()
+        Using panel As New Wx_Config_Control()
+            Run(panel, "addNewCloudLayer", New Object() {New String() {"3000", "2000", "NIL", "io2", "9", "NONE", "NIL"}})
+            Run(panel, "addNewCloudLayer", New Object() {New String() {"3000", "5000", "NIL", "io2", "9", "NONE", "NIL"}})
+            Run(panel, "addNewCloudLayer", New Object() {New String() {"1000", "1000", "NIL", "io2", "9", "NONE", "NIL"}})
+            Dim thickness = Ctl(Of TextBox)(panel, "tb_cloudthickness")
+            Run(panel, "SelectCloudLayer", 1)
+            Assert.Equal("2000", thickness.Text)
+            Run(panel, "SelectCloudLayer", 2)
+            Assert.Equal("5000", thickness.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WxConfig_BeforeAnyWeatherIsLoaded_OpensOnTheStationWithNoWeather()
         AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
         Weather.ClearPointData()
