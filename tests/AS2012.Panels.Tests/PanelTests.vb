@@ -141,6 +141,19 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub WxConfig_ALayerWithBlankFieldsInsertedBelowAnother_TakesTheDefaults()
+        Using panel As New Wx_Config_Control()
+            Run(panel, "addNewCloudLayer", New Object() {New String() {"3000", "2000", "NIL", "io2", "9", "NONE", "NIL"}})
+            Run(panel, "addNewCloudLayer", New Object() {New String() {"1000", "", "", "", "", "", ""}})
+            Dim thickness = Ctl(Of TextBox)(panel, "tb_cloudthickness")
+            Run(panel, "SelectCloudLayer", 0)
+            Assert.Equal("0", thickness.Text)
+            Run(panel, "SelectCloudLayer", 1)
+            Assert.Equal("2000", thickness.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WxConfig_BeforeAnyWeatherIsLoaded_OpensOnTheStationWithNoWeather()
         AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
         Weather.ClearPointData()
