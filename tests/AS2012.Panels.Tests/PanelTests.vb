@@ -154,6 +154,16 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub WxConfig_ResetVisibilityInMeters_ShowsTheStoredVisibilityInWholeMeters()
+        Using panel As New Wx_Config_Control()
+            Ctl(Of ComboBox)(panel, "cb_visunits").SelectedIndex = 1
+            SetField(GetType(Wx_Config_Control), panel, "myVisibility", "10")
+            Run(panel, "cmd_reset_turb_click", panel, EventArgs.Empty)
+            Assert.Equal(AvMath.Conversion.SMToMeters(10).ToString("0"), Ctl(Of TextBox)(panel, "tb_visibility").Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WxConfig_BeforeAnyWeatherIsLoaded_OpensOnTheStationWithNoWeather()
         AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
         Weather.ClearPointData()
