@@ -164,6 +164,16 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub NewCloudLayer_APastedAltitudeBeyondTheIntegerRange_IsReplacedByTheCap()
+        Dim layer(6) As String
+        Using dialog As New NewCloudLayer()
+            dialog.initializeArray(layer, String.Empty, 1)
+            dialog.txt_CloudAlt.Text = "12345678901"
+            Assert.NotEqual("12345678901", dialog.txt_CloudAlt.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WxConfig_BeforeAnyWeatherIsLoaded_OpensOnTheStationWithNoWeather()
         AddStationWithMetar("KBOS", "KBOS 151254Z 27010KT 10SM BKN030 10/02 A2992")
         Weather.ClearPointData()
