@@ -172,7 +172,7 @@ Public Class FSXE_Engine
         If File.Exists(FSX_Exe) = False Then
             LogMessage("FSX/P3D Path Value Invalid - Retrieve From Registry", "Graphics_Log.txt")
             LoadFSXPathInfo()
-            If File.Exists(FSX_Exe) = False Then
+            If FSXE_ShuttingDown = False AndAlso File.Exists(FSX_Exe) = False Then
                 LogMessage("LoadFSXPathInfo crapped out but error not trapped so get user to navigate", "Graphics_Log.txt")
                 wrongFSXPath()
             End If
@@ -194,7 +194,7 @@ Public Class FSXE_Engine
             Else
                 FSX_AppData = FSXAppData + "fsx.CFG"
             End If
-            If File.Exists(FSX_AppData) = False Then
+            If FSXE_ShuttingDown = False AndAlso File.Exists(FSX_AppData) = False Then
                 LogMessage("LoadFSXAppDataInfo crapped out but error not trapped so get user to navigate", "Graphics_Log.txt")
                 wrongFSXAppData()
             End If
