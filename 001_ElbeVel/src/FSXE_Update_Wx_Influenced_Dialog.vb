@@ -229,7 +229,7 @@ Public Class FSXE_Update_Wx_Influenced_Dialog
 
         If Not bErrorTrapping Then
 
-            If txt_AvgVisibility.Text.Length > 0 Then
+            If IsNumeric(txt_AvgVisibility.Text.Trim) Then
 
                 If CInt(txt_AvgVisibility.Text.Trim) <= 10 Then
 
@@ -289,7 +289,7 @@ Public Class FSXE_Update_Wx_Influenced_Dialog
 
         If Not bErrorTrapping Then
 
-            If txt_AvgSurfaceWind.Text.Length > 0 Then
+            If IsNumeric(txt_AvgSurfaceWind.Text.Trim) Then
 
                 If CInt(txt_AvgSurfaceWind.Text.Trim) <= 10 Then
 
@@ -349,7 +349,7 @@ Public Class FSXE_Update_Wx_Influenced_Dialog
 
         If Not bErrorTrapping Then
 
-            If txt_AvgAloftWind.Text.Length > 0 Then
+            If IsNumeric(txt_AvgAloftWind.Text.Trim) Then
 
                 If CInt(txt_AvgAloftWind.Text.Trim) <= 10 Then
 
@@ -409,7 +409,7 @@ Public Class FSXE_Update_Wx_Influenced_Dialog
 
         If Not bErrorTrapping Then
 
-            If txt_AvgRainIntensity.Text.Length > 0 Then
+            If IsNumeric(txt_AvgRainIntensity.Text.Trim) Then
 
                 If CInt(txt_AvgRainIntensity.Text.Trim) <= 10 Then
 
@@ -469,7 +469,7 @@ Public Class FSXE_Update_Wx_Influenced_Dialog
 
         If Not bErrorTrapping Then
 
-            If txt_AvgSnowIntensity.Text.Length > 0 Then
+            If IsNumeric(txt_AvgSnowIntensity.Text.Trim) Then
 
                 If CInt(txt_AvgSnowIntensity.Text.Trim) <= 10 Then
 
