@@ -2046,8 +2046,9 @@ Public Class FSXE_Texture_Set_Functions
     ''' as the sixth child of each Folder.
     ''' </summary>
     Public Shared Sub CreateNewSetXml(ByVal tsName As String)
+        Dim writer As XmlTextWriter = Nothing
         Try
-            Dim writer As New XmlTextWriter(FSXE_Data_Class.FSXEAppData & "\sets\" & tsName & "\data.xml", Nothing)
+            writer = New XmlTextWriter(FSXE_Data_Class.FSXEAppData & "\sets\" & tsName & "\data.xml", Nothing)
             With writer
                 .Indentation = 4
                 .IndentChar = " "c
@@ -2103,9 +2104,10 @@ Public Class FSXE_Texture_Set_Functions
                 .WriteEndDocument()
             End With
             writer.Flush()
-            writer.Close()
         Catch ex As Exception
             FSXE_Error_Logging.LogError(ex.Message, "Create New Set Xml Error!")
+        Finally
+            If writer IsNot Nothing Then writer.Close()
         End Try
     End Sub
 
