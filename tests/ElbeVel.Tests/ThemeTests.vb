@@ -62,6 +62,20 @@ Public Class ThemeTests
         Return FSXE_Data_Class.fResult
     End Function
 
+    ''' <summary>Runs a job on the message-loop thread and closes each error box it shows there.</summary>
+    Private Shared Sub RunClosingErrorBoxes(job As Action)
+        Dim done As IAsyncResult = UiThread().BeginInvoke(job)
+        While Not done.AsyncWaitHandle.WaitOne(100)
+            UiThread().BeginInvoke(New Action(
+                Sub()
+                    For Each box In Application.OpenForms.OfType(Of FSXE_Msg)().Where(Function(f) f.Modal).ToList()
+                        box.Close()
+                    Next
+                End Sub))
+        End While
+        UiThread().EndInvoke(done)
+    End Sub
+
     <Fact>
     Public Sub New_Theme_Installs_Its_Variants_Into_The_Simulator()
         For Each p In GetType(FSXE_Install_Props).GetProperties()
@@ -194,5 +208,38 @@ Public Class ThemeTests
         End Using
         Assert.True(c.R = c.G And c.G = c.B, "saturation 0 gives grey, got " & c.ToString)
         Assert.Contains("Mono", FSXE_Texture_Set_Functions.getDirNames("Day", "Sky"))
+    End Sub
+
+    <Fact>
+    Public Sub Failed_Catalogue_Update_Keeps_The_Saved_Ratings()
+        FSXE_WxVariants.CreateWxVariantsXml()
+        FSXE_Wx_influenced_Props.TextureCategory = "Airports"
+        FSXE_Wx_influenced_Props.TextureType = "parking"
+        FSXE_Wx_influenced_Props.TextureVariant = "Grey"
+        FSXE_Wx_influenced_Props.CloudCover = 9
+        FSXE_WxVariants.UpdateWxVariantsXml()
+        Assert.Equal(9, FSXE_Wx_Influenced.popWxTextureArray("Airports", "parking", "Grey", "WxVariants.xml")(0))
+        ' A library folder gone: the next rebuild fails at the first texture.
+        Directory.Delete((FSXE_Data_Class.AppPath & "\Data\Airports\aptsign").Replace("\", "/"), True)
+        FSXE_Wx_influenced_Props.TextureVariant = "Default"
+        FSXE_Wx_influenced_Props.CloudCover = 3
+        RunClosingErrorBoxes(AddressOf FSXE_WxVariants.UpdateWxVariantsXml)
+        Assert.Equal(9, FSXE_Wx_Influenced.popWxTextureArray("Airports", "parking", "Grey", "WxVariants.xml")(0))
+    End Sub
+
+    <Fact>
+    Public Sub Rating_Boxes_Read_Text_That_Is_No_Number_As_Zero()
+        Dim levels As Integer() = Nothing
+        UiThread().Invoke(New Action(
+            Sub()
+                Using dlg As New FSXE_Update_Wx_Influenced_Dialog
+                    For Each box In {"txt_AvgCloudCover", "txt_AvgVisibility", "txt_AvgSurfaceWind", "txt_AvgAloftWind", "txt_AvgRainIntensity", "txt_AvgSnowIntensity"}
+                        dlg.Controls.Find(box, True)(0).Text = "5"
+                        dlg.Controls.Find(box, True)(0).Text = "ab"
+                    Next
+                    levels = {dlg.CloudCover, dlg.Visibility, dlg.SurfaceWind, dlg.AloftWind, dlg.RainIntensity, dlg.SnowIntensity}
+                End Using
+            End Sub))
+        Assert.Equal({0, 0, 0, 0, 0, 0}, levels)
     End Sub
 End Class
