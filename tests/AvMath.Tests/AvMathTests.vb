@@ -23,6 +23,12 @@ Public Class AvMathTests
     End Sub
 
     <Fact>
+    Public Sub Bearing_AlongOneMeridian_IsNorthOrSouth()
+        Assert.InRange(LLFuncs.Calculate_Bearing(40.0F, -73.0F, 41.0F, -73.0F), 0.0F, 0.5F)
+        Assert.InRange(LLFuncs.Calculate_Bearing(41.0F, -73.0F, 40.0F, -73.0F), 179.5F, 180.5F)
+    End Sub
+
+    <Fact>
     Public Sub WindComponents_RoundTripToDirectionAndSpeed()
         Dim u = DirectionFuncs.DirectionSpeed_to_UVector(270, 10)
         Dim v = DirectionFuncs.DirectionSpeed_to_VVector(270, 10)
