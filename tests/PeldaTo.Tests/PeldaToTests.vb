@@ -49,6 +49,13 @@ Public Class PeldaToTests
         Assert.Equal("Alpha", HiFi_INIFile.ReadIni(f, "General", "Name"))
     End Sub
 
+    <Fact>
+    Public Sub ReadIni_KeyMissingFromItsSection_IsNotTakenFromALaterOne()
+        Dim f = Path.Combine(dir, "later.ini")
+        HiFi_INIFile.WriteIni(f, {"[General]", "Name=Alpha", "[Engine]", "Speed=120"})
+        Assert.Null(HiFi_INIFile.ReadIni(f, "General", "Speed"))
+    End Sub
+
     ''' <summary>Shows the dialog modally and presses one of its buttons from a timer.</summary>
     Private Shared Function PressButton(style As HiFi_Util_Msg.eButtonStyle, buttonName As String) As HiFi_Util_Msg.eResult
         Using dlg As New DraroFen_Util_Msg(1.0F), t As New Timer With {.Interval = 200}
