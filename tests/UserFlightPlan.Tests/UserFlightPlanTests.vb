@@ -48,6 +48,13 @@ Public Class UserFlightPlanTests
         Assert.Equal(plan.Destination.AirportICAO, FlightPlan.FlightPlanData.Destination.AirportICAO)
     End Sub
 
+    <Fact>
+    Public Sub ImportedBeaconWaypointStaysABeacon()
+        Dim plan As String = Path.Combine(tmp, "Beacon.pln")
+        File.WriteAllText(plan, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SamplePlan.pln")).Replace("<NameType>VOR</NameType>", "<NameType>NDB</NameType>"))
+        Assert.Equal(FlightPlan.WPTypes.NDB, FlightPlan.importFlightPlan(plan, tmp & Path.DirectorySeparatorChar).Waypoints(1).wpType)
+    End Sub
+
     ''' <summary>
     ''' Two stations 360 nm apart on the equator with VORs at 120 and 240 nm: the VOR route runs
     ''' departure, both VORs, destination, in legs of 120 nm.
