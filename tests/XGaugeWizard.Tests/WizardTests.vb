@@ -207,6 +207,25 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub SelectAircraftListsAircraftWithPlainModelFolders()
+        RunSta(Sub()
+                   Using s As New SimFolder
+                       For Each v In {"Cessna\model", "Piper\model.ifr"}
+                           Dim d As String = Path.Combine(s.Sim, "Aircraft", v.Replace("\", Path.DirectorySeparatorChar))
+                           Directory.CreateDirectory(d)
+                           File.WriteAllText(Path.Combine(d, "model.cfg"), String.Empty)
+                       Next
+                       GlobalState.Label = s.Sim
+                       Using f As New SelectAircraft()
+                           f.Show()
+                           Dim items = f.CheckedListBox1.Items.Cast(Of String).OrderBy(Function(i) i).ToArray()
+                           Assert.Equal({"[Aircraft] Cessna", "[Aircraft] Piper <ifr>"}, items)
+                       End Using
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RemoveBlockPutsTheBackupBack()
         RunSta(Sub()
                    Using s As New SimFolder, w = NewWizard()
