@@ -79,4 +79,16 @@ Public Class Form1Tests
         Assert.Equal("coat.xml", File.ReadAllText(Path.Combine(localData, "SBF_DataBackup", "Wardrobe", "coat.xml")))
     End Sub
 
+    <Fact>
+    Public Sub LoadBacksUpOnTheFirstRunToo()
+        MakeFile(Path.Combine(localData, "SavedData"), "outfit.dat")
+
+        Using frm As New Form1()
+            frm.Show()
+            frm.Close()
+        End Using
+
+        Assert.Equal("outfit.dat", File.ReadAllText(Path.Combine(localData, "SBF_DataBackup", "SavedData", "outfit.dat")))
+    End Sub
+
 End Class
