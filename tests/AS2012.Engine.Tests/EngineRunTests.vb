@@ -33,7 +33,7 @@ Public Class EngineRunTests
         Dim sent As String() = SyncLockedKeys()
         Assert.All(sent, Sub(id) Assert.Contains(id, around))
         ' what it got is a weather report of that station (wind, temperature)
-        Assert.Matches("^" & sent(0) & " \d{6}Z \d{5}KT ", DraroFenSimConnect1.FlightSimulator.ReportFor(sent(0)))
+        Assert.Matches("^" & sent(0) & " \d{6}Z \d{5}(G\d{2,3})?KT ", DraroFenSimConnect1.FlightSimulator.ReportFor(sent(0)))
     End Sub
 
     <Fact>

@@ -185,8 +185,10 @@ Public Class OutputJobsTests
         Assert.Contains(chosen, conditions)
         ' the closest station reports no precipitation: neither a rain, snow nor storm capture
         Dim metar As String = Weather.GetPointData(Station.ClosestStations.Closest.ICAOID).SourceStrings.METAR
-        If Not Regex.IsMatch(metar, " [-+]?[A-Z]*(RA|SN|TS)") Then Assert.DoesNotContain(chosen, {"Rain", "Snow", "Storm"})
-        Assert.Equal(0, ASA_WxInfluenced.WxInfluencedValues.RainIntensity + ASA_WxInfluenced.WxInfluencedValues.SnowIntensity)
+        If Not Regex.IsMatch(metar, " [-+]?[A-Z]*(RA|SN|TS)") Then
+            Assert.DoesNotContain(chosen, {"Rain", "Snow", "Storm"})
+            Assert.Equal(0, ASA_WxInfluenced.WxInfluencedValues.RainIntensity + ASA_WxInfluenced.WxInfluencedValues.SnowIntensity)
+        End If
     End Sub
 
     <Fact>
