@@ -89,6 +89,10 @@ Partial Public Class Briefing_Control
                     Exit Sub
                 End Try
             Else
+                If ASA_Data.mMap.WaypointListBox.SelectedRows.Count = 0 Then
+                    ShowErrorWindow()
+                    Exit Sub
+                End If
                 If ASA_Data.mMap.WaypointListBox.SelectedRows(0).Cells(1).Value Is Nothing Or ASA_Data.mMap.WaypointListBox.SelectedRows(0).Cells(0).Value Is Nothing Then
                     ShowErrorWindow()
                     Exit Sub
@@ -376,6 +380,10 @@ Partial Public Class Briefing_Control
                     Exit Sub
                 End Try
             Else
+                If ASA_Data.mMap.WaypointListBox.SelectedRows.Count = 0 Then
+                    ShowErrorWindow()
+                    Exit Sub
+                End If
                 If ASA_Data.mMap.WaypointListBox.SelectedRows(0).Cells(1).Value Is Nothing Or ASA_Data.mMap.WaypointListBox.SelectedRows(0).Cells(0).Value Is Nothing Then
                     ShowErrorWindow()
                     Exit Sub
