@@ -360,8 +360,10 @@ Public Class Graphics_Control
             sArray(2) = "AutoSelect=" & autoselectcapture.ToString
             PeldaTo.HiFi_INIFile.WriteIni(myprefstring, sArray)
             ' The full rebuild moves the capture under its new group node. It also re-seeds
-            ' selectedCapture from the installed capture.
+            ' selectedCapture from the installed capture, and selecting its node re-reads its
+            ' directory and settings.
             LoadGraphicsControl()
+            SelectNodeByCaptureName()
         End If
     End Sub
 
@@ -385,7 +387,7 @@ Public Class Graphics_Control
         If selectedCapture <> NONE Then
             Dim ret As Boolean = ASA_Graphics_Capture.DeleteCapture(selectedCapture, selectedCaptureDir)
             'Rebuild the interface if the delete was successful
-            If ret = True Then LoadGraphicsControl()
+            If ret = True Then LoadGraphicsControl() : SelectNodeByCaptureName()
         End If
 
     End Sub
