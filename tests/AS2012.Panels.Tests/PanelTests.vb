@@ -221,6 +221,32 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Briefing_NavLogWithClimbAndDescent_CountsAHeadwindAsPositive()
+        ASA_Data.WMMObject = New WMM(dataDir & "DS_WMM.DAT", tmp)
+        For Each id In {"KPWM", "KACK", "KPVD", "KMHT", "KHPN", "KISP", "KEWR", "KTTN", "KBOS", "KJFK"}
+            AddStationWithMetar(id, id & " 151254Z 28010KT 10SM SCT050 09/01 A2991")
+        Next
+        MarkWeatherLoaded()
+        Dim bos = Station.AirportLookup("KBOS"), jfk = Station.AirportLookup("KJFK")
+        Dim plan As New FlightPlan.FPStruct With {.FPAlt = 8000, .FPSpd = 150, .CalcTOCTOD = True, .FPClimbRate = 1000, .FPDescentRate = 1000}
+        plan.Departure = New FlightPlan.GenericStruct With {.AirportICAO = "KBOS", .AirportDecimalLat = bos.Latitude, .AirportDecimalLon = bos.Longitude}
+        plan.Destination = New FlightPlan.GenericStruct With {.AirportICAO = "KJFK", .AirportDecimalLat = jfk.Latitude, .AirportDecimalLon = jfk.Longitude}
+        plan.Waypoints = {New FlightPlan.Waypoint With {.ICAO = "KBOS", .DecLat = bos.Latitude, .DecLon = bos.Longitude},
+                          New FlightPlan.Waypoint With {.ICAO = "KJFK", .DecLat = jfk.Latitude, .DecLon = jfk.Longitude}}
+        FlightPlan.FlightPlanData = plan
+
+        Using panel As New Briefing_Control()
+            Ctl(Of CheckBox)(panel, "chkAverageTotalWindandTemp").Checked = True
+            panel.Process_Route_Data()
+            Dim grid = Ctl(Of DataGridView)(panel, "FP_Route_Data_Grid")
+            Dim rows = grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)).ToArray()).ToArray()
+            ' A course of about 230 against winds aloft from 280: a headwind, which the log counts positive.
+            Dim avg = rows.Single(Function(r) r(1) = "Avg: ")
+            Assert.True(CInt(avg(6)) > 0, "average headwind " & avg(6))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Map_GoToId_CentresTheMapOnTheStation()
         ASA_Data.ASAMapImage = New ASA_Imagery()
         Using map As New Map_Control()
