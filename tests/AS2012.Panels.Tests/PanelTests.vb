@@ -247,6 +247,20 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Briefing_DeleteWaypointWithNoRowSelected_ShowsTheMessageInsteadOfFailing()
+        ASA_Data.mMap = Nothing
+        Using panel As New Briefing_Control()
+            Dim grid = Ctl(Of DataGridView)(panel, "WaypointListBox")
+            grid.Columns.Add("ID", "ID")
+            grid.Columns.Add("WP", "WP")
+            grid.Rows.Add("0", "KBOS")
+            grid.Rows.Add("1", "KJFK")
+            grid.ClearSelection()
+            Run(panel, "btn_delete_waypoint_Click", panel, EventArgs.Empty)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Map_GoToId_CentresTheMapOnTheStation()
         ASA_Data.ASAMapImage = New ASA_Imagery()
         Using map As New Map_Control()
