@@ -261,6 +261,16 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Briefing_PrintingTheNavLogWithNoRows_EndsWithOnePage()
+        Using panel As New Briefing_Control(), page As New Bitmap(850, 1100), g = Graphics.FromImage(page)
+            Run(panel, "PrintDataGridDocument_BeginPrint", panel, New Printing.PrintEventArgs())
+            Dim e As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+            Run(panel, "PrintDataGridDocument_Printpage", panel, e)
+            Assert.False(e.HasMorePages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Map_GoToId_CentresTheMapOnTheStation()
         ASA_Data.ASAMapImage = New ASA_Imagery()
         Using map As New Map_Control()
