@@ -369,6 +369,7 @@ Public Class ASA_DataFilesWorker
             srin.Close()
             srin.Dispose()
         Catch ex As Exception
+            If srin IsNot Nothing Then srin.Close()
             PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "ReadAirportsEditFile: Error Message = " & ex.Message, "ASA", True, True)
         End Try
     End Sub
@@ -573,6 +574,7 @@ Public Class ASA_DataFilesWorker
                     WriteDownloadStationsEditFile()
                 End If
             Catch ex As Exception
+                If srin IsNot Nothing Then srin.Close()
                 PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "ReadDownloadStationsFile: Error Message = " & ex.Message, "ASA", True, True)
             End Try
         End If
@@ -631,6 +633,7 @@ Public Class ASA_DataFilesWorker
             srin.Close()
             srin.Dispose()
         Catch ex As Exception
+            If srin IsNot Nothing Then srin.Close()
             PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "ReadAirportsEditFile: Error Message = " & ex.Message, "ASA", True, True)
         End Try
     End Sub
@@ -860,8 +863,8 @@ Public Class ASA_DataFilesWorker
         sPath = ASA_Data.ASAAppData & "VORStations.dat_edit"
 
         Dim iPTR As Integer
-        Dim srin As System.IO.BinaryReader
-        Dim fs As FileStream
+        Dim srin As System.IO.BinaryReader = Nothing
+        Dim fs As FileStream = Nothing
         Try
             If Not File.Exists(sPath) Then
                 ReadVORStationsFile()
@@ -910,6 +913,8 @@ Public Class ASA_DataFilesWorker
             srin.Close()
             fs.Close()
         Catch ex As Exception
+            If srin IsNot Nothing Then srin.Close()
+            If fs IsNot Nothing Then fs.Close()
             PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "ReadVORStations.dat_edit: Error Message = " & ex.Message, "ASA", True, True)
         End Try
     End Sub
@@ -1056,8 +1061,8 @@ Public Class ASA_DataFilesWorker
         sPath = ASA_Data.ASAAppData & "ndbstations.dat"
 
         Dim iPTR As Integer
-        Dim fs As FileStream
-        Dim srin As System.IO.BinaryReader
+        Dim fs As FileStream = Nothing
+        Dim srin As System.IO.BinaryReader = Nothing
         Try
             If File.Exists(sPath) Then
                 fs = New FileStream(sPath, FileMode.Open, FileAccess.Read, FileShare.Read)
@@ -1107,6 +1112,8 @@ Public Class ASA_DataFilesWorker
                 End If
             End If
         Catch ex As Exception
+            If srin IsNot Nothing Then srin.Close()
+            If fs IsNot Nothing Then fs.Close()
             PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "ReadNDBStations: Error Message = " & ex.Message, "ASA", True, True)
         End Try
     End Sub
@@ -1118,9 +1125,9 @@ Public Class ASA_DataFilesWorker
 
         Dim sPath As String = Nothing
         sPath = ASA_Data.ASAAppData & "NDBStations.dat_edit"
-        Dim fs As FileStream
+        Dim fs As FileStream = Nothing
         Dim iPTR As Integer
-        Dim srin As System.IO.BinaryReader
+        Dim srin As System.IO.BinaryReader = Nothing
         Try
             If Not File.Exists(sPath) Then
                 ReadNDBStationsFile()
@@ -1170,6 +1177,8 @@ Public Class ASA_DataFilesWorker
             srin.Close()
             fs.Close()
         Catch ex As Exception
+            If srin IsNot Nothing Then srin.Close()
+            If fs IsNot Nothing Then fs.Close()
             PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "ReadNDBStationsEditFile: Error Message = " & ex.Message, "ASA", True, True)
         End Try
     End Sub
