@@ -662,12 +662,12 @@ Public Class ASA_DataFilesWorker
                         End If
                     End If
                 Next
-                If sWriter IsNot Nothing Then
-                    sWriter.Flush()
-                    sWriter.Close()
-                    sWriter.Dispose()
-                    sWriter = Nothing
-                End If
+            End If
+            If sWriter IsNot Nothing Then
+                sWriter.Flush()
+                sWriter.Close()
+                sWriter.Dispose()
+                sWriter = Nothing
             End If
 
         Catch ex As Exception
