@@ -962,7 +962,7 @@ Public Class ASA_DataFilesWorker
         Dim targPath As String = Nothing
         targPath = ASA_Data.ASAAppData & "VORStations.dat_edit"
         Try
-            Dim fs As New FileStream(targPath, FileMode.OpenOrCreate, FileAccess.Write, FileShare.Write)
+            Dim fs As New FileStream(targPath, FileMode.Create, FileAccess.Write, FileShare.Write)
             Dim bw As New BinaryWriter(fs)
             If vorStationsStructArray IsNot Nothing Then
                 For iRead As Integer = 0 To vorStationsStructArray.Length - 1
@@ -1223,7 +1223,7 @@ Public Class ASA_DataFilesWorker
         Dim targPath As String = Nothing
         targPath = ASA_Data.ASAAppData & "NDBStations.dat_edit"
         Try
-            Dim fs As New FileStream(targPath, FileMode.OpenOrCreate, FileAccess.Write, FileShare.Write)
+            Dim fs As New FileStream(targPath, FileMode.Create, FileAccess.Write, FileShare.Write)
             Dim bw As New BinaryWriter(fs)
             If ndbStationsStructArray IsNot Nothing Then
                 For iRead As Integer = 0 To ndbStationsStructArray.Length - 1
