@@ -60,7 +60,7 @@ Public Class ASA_FilesClass
                 If devMachine Then
                     message2 = "AppData\Roaming\Lockheed Martin\Prepar3D v3"
                 Else
-                    message2 = "AppData\Roaming\Microsoft"
+                    message2 = "AppData\Roaming\Lockheed Martin\Prepar3D v3"
                 End If
 
                 regpath = "Software\Microsoft\Microsoft Games\Flight Simulator\AutoSave\Playback\Flight Simulator Files"
