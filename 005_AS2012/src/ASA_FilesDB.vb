@@ -88,8 +88,8 @@ Public Class ASA_FilesDB
                     ' come first.
                     If Not Dir(FileName) = String.Empty Then Kill(FileName)
 
-                    Dim fs As New FileStream(FileName, FileMode.CreateNew)
-                    Dim fw As New BinaryWriter(fs)
+                    Using fs As New FileStream(FileName, FileMode.CreateNew)
+                    Using fw As New BinaryWriter(fs)
 
                     Dim SID As String
                     Dim Lat As Single
@@ -144,6 +144,8 @@ Public Class ASA_FilesDB
                     Next i1
                     ' Closing the writer flushes its buffered bytes to the file.
                     fw.Close() : fs.Close()
+                    End Using
+                    End Using
                     LogMessage(ASA_Data.ASAAppData, IIf(ASA_Data.fsVersion = "FS9", "FS9", "FSX") & " Has Been Updated With New ASA Mapping File", LogTypes.Critical, False, True)
                 End If
             End If
