@@ -70,6 +70,15 @@ Public Class EngineRunTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheInnermostHurricaneRingHasPointsBetweenItsCardinalOnes()
+        ' the 0.2 ring Generate_Hurricane asks for around the innermost circle
+        Dim ring = ASA_Hurricanes.GenCirclePointsSym(40.0F, -69.5F, 0.2F)
+        Assert.True(ring.lat.Length > 4, "only the four cardinal points")
+        Assert.All(ring.lat, Sub(lat) Assert.False(Single.IsNaN(lat)))
+        Assert.All(ring.lon, Sub(lon) Assert.False(Single.IsNaN(lon)))
+    End Sub
+
     Private Shared Function SyncLockedKeys() As String()
         SyncLock DraroFenSimConnect1.FlightSimulator.Lock
             Return DraroFenSimConnect1.FlightSimulator.Weather.Keys.Where(Function(k) k <> "GLOB").ToArray()
