@@ -99,6 +99,28 @@ Public Class DownloadJobsTests
     End Sub
 
     <Fact>
+    Public Sub ADisabledDownloadStationStaysDisabledThroughItsEditFile()
+        Dim stations = ASA_DataFilesWorker.downloadedStationsStructArray
+        Dim disabled = ASA_Data.DownloadStationsDisabledList
+        Try
+            ' as the Options panel's station editor saves them
+            ASA_DataFilesWorker.downloadedStationsStructArray = {
+                New ASA_DataFilesWorker.downloadedStationsStruct With {.ICAOID = "KBOS", .Latitude = 42.3643F, .Longitude = -71.0052F, .ElevationFt = 20, .Name = "BOSTON"},
+                New ASA_DataFilesWorker.downloadedStationsStruct With {.ICAOID = "KJFK", .Latitude = 40.6398F, .Longitude = -73.7789F, .ElevationFt = 13, .Name = "NEW YORK", .Disabled = 1}}
+            ASA_DataFilesWorker.WriteDownloadStationsEditFile()
+            ASA_DataFilesWorker.downloadedStationsStructArray = Nothing
+            ASA_DataFilesWorker.ReadDownloadStationsEditFile()
+            Assert.Equal(2, ASA_DataFilesWorker.downloadedStationsStructArray.Length)
+            Assert.Equal("NEW YORK", ASA_DataFilesWorker.downloadedStationsStructArray(1).Name)
+            Assert.Equal(-73.7789F, ASA_DataFilesWorker.downloadedStationsStructArray(1).Longitude, 3)
+            Assert.Equal({"KJFK"}, ASA_Data.DownloadStationsDisabledList.Cast(Of String)())
+        Finally
+            ASA_DataFilesWorker.downloadedStationsStructArray = stations
+            ASA_Data.DownloadStationsDisabledList = disabled
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheOnlineMetarsOfDepartureAndDestinationAreLookedUp()
         Dim plan = FlightPlan.FlightPlanData
         Dim fp = plan
