@@ -121,6 +121,29 @@ Public Class DownloadJobsTests
     End Sub
 
     <Fact>
+    Public Sub ADisabledWeatherMappingEntryStaysDisabledThroughItsEditFile()
+        Dim mapping = ASA_DataFilesWorker.wxMappingStructArray
+        Try
+            ' the first save, before the program holds a mapping folder (the start makes it empty, and
+            ' the writer's Dir test takes an empty folder for a missing one)
+            Dim folder As String = ASA_Data.ASAAppData & "FlightSimX"
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+            ' as the Options panel's mapping editor saves it
+            ASA_DataFilesWorker.wxMappingStructArray = {
+                New ASA_DataFilesWorker.wxMappingStruct With {.ICAOID = "KBOS", .Latitude = 42.3643F, .Longitude = -71.0052F, .ElevationM = 6, .Name = "BOSTON"},
+                New ASA_DataFilesWorker.wxMappingStruct With {.ICAOID = "KJFK", .Latitude = 40.6398F, .Longitude = -73.7789F, .ElevationM = 4, .Name = "NEW YORK", .Disabled = 1}}
+            ASA_DataFilesWorker.WritewxmappingEditFile()
+            ASA_DataFilesWorker.wxMappingStructArray = Nothing
+            ASA_DataFilesWorker.ReadwxmappingEditFile()
+            Assert.NotNull(ASA_DataFilesWorker.wxMappingStructArray)
+            Assert.Equal({"KBOS", "KJFK"}, ASA_DataFilesWorker.wxMappingStructArray.Select(Function(m) m.ICAOID))
+            Assert.Equal(1, ASA_DataFilesWorker.wxMappingStructArray(1).Disabled)
+        Finally
+            ASA_DataFilesWorker.wxMappingStructArray = mapping
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheOnlineMetarsOfDepartureAndDestinationAreLookedUp()
         Dim plan = FlightPlan.FlightPlanData
         Dim fp = plan
