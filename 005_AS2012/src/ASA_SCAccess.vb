@@ -276,7 +276,9 @@ Public Class ASA_SCAccess
                             While ASA_Data.FS_SimIsRunning = False And Waited < 10
                                 If Waited = 0 Then PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "**Wait for FS** (Repeat weather)", "_DebugMessageBox.txt", True)
                                 Waited = Waited + 1
+                                ReadLock = False
                                 Thread.Sleep(1000)
+                                SetLockFlag(ReadLock, True)
                             End While
                             If ASA_Data.FS_SimIsRunning = True Then
                                 ASA_SimEvents.mConnect.SendRepeatWeather(SCQueue(0).StringData1)
