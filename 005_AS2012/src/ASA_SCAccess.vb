@@ -366,13 +366,13 @@ Public Class ASA_SCAccess
                     ' without action.
                     Case Else
                 End Select
-                ReadLock = False
                 ' If InsertBack is set, the head is appended before it is removed. A timed-out
                 ' weather write therefore moves to the back of the queue and is retried on a later
                 ' pass. Appending after the removal would copy the next item instead. Because the
                 ' Do loop runs until the queue is empty, a simulator that stays paused keeps this
                 ' method cycling, with up to a 10-second wait per pass.
                 If InsertBack = True Then SCQueue.Add(SCQueue(0))
+                ReadLock = False
                 Remove_From_Queue(0)
             Catch ex As Exception
                 ReadLock = False
