@@ -723,7 +723,7 @@ Public Class ASA_Synthesis
     ''' </summary>
     Public Shared Function Apply_Cloud_Types(ByVal inwx As Weather.WeatherType) As Weather.WeatherType
         If Not inwx.Clouds Is Nothing Then
-            Dim rp As New Random
+            Dim rp As Random = SynRand
             For cloudi As Long = 0 To UBound(inwx.Clouds)
                 ' gets cloud type
                 Dim s As String = Nothing
@@ -1530,7 +1530,7 @@ Public Class ASA_Synthesis
 
 
     Public Shared Function Extend_Metar_Maximum(ByVal inwx As Weather.WeatherType) As Weather.WeatherType
-        Dim rp As New Random
+        Dim rp As Random = SynRand
         Dim mingenvis As Integer = 20
         Dim maxgenvis As Integer = 50
         ' Only a visibility of exactly 10 is replaced, with a random 20–50.
