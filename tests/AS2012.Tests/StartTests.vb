@@ -62,6 +62,19 @@ Public Class StartTests
         ASA_Data.ForceShutDown = False
     End Sub
 
+    <Fact>
+    Public Sub OptionsSavedInOneRunAreLoadedByTheNext()
+        ' the options folder as the start names it, with no closing separator
+        Dim folder As String = Path.Combine(installed.Tmp, "ASA.ini")
+        Directory.CreateDirectory(folder)
+        ASA_Data.currOptionsFile = ASA_Constants.FSX_OPTIONS_CONFIG
+        Dim saved As New ASA_Options(folder, Path.Combine(installed.Tmp, "ASA.xmlcfg"))
+        saved.SetOption("Map_MaxZoom", "250")
+        saved.SaveOptions()
+        Dim loaded As New ASA_Options(folder, Path.Combine(installed.Tmp, "ASA.xmlcfg"))
+        Assert.Equal("250", CStr(loaded("Map_MaxZoom")))
+    End Sub
+
     ''' <summary>What an installed program finds, and the option-profile dialog the start shows.</summary>
     Private Sub MakeInstalledEnvironment()
         installed.MakeInstalledEnvironment()
