@@ -12,32 +12,31 @@ Public Class Crypt
             ' The last three characters are dropped, so "a.fsxgfx" is written out as "a.fsx".
             Dim outfile As String = file.Substring(0, file.Length - 3)
             Dim fsin As New System.IO.FileStream(file, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-            Dim ff As Byte()
+            Dim gzipData As Byte()
             Try
-                ReDim ff(fsin.Length - 1)
-                Dim fdec As Byte()
+                ReDim gzipData(fsin.Length - 1)
+                Dim shiftedHeader As Byte()
                 ' The upper bound is 20, so this array has 21 elements and only its length is used.
-                fdec = New Byte(20) {}
+                shiftedHeader = New Byte(20) {}
                 fsin.Position = 0
-                For i As Integer = 0 To fdec.Length - 1
+                For i As Integer = 0 To shiftedHeader.Length - 1
                     Dim bb As Byte = fsin.ReadByte()
                     ' Adding 112 modulo 256 undoes the shift applied when packing, e.g. a stored 200
                     ' becomes 56.
                     Dim rb As Integer = bb + 112
                     If rb > 255 Then rb -= 256
                     bb = CByte(rb)
-                    ff(i) = bb
+                    gzipData(i) = bb
                 Next
-                fsin.Position = fdec.Length
-                fsin.Read(ff, fdec.Length, fsin.Length - fdec.Length)
+                fsin.Position = shiftedHeader.Length
+                fsin.Read(gzipData, shiftedHeader.Length, fsin.Length - shiftedHeader.Length)
             Finally
                 fsin.Close()
             End Try
-            Dim ms As IO.MemoryStream = New IO.MemoryStream(ff)
+            Dim ms As IO.MemoryStream = New IO.MemoryStream(gzipData)
             Dim decstream As IO.Compression.GZipStream = New IO.Compression.GZipStream(ms, IO.Compression.CompressionMode.Decompress)
             Dim buffer As Integer = 1000
             Dim data(buffer - 1) As Byte
-            Dim filedata() As Byte = Nothing
             Dim fs As New System.IO.FileStream(outfile, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.Write)
             Try
                 Dim bytes As Long
@@ -50,7 +49,6 @@ Public Class Crypt
                 decstream.Close()
                 fs.Close()
             End Try
-            filedata = Nothing
             decstream = Nothing
             ' The logging flag only gates success messages; failures are always logged.
             If Crypt.logging = True Then LogMessage("FGX -> Native: " & file, "Crypt")
@@ -61,43 +59,43 @@ Public Class Crypt
 
     Public Shared Sub Convert_Native_to_GFX(ByVal file As String)
         Try
-            Dim fileStreamOFP As New System.IO.FileStream(file, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-            Dim filedata(0 To fileStreamOFP.Length - 1) As Byte
-            Dim byteRead As Long = fileStreamOFP.Read(filedata, 0, filedata.Length)
+            Dim sourceStream As New System.IO.FileStream(file, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            Dim filedata(0 To sourceStream.Length - 1) As Byte
+            sourceStream.Read(filedata, 0, filedata.Length)
             Dim ms As IO.MemoryStream = New IO.MemoryStream
             ' The stream is left open (True) so ms survives ZipStream.Close. That close must come
             ' first so the GZip trailer is written before ms is read.
             Dim ZipStream As IO.Compression.GZipStream = New IO.Compression.GZipStream(ms, IO.Compression.CompressionMode.Compress, True)
             ZipStream.Write(filedata, 0, filedata.Length)
             ZipStream.Close()
-            fileStreamOFP.Close()
+            sourceStream.Close()
             ms.Position = 0
-            Dim filedata2() As Byte
-            ReDim filedata2(0 To ms.Length - 1)
-            Dim fdec As Byte()
-            fdec = New Byte(20) {}
-            For i As Integer = 0 To fdec.Length - 1
+            Dim packedData() As Byte
+            ReDim packedData(0 To ms.Length - 1)
+            Dim shiftedHeader As Byte()
+            shiftedHeader = New Byte(20) {}
+            For i As Integer = 0 To shiftedHeader.Length - 1
                 Dim bb As Byte = ms.ReadByte()
                 ' Subtracting 112 modulo 256 is reversed by the addition in Convert_GFX_to_Native.
                 Dim rb As Integer = bb - 112
                 If rb < 0 Then rb += 256
                 bb = CByte(rb)
-                filedata2(i) = bb
+                packedData(i) = bb
             Next
-            ms.Position = fdec.Length
-            ms.Read(filedata2, fdec.Length, ms.Length - fdec.Length)
+            ms.Position = shiftedHeader.Length
+            ms.Read(packedData, shiftedHeader.Length, ms.Length - shiftedHeader.Length)
             ' The packed file is written beside the source, whose name gains "gfx" (a.bmp -> a.bmpgfx,
             ' which Convert_GFX_to_Native turns back into a.bmp); the source is left unchanged.
             Dim outfile As String = file & "gfx"
             Dim fs As New System.IO.FileStream(outfile, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.Write)
             Try
-                fs.Write(filedata2, 0, filedata2.Length)
+                fs.Write(packedData, 0, packedData.Length)
             Finally
                 fs.Close()
             End Try
             ms.Close()
             filedata = Nothing
-            filedata2 = Nothing
+            packedData = Nothing
             If Crypt.logging = True Then LogMessage("Native -> FGX : " & file, "Crypt")
         Catch ex As Exception
             LogMessage("Native -> FGX: " & file & " Error: " & ex.Message, "Crypt")
