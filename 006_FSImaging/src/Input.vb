@@ -11,18 +11,18 @@ Public Class Input
         Dim InStream As Integer = -1
         Try ' if any error occurs
             InStream = FileSystem.FreeFile ' open stream
-            Dim headertest As New FSImaging.Output.BitMapHeader
-            Dim FSheadertest As New FSImaging.Output.FSBitMapHeader
+            Dim header As New FSImaging.Output.BitMapHeader
+            Dim fsHeader As New FSImaging.Output.FSBitMapHeader
             FileSystem.FileOpen(InStream, Infile, OpenMode.Binary)
-            FileSystem.FileGet(InStream, headertest, 1)
-            FileSystem.FileGet(InStream, FSheadertest, 55)
+            FileSystem.FileGet(InStream, header, 1)
+            FileSystem.FileGet(InStream, fsHeader, 55)
             ' Four bits per pixel, which is the DXT1 rate of 8 bytes per 4x4 block. For example,
             ' 256 x 256 gives 32768 bytes. The / operator is floating division, so an odd pixel
             ' count is rounded when stored in the Long.
-            Dim lengthtest As Long = (headertest.biHeight * headertest.biWidth) / 2
-            If DXTType <> FSImaging.DXT.DXT_Format.DXT1 Then lengthtest = CLng(headertest.biHeight) * headertest.biWidth
-            returnimage = New Bitmap(headertest.biWidth, headertest.biHeight, Imaging.PixelFormat.Format32bppArgb)
-            Dim dxtbytes(lengthtest - 1) As Byte
+            Dim dataLength As Long = (header.biHeight * header.biWidth) / 2
+            If DXTType <> FSImaging.DXT.DXT_Format.DXT1 Then dataLength = CLng(header.biHeight) * header.biWidth
+            returnimage = New Bitmap(header.biWidth, header.biHeight, Imaging.PixelFormat.Format32bppArgb)
+            Dim dxtbytes(dataLength - 1) As Byte
             ' With ArrayIsDynamic set to False no array descriptor is read, so exactly
             ' dxtbytes.Length bytes are read from position 75 on.
             FileSystem.FileGet(InStream, dxtbytes, 75, False, False)
@@ -45,14 +45,14 @@ Public Class Input
         Dim InStream As Integer = -1
         Try ' if any error occurs
             InStream = FileSystem.FreeFile ' open stream
-            Dim headertest As New FSImaging.Output.BitMapHeader
-            Dim FSheadertest As New FSImaging.Output.FSBitMapHeader
+            Dim header As New FSImaging.Output.BitMapHeader
+            Dim fsHeader As New FSImaging.Output.FSBitMapHeader
             FileSystem.FileOpen(InStream, Infile, OpenMode.Binary)
-            FileSystem.FileGet(InStream, headertest, 1)
-            FileSystem.FileGet(InStream, FSheadertest, 55)
-            Dim lengthtest As Long = (headertest.biHeight * headertest.biWidth) / 2
-            If DXTType <> FSImaging.DXT.DXT_Format.DXT1 Then lengthtest = CLng(headertest.biHeight) * headertest.biWidth
-            Dim dxtbytes(lengthtest - 1) As Byte
+            FileSystem.FileGet(InStream, header, 1)
+            FileSystem.FileGet(InStream, fsHeader, 55)
+            Dim dataLength As Long = (header.biHeight * header.biWidth) / 2
+            If DXTType <> FSImaging.DXT.DXT_Format.DXT1 Then dataLength = CLng(header.biHeight) * header.biWidth
+            Dim dxtbytes(dataLength - 1) As Byte
             FileSystem.FileGet(InStream, dxtbytes, 75, False, False) ' accounting for starting after fileheader
             FileSystem.FileClose(InStream)
             Dim newstream As New MemoryStream(dxtbytes)
