@@ -58,9 +58,6 @@ Public Class Output
         Try
 
             Dim NewHeader As BitMapHeader = New BitMapHeader
-            Dim CurentPosition As Long = 0
-            Dim PreviousPosition As Long = 0
-            Dim Count As Integer = 0
             Dim FH As Integer
             Dim P As Long
             NewHeader.bfType1 = 66
@@ -100,8 +97,6 @@ Public Class Output
     Public Shared Function Output_32BitBMP_FS_Format(ByVal inImages As Manipulate.RGBAndAlpha, ByVal OutFile As String) As String
         Try
             Dim NewHeader As BitMapHeader = New BitMapHeader
-            Dim CurentPosition As Long = 0
-            Dim PreviousPosition As Long = 0
             Dim MipCount As Integer = 0
             Dim i As Integer
             Dim PBuffer() As Byte
@@ -195,7 +190,6 @@ Public Class Output
             'clean up
             ReDim MipImages(0)
             MipImages = Nothing
-            MipImages = Nothing
             Return "Completed Successfully"
         Catch ex As Exception
             MsgBox("The following error occured while attempting to output the file:" & ex.Message)
@@ -205,8 +199,6 @@ Public Class Output
     Public Shared Function Output_DXT_Format(ByVal inImages As Manipulate.RGBAndAlpha, ByVal OutFile As String, Optional ByVal DXTType As DXT.DXT_Format = DXT.DXT_Format.DXT5) As String
         Try
             Dim NewHeader As BitMapHeader = New BitMapHeader
-            Dim CurentPosition As Long = 0
-            Dim PreviousPosition As Long = 0
             Dim MipCount As Integer = 0
             Dim PBuffer() As Byte
             Dim F As Long
