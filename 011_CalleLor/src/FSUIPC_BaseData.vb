@@ -14,8 +14,8 @@ Public Class FSUIPC_BaseData
     ''' Filled from offsets 572 and 571 respectively; FSUIPC_Update_Time combines them as minutes
     ''' and hours.
     ''' </summary>
-    Private m_simdatetime_time1 As Byte
-    Private m_simdatetime_time2 As Byte
+    Private m_simdatetime_minute As Byte
+    Private m_simdatetime_hour As Byte
     Private m_simualarmslumi As Short
 
     ' EVENT SINKS
@@ -84,11 +84,11 @@ Public Class FSUIPC_BaseData
         End While
         mins = b
 
-        ' Hours go to offset 571, the offset FSUIPCRead_simday reads back into
-        ' m_simdatetime_time2, which FSUIPC_Update_Time weights as hours. CByte throws
+        ' Hours go to offset 571, the offset FSUIPCRead_simhour reads back into
+        ' m_simdatetime_hour, which FSUIPC_Update_Time weights as hours. CByte throws
         ' OverflowException once hours pass 255, that is for input of 921600 seconds or more, and
         ' nothing in this method catches it.
-        FSUIPCWriteTimeMonth(CByte(hours))
+        FSUIPCWriteTimeHour(CByte(hours))
         FSUIPCWriteTimeMin(CByte(mins))
 
         ' The two writes above are only queued; this FSUIPC_Process call is what sends them to the
@@ -121,8 +121,8 @@ Public Class FSUIPC_BaseData
         FSUIPCRead_crashFlagStatus()
         FSUIPCRead_SimYear()
         FSUIPCRead_simdaystart()
-        FSUIPCRead_simmonthnumber()
-        FSUIPCRead_simday()
+        FSUIPCRead_simminute()
+        FSUIPCRead_simhour()
         FSUIPCRead_SimualarmsLumi()
         FSUIPCRead_VORReceiverSelected()
         FSUIPCRead_NavOBS()
@@ -157,8 +157,8 @@ Public Class FSUIPC_BaseData
         FSUIPCGet_crashFlagStatus()
         FSUIPCGet_SimYear()
         FSUIPCGet_simdaystart()
-        FSUIPCGet_simmonthnumber()
-        FSUIPCGet_simday()
+        FSUIPCGet_simminute()
+        FSUIPCGet_simhour()
         FSUIPCGet_SimualarmsLumi()
         FSUIPCGet_VORReceiverSelected()
         FSUIPCGet_NavOBS()
@@ -981,7 +981,7 @@ Public Class FSUIPC_BaseData
         End If
     End Sub
 
-    Private Sub FSUIPCRead_simmonthnumber()
+    Private Sub FSUIPCRead_simminute()
         Dim mintData As Integer
         Dim mintOffset As Integer
         Dim mintLength As Integer
@@ -991,11 +991,11 @@ Public Class FSUIPC_BaseData
         mintValue = 0
         mintOffset = 572
         mintLength = 1
-        Dim buffersimdatetime_month As Integer = 0
+        Dim buffersimdatetime_minute As Integer = 0
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
-                results = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Read(mintOffset, mintLength, buffersimdatetime_month, mintData)
-                mintHandle(12) = buffersimdatetime_month
+                results = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Read(mintOffset, mintLength, buffersimdatetime_minute, mintData)
+                mintHandle(12) = buffersimdatetime_minute
                 mres = mintData
             End If
 
@@ -1011,17 +1011,17 @@ Public Class FSUIPC_BaseData
         End If
     End Sub
 
-    Private Sub FSUIPCGet_simmonthnumber()
+    Private Sub FSUIPCGet_simminute()
         Dim mintData As Integer
         Dim mstrValue As String
         Dim blnStatus As Boolean
         mstrValue = Nothing
-        Dim buffersimdatetime_month As Byte
+        Dim buffersimdatetime_minute As Byte
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
-                blnStatus = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(mintHandle(12), buffersimdatetime_month)
+                blnStatus = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(mintHandle(12), buffersimdatetime_minute)
                 If blnStatus = True Then
-                    m_simdatetime_time1 = buffersimdatetime_month
+                    m_simdatetime_minute = buffersimdatetime_minute
                 End If
                 mres = mintData
             End If
@@ -1038,7 +1038,7 @@ Public Class FSUIPC_BaseData
         End If
     End Sub
 
-    Private Sub FSUIPCRead_simday()
+    Private Sub FSUIPCRead_simhour()
         Dim mintData As Integer
         Dim mintOffset As Integer
         Dim mintLength As Integer
@@ -1048,11 +1048,11 @@ Public Class FSUIPC_BaseData
         mintValue = 0
         mintOffset = 571
         mintLength = 1
-        Dim buffersimdatetime_day As Integer = 0
+        Dim buffersimdatetime_hour As Integer = 0
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
-                results = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Read(mintOffset, mintLength, buffersimdatetime_day, mintData)
-                mintHandle(13) = buffersimdatetime_day
+                results = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Read(mintOffset, mintLength, buffersimdatetime_hour, mintData)
+                mintHandle(13) = buffersimdatetime_hour
                 mres = mintData
             End If
 
@@ -1068,17 +1068,17 @@ Public Class FSUIPC_BaseData
         End If
     End Sub
 
-    Private Sub FSUIPCGet_simday()
+    Private Sub FSUIPCGet_simhour()
         Dim mintData As Integer
         Dim mstrValue As String
         Dim blnStatus As Boolean
         mstrValue = Nothing
-        Dim buffersimdatetime_day As Byte
+        Dim buffersimdatetime_hour As Byte
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
-                blnStatus = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(mintHandle(13), buffersimdatetime_day)
+                blnStatus = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(mintHandle(13), buffersimdatetime_hour)
                 If blnStatus = True Then
-                    m_simdatetime_time2 = buffersimdatetime_day
+                    m_simdatetime_hour = buffersimdatetime_hour
                 End If
                 mres = mintData
             End If
@@ -1406,11 +1406,11 @@ Public Class FSUIPC_BaseData
     End Sub
 
     Private Sub FSUIPC_Update_Time()
-        ' The byte from offset 571 (m_simdatetime_time2) is weighted as hours and the byte from
-        ' offset 572 (m_simdatetime_time1) as minutes, giving seconds since midnight. Example: 14
+        ' The byte from offset 571 (m_simdatetime_hour) is weighted as hours and the byte from
+        ' offset 572 (m_simdatetime_minute) as minutes, giving seconds since midnight. Example: 14
         ' and 30 give ((14 × 60) + 30) × 60 = 52200. The literal 60 is an Integer, so the Byte
         ' operands are widened and 23 and 59 give 86340 without overflow.
-        FSUIPC_Data.mStruct1.simdatetime_time = ((m_simdatetime_time2 * 60) + m_simdatetime_time1) * 60
+        FSUIPC_Data.mStruct1.simdatetime_time = ((m_simdatetime_hour * 60) + m_simdatetime_minute) * 60
     End Sub
 
     Private Sub FSUIPCWriteTimeDay(ByVal value As Short)
@@ -1468,7 +1468,7 @@ Public Class FSUIPC_BaseData
             End If
         End If
     End Sub
-    Private Sub FSUIPCWriteTimeMonth(ByVal value As Byte)
+    Private Sub FSUIPCWriteTimeHour(ByVal value As Byte)
         Dim mintData As Integer
         Dim mintOffset As Integer
         Dim mintLength As Integer
