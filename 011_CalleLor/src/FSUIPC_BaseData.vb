@@ -55,11 +55,10 @@ Public Class FSUIPC_BaseData
     ''' Sets the simulator clock from a count of seconds, writing hours to offset 571 and minutes to
     ''' offset 572.
     ''' </summary>
-    Friend Sub FSUIPCSend(ByVal offsetd As Integer)
+    Friend Sub FSUIPCSendTime(ByVal seconds As Integer)
         Dim b As Integer
         Dim gotB As Boolean = False
 
-        Dim value As Integer = offsetd
         Dim hours As Integer = 0
         Dim mins As Integer = 0
         Dim secs As Integer = 0
@@ -67,7 +66,7 @@ Public Class FSUIPC_BaseData
         ' Splits a count of seconds by repeated subtraction. Example: 3725 leaves secs = 5 and
         ' mins = 62, and the second loop turns that into hours = 1, mins = 2. Hours are not
         ' reduced modulo 24. A negative input skips both loops and leaves hours and mins at 0.
-        b = value
+        b = seconds
         While b > 59
             b = b - 60
 
@@ -108,7 +107,7 @@ Public Class FSUIPC_BaseData
     ''' <summary>
     ''' Reads one full snapshot, updates FSUIPC_Data.mStruct1 and raises sendData with it.
     ''' </summary>
-    Friend Function FSUIPCTest() As Integer
+    Friend Function FSUIPCReadSnapshot() As Integer
         FSUIPCReadTitle()
         FSUIPCReadLATITUDE()
         FSUIPCReadLONGITUDE()
@@ -177,7 +176,7 @@ Public Class FSUIPC_BaseData
 
     ''' <summary>
     ''' Reads the byte at offset 13156 with its own FSUIPC_Process, separate from the batch in
-    ''' FSUIPCTest, and sets FSUIPC_Data.bReadyFly from it. Failures are reported through
+    ''' FSUIPCReadSnapshot, and sets FSUIPC_Data.bReadyFly from it. Failures are reported through
     ''' killingconnect, not through connectionClosed.
     ''' </summary>
     Friend Function FSUIPCRead_UpdateSettingdata() As Integer
@@ -1511,7 +1510,7 @@ Public Class FSUIPC_BaseData
 
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
-                ' Queued like the hour write; FSUIPCSend sends both with one FSUIPC_Process.
+                ' Queued like the hour write; FSUIPCSendTime sends both with one FSUIPC_Process.
                 results = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(mintOffset, value, mintValue, mres)
             End If
 

@@ -74,7 +74,7 @@ Public Class FSUIPC_Main
                 'send flag to Form1 that sim is ready
 
                 If FSUIPC_Data.bReadyFly Or ret Then 'if sim is ready to fly, do the following
-                    dwResult = mFSUIPCBaseData.FSUIPCTest()
+                    dwResult = mFSUIPCBaseData.FSUIPCReadSnapshot()
                     'Adding "If dwResult = 0 Then" means that it will retry on a spurious error
 
                     If dwResult = 0 Then dwResult = mFSUIPCEnvironment.ProcessFSUIPC()
@@ -451,7 +451,7 @@ Public Class FSUIPC_Main
     End Sub
 
     Public Sub SendTime(ByVal seconds As Integer)
-        mFSUIPCBaseData.FSUIPCSend(seconds)
+        mFSUIPCBaseData.FSUIPCSendTime(seconds)
     End Sub
 
     Public Sub SetPayloadData(ByVal stationArray() As Double, ByVal numStations As Integer, ByVal emptyWeight As Double)
