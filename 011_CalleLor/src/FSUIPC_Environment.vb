@@ -22,11 +22,11 @@ Public Class FSUIPC_Environment
     ''' <summary>
     ''' Holds the wind direction in degrees from GetWindDirectionMain, not the aircraft heading.
     ''' </summary>
-    Private trueheading As Single
+    Private trueWindDirection As Single
     ''' <summary>
-    ''' Aircraft heading in degrees from GetSkid123Main, before magnetic variation is removed.
+    ''' Aircraft heading in degrees from GetHeadingMain, before magnetic variation is removed.
     ''' </summary>
-    Private mh As Single
+    Private aircraftHeading As Single
 
     ' FSUIPC process
     Private mStatus As Integer
@@ -51,9 +51,9 @@ Public Class FSUIPC_Environment
         GetLatitudeSubscript()
         GetLongitudeSubscript()
         GetAltitudeSub()
-        Get51BSub()
-        GetSkid123Sub()
-        GetInsideWarning123()
+        GetGroundAltitudeSub()
+        GetHeadingSub()
+        GetPitchSub()
         GetBankSub()
         GetWindAltitudeSub()
         GetWindSpeedSub()
@@ -70,9 +70,9 @@ Public Class FSUIPC_Environment
         GetAltitudeMain()
         ' Must run after GetAltitudeMain, because it subtracts from the altitude just stored for
         ' this cycle.
-        Get51BMain()
-        GetSkid123Main()
-        GetInsideWarningMain()
+        GetGroundAltitudeMain()
+        GetHeadingMain()
+        GetPitchMain()
         GetBankMain()
         GetWindAltitudeMain()
         GetWindSpeedMain()
@@ -86,9 +86,9 @@ Public Class FSUIPC_Environment
         ' subtracted. Example: direction 100 and magVar 10 give 90 above the layer and 100 at or
         ' below it.
         If fsAlt <= fsMinimumAltitudeForWindAboveGround Then
-            mStruct5.windDirection = trueheading
+            mStruct5.windDirection = trueWindDirection
         Else
-            mStruct5.windDirection = trueheading - mStruct5.magVar
+            mStruct5.windDirection = trueWindDirection - mStruct5.magVar
         End If
         ' Only one wrap is applied, so the value has to be within one turn of the range: 370
         ' becomes 10 and -15 becomes 345.
@@ -98,17 +98,17 @@ Public Class FSUIPC_Environment
             mStruct5.windDirection += 360
         End If
 
-        ' Magnetic heading from mh. Example: mh 5 and magVar 10 give -5, which wraps to 355.
-        mStruct5.heading = mh - mStruct5.magVar
+        ' Magnetic heading from aircraftHeading. Example: a heading of 5 and magVar 10 give -5,
+        ' which wraps to 355.
+        mStruct5.heading = aircraftHeading - mStruct5.magVar
         If mStruct5.heading >= 360.0 Then
             mStruct5.heading -= 360
         ElseIf mStruct5.heading < 0.0 Then
             mStruct5.heading += 360
         End If
 
-        ' The struct's trueheading is mh, the aircraft heading, not the private trueheading field
-        ' that holds the wind direction.
-        mStruct5.trueheading = mh
+        ' The struct's trueheading is the aircraft heading, not the wind direction.
+        mStruct5.trueheading = aircraftHeading
         If mStruct5.trueheading >= 360.0 Then
             mStruct5.trueheading -= 360
         ElseIf mStruct5.trueheading < 0.0 Then
@@ -327,7 +327,7 @@ Public Class FSUIPC_Environment
     ''' <summary>
     ''' Queues 2 bytes at &amp;HB4C into slot 3, read back as a Short.
     ''' </summary>
-    Private Sub Get51BSub()
+    Private Sub GetGroundAltitudeSub()
 
         Dim dwParam As Integer = Nothing
         Dim dwOffset As Integer = &HB4C
@@ -350,14 +350,15 @@ Public Class FSUIPC_Environment
 
         If (mStatus) <> 0 Then
             If FSUIPC_Err_Handler.procError(mStatus,
-               "Unable to Get51BSub. " & errorMsg) = False Then RaiseEvent connectionClosed()
+               "Unable to GetGroundAltitudeSub. " & errorMsg) = False Then RaiseEvent connectionClosed()
         End If
 
     End Sub
     ''' <summary>
-    ''' Queues the 4 bytes of the heading at &amp;H580 into slot 4, read back as a Long for mh.
+    ''' Queues the 4 bytes of the heading at &amp;H580 into slot 4, read back as a Long for
+    ''' aircraftHeading.
     ''' </summary>
-    Private Sub GetSkid123Sub()
+    Private Sub GetHeadingSub()
 
         Dim dwParam As Integer = Nothing
         Dim dwOffset As Integer = &H580
@@ -380,14 +381,14 @@ Public Class FSUIPC_Environment
 
         If (mStatus) <> 0 Then
             If FSUIPC_Err_Handler.procError(mStatus,
-               "Unable to GetSkid123Sub. " & errorMsg) = False Then RaiseEvent connectionClosed()
+               "Unable to GetHeadingSub. " & errorMsg) = False Then RaiseEvent connectionClosed()
         End If
 
     End Sub
     ''' <summary>
     ''' Queues 4 bytes at &amp;H578 into slot 5, read back as an Integer for pitch.
     ''' </summary>
-    Private Sub GetInsideWarning123()
+    Private Sub GetPitchSub()
 
         Dim dwParam As Integer = Nothing
         Dim dwOffset As Integer = &H578
@@ -410,23 +411,23 @@ Public Class FSUIPC_Environment
 
         If (mStatus) <> 0 Then
             If FSUIPC_Err_Handler.procError(mStatus,
-               "Unable to GetInsideWarning123. " & errorMsg) = False Then RaiseEvent connectionClosed()
+               "Unable to GetPitchSub. " & errorMsg) = False Then RaiseEvent connectionClosed()
         End If
 
     End Sub
-    Private Sub GetSkid123Main()
+    Private Sub GetHeadingMain()
 
         Dim dwResult As Boolean = Nothing
         Dim errorMsg As String = Nothing
         Dim lpNdx As Integer = Nothing
-        Dim mSkid As Long
+        Dim mHeading As Long
 
         Try
             If Not mFSUIPCFunctions Is Nothing Then
-                dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(4), mSkid)
-                ' Raw * 360 / 2^32. Example: 2^30 gives 90 degrees. mh is wrapped into range only
-                ' later, in ProcessFSUIPC.
-                If dwResult = True Then mh = CSng(CDec(mSkid) * 360 / (65536D * 65536D))
+                dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(4), mHeading)
+                ' Raw * 360 / 2^32. Example: 2^30 gives 90 degrees. aircraftHeading is wrapped into
+                ' range only later, in ProcessFSUIPC.
+                If dwResult = True Then aircraftHeading = CSng(CDec(mHeading) * 360 / (65536D * 65536D))
                 mStatus = lpNdx
             End If
         Catch ex As System.Exception
@@ -436,24 +437,24 @@ Public Class FSUIPC_Environment
 
         If mStatus <> 0 Then
             If FSUIPC_Err_Handler.procError(mStatus,
-               "Unable to GetSkid123Main. " & errorMsg) = False Then RaiseEvent connectionClosed()
+               "Unable to GetHeadingMain. " & errorMsg) = False Then RaiseEvent connectionClosed()
         End If
 
     End Sub
-    Private Sub Get51BMain()
+    Private Sub GetGroundAltitudeMain()
 
         Dim dwResult As Boolean = Nothing
         Dim errorMsg As String = Nothing
         Dim lpNdx As Short = Nothing
-        Dim m51B As Short
+        Dim mGroundAltitude As Short
 
         Try
             If Not mFSUIPCFunctions Is Nothing Then
-                dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(3), m51B)
+                dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(3), mGroundAltitude)
                 ' Ground height in metres is converted to feet and subtracted from this cycle's
                 ' altitude. CShort throws outside -32768 to 32767, which lands in the Catch.
                 ' Example: altitude 3280.84 and 100 give 2952.756, stored as 2953.
-                If dwResult = True Then mStruct5.altitudeAboveGround = CShort(mStruct5.altitude - m51B * 3.28084)
+                If dwResult = True Then mStruct5.altitudeAboveGround = CShort(mStruct5.altitude - mGroundAltitude * 3.28084)
                 mStatus = lpNdx
             End If
         Catch ex As System.Exception
@@ -463,23 +464,23 @@ Public Class FSUIPC_Environment
 
         If mStatus <> 0 Then
             If FSUIPC_Err_Handler.procError(mStatus,
-               "Unable to Get51BMain. " & errorMsg) = False Then RaiseEvent connectionClosed()
+               "Unable to GetGroundAltitudeMain. " & errorMsg) = False Then RaiseEvent connectionClosed()
         End If
 
     End Sub
-    Private Sub GetInsideWarningMain()
+    Private Sub GetPitchMain()
 
         Dim dwResult As Boolean = Nothing
         Dim errorMsg As String = Nothing
         Dim lpNdx As Integer = Nothing
-        Dim mW As Integer
+        Dim mPitch As Integer
 
         Try
             If Not mFSUIPCFunctions Is Nothing Then
-                dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(5), mW)
+                dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(5), mPitch)
                 ' Signed 32-bit, so results run from -180 to just under 180. Example: 2^29 gives
                 ' 45 and -2^29 gives -45.
-                If dwResult = True Then mStruct5.pitch = CSng(CDec(mW) * 360 / (65536D * 65536D))
+                If dwResult = True Then mStruct5.pitch = CSng(CDec(mPitch) * 360 / (65536D * 65536D))
                 mStatus = lpNdx
             End If
         Catch ex As System.Exception
@@ -489,7 +490,7 @@ Public Class FSUIPC_Environment
 
         If mStatus <> 0 Then
             If FSUIPC_Err_Handler.procError(mStatus,
-               "Unable to GetInsideWarningMain. " & errorMsg) = False Then RaiseEvent connectionClosed()
+               "Unable to GetPitchMain. " & errorMsg) = False Then RaiseEvent connectionClosed()
         End If
 
     End Sub
@@ -648,7 +649,7 @@ Public Class FSUIPC_Environment
                 dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(8), mDirection)
                 ' Raw * 360 / 65536. Example: 16384 gives 90 degrees. ProcessFSUIPC uses this
                 ' field as the wind direction.
-                If dwResult = True Then trueheading = CSng(CDec(CInt(mDirection) And &HFFFF) * 360 / 65536D)
+                If dwResult = True Then trueWindDirection = CSng(CDec(CInt(mDirection) And &HFFFF) * 360 / 65536D)
                 mStatus = lpNdx
             End If
         Catch ex As System.Exception
