@@ -601,7 +601,7 @@ Public Class FSUIPC_Main
     End Sub
 
     'Raise event to Form1
-    Private Sub Handle_ConnectionClosed_Comms() Handles mFSUIPCEnvironment.connectionClosed
+    Private Sub Handle_ConnectionClosed_Environment() Handles mFSUIPCEnvironment.connectionClosed
         RaiseEvent simConnected(False)
         RaiseEvent SimIsRunning(False)
     End Sub
@@ -625,7 +625,7 @@ Public Class FSUIPC_Main
     End Sub
 
     'Raise event to Form1
-    Private Sub Handle_ConnectionClosed_OtherAircraft() Handles mFSUIPCComms.connectionClosed
+    Private Sub Handle_ConnectionClosed_Comms() Handles mFSUIPCComms.connectionClosed
         RaiseEvent simConnected(False)
         RaiseEvent SimIsRunning(False)
     End Sub
