@@ -442,7 +442,7 @@ Public Class FSUIPC_Controls
                 If SDK_success = True Then
                     ' Only a positive raw value counts as True. Zero or a negative value gives
                     ' False.
-                    FSUIPC_Data.mStruct6.gearPosn = CBool(IIf(result > 0, True, False))
+                    FSUIPC_Data.mStruct6.gearPosn = (result > 0)
 
                 End If
 
@@ -496,7 +496,7 @@ Public Class FSUIPC_Controls
 
                 If SDK_success = True Then
                     ' As with the gear position, only a positive value gives True.
-                    FSUIPC_Data.mStruct6.gearRetractable = CBool(IIf(result > 0, True, False))
+                    FSUIPC_Data.mStruct6.gearRetractable = (result > 0)
                 End If
 
                 'perform any required conversions

@@ -510,7 +510,7 @@ Public Class FSUIPC_Instruments
                 FSUIPCSuccess = mFSUIPCFunctions.FSUIPC_Get(FSUIPCGetData(4), FSUIPCSimParkingBrake)
                 If FSUIPCSuccess Then
                     ' Any positive value counts as set. Zero and negative values give False.
-                    mStruct3.ParkingBrake = CBool(IIf((FSUIPCSimParkingBrake > 0), True, False))
+                    mStruct3.ParkingBrake = (FSUIPCSimParkingBrake > 0)
                 End If
                 FSUIPCReturnValue = FSUIPCResult
             End If
@@ -582,7 +582,7 @@ Public Class FSUIPC_Instruments
                 If FSUIPCSuccess Then
                     ' Only a low byte of exactly 1 gives True. Any other value, including other
                     ' nonzero ones, gives False, unlike the parking brake test.
-                    mStruct3.stallWarning = CBool(IIf((FSUIPCStallWarning And &HFF) = 1, True, False))
+                    mStruct3.stallWarning = ((FSUIPCStallWarning And &HFF) = 1)
                 End If
                 FSUIPCReturnValue = FSUIPCResult
             End If
@@ -653,7 +653,7 @@ Public Class FSUIPC_Instruments
                 FSUIPCSuccess = mFSUIPCFunctions.FSUIPC_Get(FSUIPCGetData(6), FSUIPCOverspeedWarning)
                 If FSUIPCSuccess Then
                     ' Same exact-1 test as the stall warning. Any other nonzero value gives False.
-                    mStruct3.overspeedWarning = CBool(IIf(FSUIPCOverspeedWarning = 1, True, False))
+                    mStruct3.overspeedWarning = (FSUIPCOverspeedWarning = 1)
                 End If
                 FSUIPCReturnValue = FSUIPCResult
             End If
@@ -725,7 +725,7 @@ Public Class FSUIPC_Instruments
                 FSUIPCSuccess = mFSUIPCFunctions.FSUIPC_Get(FSUIPCGetData(7), FSUIPCSimOnGround)
                 If FSUIPCSuccess Then
                     ' Same exact-1 test. A nonzero value other than 1 gives False.
-                    mStruct3.simOnGround = CBool(IIf(FSUIPCSimOnGround = 1, True, False))
+                    mStruct3.simOnGround = (FSUIPCSimOnGround = 1)
                 End If
                 FSUIPCReturnValue = FSUIPCResult
             End If
