@@ -403,10 +403,8 @@ Public Class FSUIPC_Main
 
     Public Sub SendRotation(ByVal s10 As Struct10)
         Dim lResult As Integer
-        Dim ss10 As New Struct10
-        ss10 = s10
         lResult = 0
-        lResult = mFSUIPCWx.Write_Visibility(ss10.RotationZ)
+        lResult = mFSUIPCWx.Write_Visibility(s10.RotationZ)
         'Rotates the Graphic Planes on the Map
         If lResult = 0 Then FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(lResult)
     End Sub
