@@ -14,10 +14,10 @@ Partial Public Class Wx_Config_Control
     Private yq As String
     Private yr As String
     Private yt As WorldData.Weather.WeatherType
-    Private zd As Boolean
-    Private ze As Boolean
-    Private zf As Boolean
-    Private zh As Boolean
+    Private decodingLoadedMetar As Boolean
+    Private metarEdited As Boolean
+    Private decodingTypedMetar As Boolean
+    Private recentRain As Boolean
 
     Private Sub Generate_MetarString()
 
@@ -47,8 +47,8 @@ Partial Public Class Wx_Config_Control
         End If
 
         ' While a decode triggered by the text box is running, the text box is only rewritten when
-        ' zh is set, so ordinary typing is not overwritten.
-        If Not zf Or zh Then Metar_TextBox.Text = yg
+        ' recentRain is set, so ordinary typing is not overwritten.
+        If Not decodingTypedMetar Or recentRain Then Metar_TextBox.Text = yg
 
     End Sub
 
@@ -634,8 +634,8 @@ Partial Public Class Wx_Config_Control
         ' If the dialog is cancelled, the previously stored report is decoded again.
         If yg <> String.Empty Then
 
-            ' zd stays True only for the duration of this decode.
-            zd = True
+            ' decodingLoadedMetar stays True only for the duration of this decode.
+            decodingLoadedMetar = True
 
             If Station_box.Text IsNot Nothing Then
                 ' A four-character station entry replaces the first four characters of the loaded
@@ -648,7 +648,7 @@ Partial Public Class Wx_Config_Control
 
             Metar_Decode()
 
-            zd = False
+            decodingLoadedMetar = False
 
         End If
     End Sub
@@ -678,15 +678,15 @@ Partial Public Class Wx_Config_Control
     End Sub
 
     Private Sub Metar_Text_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        zf = True
+        decodingTypedMetar = True
         Metar_Decode()
-        zf = False
+        decodingTypedMetar = False
     End Sub
 
     Private Sub Metar_Box_LostFocus_Event(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        zf = True
+        decodingTypedMetar = True
         Metar_Decode()
-        zf = False
+        decodingTypedMetar = False
     End Sub
 
     Private Sub Metar_Box_Edit_Event(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -697,12 +697,12 @@ Partial Public Class Wx_Config_Control
         ' Restores the stored report and clears the edit flag.
         Metar_TextBox.Text = yg
         Metar_ResetBox.Enabled = False
-        ze = False
+        metarEdited = False
     End Sub
 
     ''' <summary>
-    ''' Decoding steps run in a fixed order: Decode_Conditions can set zh, and the cloud and
-    ''' wind-layer steps read zh, so it must run first. Any exception is swallowed and the panel
+    ''' Decoding steps run in a fixed order: Decode_Conditions can set recentRain, and the cloud and
+    ''' wind-layer steps read recentRain, so it must run first. Any exception is swallowed and the panel
     ''' keeps its previous values.
     ''' </summary>
     Private Sub Metar_Decode()
@@ -710,7 +710,7 @@ Partial Public Class Wx_Config_Control
         Dim ws As New WorldData.Weather.WeatherType
         Try
 
-            zh = False
+            recentRain = False
 
             rString = Metar_TextBox.Text.Trim
             ws.SourceStrings.METAR = rString
@@ -725,22 +725,22 @@ Partial Public Class Wx_Config_Control
                 Decode_VisiTempBox(ws)
                 Decode_Pressure(ws)
 
-                If zh Then Generate_MetarString()
+                If recentRain Then Generate_MetarString()
             End If
         Catch ex As System.Exception
 
         End Try
 
-        ' When the decode comes from typing or focus loss (zf is True), the stored report text is
+        ' When the decode comes from typing or focus loss (decodingTypedMetar is True), the stored report text is
         ' left alone, so Reset and Save still use the last loaded or generated report.
-        If zf = False Then yg = Metar_TextBox.Text.Trim
+        If decodingTypedMetar = False Then yg = Metar_TextBox.Text.Trim
         Metar_ResetBox.Enabled = False
 
     End Sub
 
     ''' <summary>
     ''' Each matched condition overwrites ym, so only the last one in the list counts. An unmatched
-    ''' entry clears ym but leaves zh as it was.
+    ''' entry clears ym but leaves recentRain as it was.
     ''' </summary>
     Private Sub Decode_Conditions(ByVal ws As WorldData.Weather.WeatherType)
 
@@ -748,16 +748,16 @@ Partial Public Class Wx_Config_Control
             For i As Integer = 0 To ws.SourceStrings.METAR_Conditions.Length - 1
                 Dim cond As String = ws.SourceStrings.METAR_Conditions(i)
                 If cond = "RERAIN" Then
-                    ym = "RERAIN" : zh = True
+                    ym = "RERAIN" : recentRain = True
                 Else
                     If cond = "RE" Then
-                        ym = "RE" : zh = False
+                        ym = "RE" : recentRain = False
                     Else
                         If cond = "RA" Then
-                            ym = "RA" : zh = False
+                            ym = "RA" : recentRain = False
                         Else
                             If cond = "IP" Then
-                                ym = "IP" : zh = False
+                                ym = "IP" : recentRain = False
                             Else
                                 ym = Nothing
                             End If
@@ -777,9 +777,9 @@ Partial Public Class Wx_Config_Control
         Clear_Cloud_BoxTable()
 
 
-        ' When zh is set, the first cloud layer is forced to 1000 ft with coverage 8 and type 9,
+        ' When recentRain is set, the first cloud layer is forced to 1000 ft with coverage 8 and type 9,
         ' creating a one-element array if the report had no clouds.
-        If zh = True Then 'adding a cloud ceiling to be sure there is something
+        If recentRain = True Then 'adding a cloud ceiling to be sure there is something
 
             If ws.Clouds IsNot Nothing Then
                 ws.Clouds(0).BaseAltitudeFT = 1000
@@ -843,9 +843,9 @@ Partial Public Class Wx_Config_Control
 
             Dim newLayers(0) As WorldData.Weather.LayerType
 
-            ' When zh is set, the surface dewpoint is set equal to the temperature and the speed
+            ' When recentRain is set, the surface dewpoint is set equal to the temperature and the speed
             ' is fixed at 4 kt.
-            If zh Then
+            If recentRain Then
                 newLayers(0).Dewpoint = ws.Layers(0).Temperature
                 newLayers(0).SpeedKT = 4
             Else
