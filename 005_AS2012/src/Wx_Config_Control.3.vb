@@ -5,11 +5,11 @@ Partial Public Class Wx_Config_Control
 
     Private yg As String
     Private yh As String
-    Private yi As String
+    Private surfaceWindGroup As String
     Private yj As String
-    Private yk As String
-    Private yl As String
-    Private ym As String
+    Private cloudTypeText As String
+    Private cloudCoverageText As String
+    Private conditionCode As String
     Private yp As String
     Private yq As String
     Private yr As String
@@ -21,9 +21,9 @@ Partial Public Class Wx_Config_Control
 
     Private Sub Generate_MetarString()
 
-        ' Order of the report: station in upper case, then yh, then yi, then wind, then conditions
+        ' Order of the report: station in upper case, then yh, then surfaceWindGroup, then wind, then conditions
         ' and visibility, clouds, yp and yq, then temperature.
-        yg = WxConfigCurrStation.ToUpper & " " & yh & " " & yi & " "
+        yg = WxConfigCurrStation.ToUpper & " " & yh & " " & surfaceWindGroup & " "
 
         If Wind_DirectionBox.SelectedIndex = 0 Then 'knots
             yg = yg & yj & "KT" 'Wind KT
@@ -342,19 +342,19 @@ Partial Public Class Wx_Config_Control
     End Function
 
     ''' <summary>
-    ''' Returns an empty string when yl is empty or "CLR". Otherwise it returns the coverage code,
-    ''' with a prefix from yk, followed by a space.
+    ''' Returns an empty string when cloudCoverageText is empty or "CLR". Otherwise it returns the coverage code,
+    ''' with a prefix from cloudTypeText, followed by a space.
     ''' </summary>
     Private Function Convert_CloudsType() As Object
 
         Dim sClouds As String = String.Empty
 
-        If yl <> "CLR" And yl <> String.Empty Then
+        If cloudCoverageText <> "CLR" And cloudCoverageText <> String.Empty Then
 
-            If yk <> "CLR" And yk <> String.Empty Then
-                sClouds = Convert_CloudsType_Prefix(yk) + Convert_Coverage_Code(yl) + " "
+            If cloudTypeText <> "CLR" And cloudTypeText <> String.Empty Then
+                sClouds = Convert_CloudsType_Prefix(cloudTypeText) + Convert_Coverage_Code(cloudCoverageText) + " "
             Else
-                sClouds = Convert_Coverage_Code(yl) + " " 'with no type
+                sClouds = Convert_Coverage_Code(cloudCoverageText) + " " 'with no type
             End If
 
         End If
@@ -367,9 +367,9 @@ Partial Public Class Wx_Config_Control
 
         Dim sEndOfVisi As String
 
-        If ym <> (Nothing) Or ym <> String.Empty Then
+        If conditionCode <> (Nothing) Or conditionCode <> String.Empty Then
 
-            sEndOfVisi = ym & " "
+            sEndOfVisi = conditionCode & " "
 
         Else
 
@@ -739,8 +739,8 @@ Partial Public Class Wx_Config_Control
     End Sub
 
     ''' <summary>
-    ''' Each matched condition overwrites ym, so only the last one in the list counts. An unmatched
-    ''' entry clears ym but leaves recentRain as it was.
+    ''' Each matched condition overwrites conditionCode, so only the last one in the list counts. An unmatched
+    ''' entry clears conditionCode but leaves recentRain as it was.
     ''' </summary>
     Private Sub Decode_Conditions(ByVal ws As WorldData.Weather.WeatherType)
 
@@ -748,25 +748,25 @@ Partial Public Class Wx_Config_Control
             For i As Integer = 0 To ws.SourceStrings.METAR_Conditions.Length - 1
                 Dim cond As String = ws.SourceStrings.METAR_Conditions(i)
                 If cond = "RERAIN" Then
-                    ym = "RERAIN" : recentRain = True
+                    conditionCode = "RERAIN" : recentRain = True
                 Else
                     If cond = "RE" Then
-                        ym = "RE" : recentRain = False
+                        conditionCode = "RE" : recentRain = False
                     Else
                         If cond = "RA" Then
-                            ym = "RA" : recentRain = False
+                            conditionCode = "RA" : recentRain = False
                         Else
                             If cond = "IP" Then
-                                ym = "IP" : recentRain = False
+                                conditionCode = "IP" : recentRain = False
                             Else
-                                ym = Nothing
+                                conditionCode = Nothing
                             End If
                         End If
                     End If
                 End If
             Next
         Else
-            ym = Nothing
+            conditionCode = Nothing
         End If
 
     End Sub
@@ -919,7 +919,7 @@ Partial Public Class Wx_Config_Control
             Convert_WindLayer_BoxValues(0)
             Update_WindLayer_BoxTable()
             ' Direction and speed are joined without a separator, e.g. 270 and 8 give "27008".
-            yi = (Convert_Direction(newLayers(0).DirectionT) + Convert_Speed(newLayers(0).SpeedKT))
+            surfaceWindGroup = (Convert_Direction(newLayers(0).DirectionT) + Convert_Speed(newLayers(0).SpeedKT))
             yq = newLayers(0).Dewpoint
             yp = newLayers(0).Temperature
 
