@@ -47,7 +47,6 @@ Public Class Report_Control
                     If Not xSimVariable.EndsWith("\") = True Then
                         xSimVariable = xSimVariable & "\"
                     End If
-                    x.Close()
                 End Using
 
             Catch ex As Exception
