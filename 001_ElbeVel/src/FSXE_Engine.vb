@@ -552,7 +552,6 @@ escape:
         setNames = Nothing
 
         For Each dra In di.GetDirectories
-            Dim s As String = dra.Name
             If Not dra.Name = "Temp" Then
                 ReDim Preserve setNames(ctr)
                 setNames(ctr) = dra.Name

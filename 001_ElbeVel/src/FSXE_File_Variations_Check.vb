@@ -261,8 +261,6 @@ Public Class FSXE_File_Variations_Check
                     ' between passes, so the count is cleared here before the next variant.
                     a = 0
                 Else
-                    Dim myPreviewPath As String = FSXE_Data_Class.AppPath & "\Data\" & catName & "\" & textureCat & "\" & varArray(v) & "\preview"
-
                     Dim passFlag As Boolean = File.Exists(FSXE_Data_Class.AppPath & "\Data\" & catName & "\" & textureCat & "\" & varArray(v) & "\preview\preview.wav")
                     If passFlag = False Then
                         FSXE_Logging.LogMessage("File missing is: " & textureCat & ";" & varArray(v) & ";" & "preview.wav", "missingFileListLog.txt")

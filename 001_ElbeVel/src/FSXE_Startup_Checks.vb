@@ -63,8 +63,6 @@ Imports ElbeVel.FSXE_Logging
 	Private Shared Sub CheckDefaultSet()
 		Dim DefaultPath As String = FSXEAppData & "\sets\Default"
 		Dim spath As String = DefaultPath & "\data.xml"
-		Dim bDefaultExists As Boolean = False
-		Dim i As Integer = 0
 
 
 		If Directory.Exists(DefaultPath) Then

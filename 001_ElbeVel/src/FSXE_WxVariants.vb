@@ -11,7 +11,6 @@ Public Class FSXE_WxVariants
     ''' </summary>
     Private Shared bIsUpdate As Boolean
     Private Shared bCreateFailed As Boolean
-  Private Shared valueArray As Int32()
   ''' <summary>
   ''' Rebuilds the catalogue and keeps the ratings already saved for variants that still exist on
   ''' disk. New folders get zeros rather than defaults when no saved values are found for them.
