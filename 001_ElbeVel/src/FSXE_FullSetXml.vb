@@ -88,7 +88,7 @@ Public Class FSXE_FullSetXml
         With tsXmlWriter
             'Format file and write Ident Data
             .Indentation = 4
-            .IndentChar = CType(" ", Char)
+            .IndentChar = " "c
             .Formatting = Formatting.Indented
             .WriteStartDocument()
 
