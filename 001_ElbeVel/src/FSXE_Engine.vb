@@ -285,7 +285,7 @@ Public Class FSXE_Engine
     ''' any other text is logged as the failure reason.
     ''' </summary>
     Private Shared Sub fTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles fTimer.Tick
-        Dim authZmsg As New FSXE_Msg
+        Dim themeMsg As New FSXE_Msg
 
         If fResult IsNot Nothing Then
 
@@ -302,14 +302,14 @@ Public Class FSXE_Engine
                         messageOut = "Graphics Theme " + CurrName + " has been successfuly installed"
                         msgIcon = FSXE_Msg.eMessageIcon.msgInformation
                         Dim msgTitle As String = "Theme Install Complete"
-                        authZmsg.Title = msgTitle
-                        authZmsg.Message = messageOut
-                        authZmsg.MessageIcon = msgIcon
-                        authZmsg.ButtonStyle = FSXE_Msg.eButtonStyle.OkOnly
-                        authZmsg.TopMost = True
-                        authZmsg.StartPosition = FormStartPosition.CenterScreen
-                        authZmsg.ShowDialog()
-                    Else : authZmsg.Dispose()
+                        themeMsg.Title = msgTitle
+                        themeMsg.Message = messageOut
+                        themeMsg.MessageIcon = msgIcon
+                        themeMsg.ButtonStyle = FSXE_Msg.eButtonStyle.OkOnly
+                        themeMsg.TopMost = True
+                        themeMsg.StartPosition = FormStartPosition.CenterScreen
+                        themeMsg.ShowDialog()
+                    Else : themeMsg.Dispose()
                         AutoGenerateInProgress = False
                     End If
                 Case "Aborted"
@@ -842,21 +842,21 @@ escape:
     ''' </summary>
     Public Shared Sub InstallASXWxInfluenced()
 
-        Dim authZmsg As New FSXE_Msg
-        authZmsg.Title = "Selecting Wx Influenced Textures"
-        authZmsg.Message = "Now selecting Wx Influenced Textures based on active weather conditions..." + vbCrLf + "Please Wait............"
-        authZmsg.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
-        authZmsg.ButtonStyle = FSXE_Msg.eButtonStyle.None
+        Dim themeMsg As New FSXE_Msg
+        themeMsg.Title = "Selecting Wx Influenced Textures"
+        themeMsg.Message = "Now selecting Wx Influenced Textures based on active weather conditions..." + vbCrLf + "Please Wait............"
+        themeMsg.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
+        themeMsg.ButtonStyle = FSXE_Msg.eButtonStyle.None
 
-        authZmsg.Show()
-        authZmsg.BringToFront()
-        authZmsg.Refresh()
+        themeMsg.Show()
+        themeMsg.BringToFront()
+        themeMsg.Refresh()
 
         InstallWxInfluenced()
 
         MsgBoxActive = False
-        authZmsg.Close()
-        authZmsg = Nothing
+        themeMsg.Close()
+        themeMsg = Nothing
 
         UpdateTheme(True, True)
 
@@ -881,24 +881,24 @@ escape:
     ''' refilled and the new set selected.
     ''' </summary>
     Public Shared Sub CreateNewTheme()
-        Dim authZmsg As New FSXE_Msg
-        authZmsg.Message = "Please enter the name for the new theme you are creating"
-        authZmsg.Title = "Enter Theme Name"
-        authZmsg.ButtonStyle = FSXE_Msg.eButtonStyle.OkCancel
-        authZmsg.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
-        authZmsg.TextboxRequired = True
+        Dim themeMsg As New FSXE_Msg
+        themeMsg.Message = "Please enter the name for the new theme you are creating"
+        themeMsg.Title = "Enter Theme Name"
+        themeMsg.ButtonStyle = FSXE_Msg.eButtonStyle.OkCancel
+        themeMsg.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
+        themeMsg.TextboxRequired = True
 
-        authZmsg.ShowDialog()
+        themeMsg.ShowDialog()
 
-        If authZmsg.ButtonDialogResult = FSXE_Msg.eResult.OK Then
+        If themeMsg.ButtonDialogResult = FSXE_Msg.eResult.OK Then
             CurrSelName = NewName
             CreateNewSet(CurrSelName, True)
             IsDirty = False
-            authZmsg.Message = "We have created " + CurrSelName + " with your new texture selections."
-            authZmsg.Title = "Texture Set Creation Complete"
-            authZmsg.ButtonStyle = FSXE_Msg.eButtonStyle.OkOnly
-            authZmsg.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
-            authZmsg.ShowDialog()
+            themeMsg.Message = "We have created " + CurrSelName + " with your new texture selections."
+            themeMsg.Title = "Texture Set Creation Complete"
+            themeMsg.ButtonStyle = FSXE_Msg.eButtonStyle.OkOnly
+            themeMsg.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
+            themeMsg.ShowDialog()
             popControls(currControl)
             PopSetNamesArray()
             mainForm.popSetCombo()
@@ -911,7 +911,7 @@ escape:
     ''' skipped in the unattended start, which never builds the panels.
     ''' </summary>
     Public Shared Sub CreateNewTheme(ByVal themeName As String)
-        Dim authZmsg As New FSXE_Msg
+        Dim themeMsg As New FSXE_Msg
         CurrSelName = themeName
         If Directory.Exists(FSXEAppData + "\sets\" + CurrSelName) Then
             CreateNewSet(CurrSelName, False)
@@ -934,39 +934,39 @@ escape:
     ''' with changes the selection goes to "Custom".
     ''' </summary>
     Public Shared Sub UpdateTheme(changesMade As Boolean, Optional tempTheme As Boolean = False)
-        Dim authZmsg As New FSXE_Msg
+        Dim themeMsg As New FSXE_Msg
         If Not tempTheme Then
             If CurrSelName <> "Default" Then
                 If changesMade = True Then
-                    authZmsg.Message = "You have made changes to " + CurrSelName + ".  Do you wish to save the changes before continuing?"
+                    themeMsg.Message = "You have made changes to " + CurrSelName + ".  Do you wish to save the changes before continuing?"
                 Else
-                    authZmsg.Message = "Are you sure you wish update theme " + CurrSelName + "?  This will override any current settings and cannot be undone "
+                    themeMsg.Message = "Are you sure you wish update theme " + CurrSelName + "?  This will override any current settings and cannot be undone "
                 End If
 
-                authZmsg.Title = "Update " + CurrSelName + "?"
-                authZmsg.ButtonStyle = FSXE_Msg.eButtonStyle.YesNo
-                authZmsg.MessageIcon = FSXE_Msg.eMessageIcon.msgQuestion
+                themeMsg.Title = "Update " + CurrSelName + "?"
+                themeMsg.ButtonStyle = FSXE_Msg.eButtonStyle.YesNo
+                themeMsg.MessageIcon = FSXE_Msg.eMessageIcon.msgQuestion
 
-                authZmsg.ShowDialog()
-                If authZmsg.ButtonDialogResult = FSXE_Msg.eResult.OK Then
+                themeMsg.ShowDialog()
+                If themeMsg.ButtonDialogResult = FSXE_Msg.eResult.OK Then
                     CreateNewSet(CurrSelName, False)
-                    authZmsg.Message = "We have updated theme " + CurrSelName + " with your new texture selections."
-                    authZmsg.Title = "Theme Update Complete"
-                    authZmsg.ButtonStyle = FSXE_Msg.eButtonStyle.OkOnly
-                    authZmsg.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
-                    authZmsg.ShowDialog()
+                    themeMsg.Message = "We have updated theme " + CurrSelName + " with your new texture selections."
+                    themeMsg.Title = "Theme Update Complete"
+                    themeMsg.ButtonStyle = FSXE_Msg.eButtonStyle.OkOnly
+                    themeMsg.MessageIcon = FSXE_Msg.eMessageIcon.msgInformation
+                    themeMsg.ShowDialog()
                     popControls(currControl)
                 Else
                     CreateNewTheme("Custom")
                 End If
             Else
                 If changesMade = False Then
-                    authZmsg.Message = "You cannot change the default theme!" + vbCrLf + "Do you wish to save this as a new theme?"
-                    authZmsg.Title = "Create new theme?"
-                    authZmsg.ButtonStyle = FSXE_Msg.eButtonStyle.YesNo
-                    authZmsg.MessageIcon = FSXE_Msg.eMessageIcon.msgQuestion
-                    authZmsg.ShowDialog()
-                    If authZmsg.ButtonDialogResult = FSXE_Msg.eResult.OK Then
+                    themeMsg.Message = "You cannot change the default theme!" + vbCrLf + "Do you wish to save this as a new theme?"
+                    themeMsg.Title = "Create new theme?"
+                    themeMsg.ButtonStyle = FSXE_Msg.eButtonStyle.YesNo
+                    themeMsg.MessageIcon = FSXE_Msg.eMessageIcon.msgQuestion
+                    themeMsg.ShowDialog()
+                    If themeMsg.ButtonDialogResult = FSXE_Msg.eResult.OK Then
                         CreateNewTheme()
                     End If
                 Else
