@@ -55,12 +55,9 @@ Public Class LLFuncs
     ''' without a comma is returned unchanged.
     ''' </summary>
     Public Shared Function FixRegionalDecimal(ByVal value As String) As String
-        Dim retVal As String
         Dim commaPos As Integer
         Dim numformat As NumberFormatInfo
         numformat = New CultureInfo(CultureInfo.CurrentCulture.Name, True).NumberFormat
-        Dim newDecimal As String
-        newDecimal = numformat.NumberDecimalSeparator
 
         commaPos = InStr(1, value, ",", 1)
         Dim workval As String
@@ -69,8 +66,7 @@ Public Class LLFuncs
         Else
             workval = value
         End If
-        retVal = workval
-        Return retVal
+        Return workval
 
     End Function
     Public Shared Function convertToDecimal(ByVal value As String) As Single
