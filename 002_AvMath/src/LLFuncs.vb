@@ -222,10 +222,10 @@ Public Class LLFuncs
             WEDiff = WEDiff * -1
 
         End If
-        If NSdiff = 0 Or NSdiff = 0 Then
+        If NSdiff = 0 Then
             NSdiff = 0.00001
         End If
-        If WEDiff = 0 Or WEDiff = 0 Then
+        If WEDiff = 0 Then
             WEDiff = 0.00001
         End If
 
