@@ -140,7 +140,6 @@ Public Class DraroFen_INIFile
         Dim value As String = ""
         Dim ReadStream As StreamReader
 
-        Dim temp As String = Nothing
 
 
         If File.Exists(filename) Then
@@ -186,7 +185,6 @@ Public Class DraroFen_INIFile
                                             ' The early Return skips the close after the loop, so
                                             ' the stream is closed here.
                                             ReadStream.Close()
-                                            temp = o
                                             Return o
                                         End If
 
