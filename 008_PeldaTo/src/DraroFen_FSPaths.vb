@@ -160,9 +160,9 @@ Public Class DraroFen_FSPaths
     Private Shared Function GetRegKeyValue(ByVal logPath As String, ByVal valueName As String, ByVal subKeyPath As String, ByVal rootKey As RegistryKey) As String
         Dim ret As String
         Try
-            Using Begin As RegistryKey = rootKey.OpenSubKey(subKeyPath, False)
-                If Not Begin Is Nothing Then
-                    ret = CStr(Begin.GetValue(valueName))
+            Using subKey As RegistryKey = rootKey.OpenSubKey(subKeyPath, False)
+                If Not subKey Is Nothing Then
+                    ret = CStr(subKey.GetValue(valueName))
                 Else
                     ret = Nothing
                 End If
