@@ -33,21 +33,21 @@ Public Class HiFi_Util_FSVersion
             VersionCombo.SelectedIndex = 0
         End If
     End Sub
-    Private Sub CloseButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OkButton.Click
+    Private Sub OkButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OkButton.Click
         Me.Close()
     End Sub
     Private Sub VersionCombo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles VersionCombo.SelectedIndexChanged
         ' Runs for every selection change, including the first one set in PopFSVersionCombo.
         mSelectedFSVersion = CType(VersionCombo.Items.Item(VersionCombo.SelectedIndex), String)
     End Sub
-    Private Sub Button_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles OkButton.KeyUp
+    Private Sub OkButton_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles OkButton.KeyUp
         If e.KeyCode = Keys.Enter Then
-            CloseButton_Click(sender, e)
+            OkButton_Click(sender, e)
         End If
     End Sub
     Private Sub VersionCombo_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles VersionCombo.KeyUp
         If e.KeyCode = Keys.Enter Then
-            CloseButton_Click(sender, e)
+            OkButton_Click(sender, e)
         End If
     End Sub
 
