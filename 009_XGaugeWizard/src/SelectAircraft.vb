@@ -7,21 +7,20 @@ Public Class SelectAircraft
         ' adds no entries and the scan moves on to Scenery.
         If Dir(sDir, FileAttribute.Directory) <> String.Empty Then
             Dim Folder As New System.IO.DirectoryInfo(sDir)
-            Dim Path As System.IO.DirectoryInfo = Nothing
-            For Each Path In Folder.GetDirectories
-                Dim Aircraft As New System.IO.DirectoryInfo(Path.FullName)
-                Dim [Variant] As System.IO.DirectoryInfo = Nothing
-                For Each [Variant] In Aircraft.GetDirectories
+            Dim AircraftFolder As System.IO.DirectoryInfo = Nothing
+            For Each AircraftFolder In Folder.GetDirectories
+                Dim SubFolder As System.IO.DirectoryInfo = Nothing
+                For Each SubFolder In AircraftFolder.GetDirectories
                     Try
                         ' UCase makes the prefix match case-insensitive, so both "Model" and
                         ' "MODEL" folders count.
-                        If (UCase([Variant].Name)).StartsWith("MODEL") Then
+                        If (UCase(SubFolder.Name)).StartsWith("MODEL") Then
                             ' Only folders holding a model.cfg are listed; any error while
                             ' checking one folder is swallowed and that folder is skipped.
-                            If Dir([Variant].FullName & "\model.cfg") <> String.Empty Then
-                                Dim s As String = "[Aircraft] " & Path.Name
-                                If [Variant].Name.Length > 5 Then
-                                    s &= " <" & [Variant].Name.Substring(6) & ">"
+                            If Dir(SubFolder.FullName & "\model.cfg") <> String.Empty Then
+                                Dim s As String = "[Aircraft] " & AircraftFolder.Name
+                                If SubFolder.Name.Length > 5 Then
+                                    s &= " <" & SubFolder.Name.Substring(6) & ">"
                                 End If
                                 CheckedListBox1.Items.Add(s)
                             End If
@@ -29,7 +28,6 @@ Public Class SelectAircraft
                     Catch ex As Exception
                     End Try
                 Next
-                Aircraft = Nothing
             Next
             Folder = Nothing
         End If
@@ -38,17 +36,16 @@ Public Class SelectAircraft
         sDir = GlobalState.Label & "\Scenery"
         If Dir(sDir, FileAttribute.Directory) <> String.Empty Then
             Dim Folder As New System.IO.DirectoryInfo(sDir)
-            Dim Path As System.IO.DirectoryInfo = Nothing
-            For Each Path In Folder.GetDirectories
-                Dim Aircraft As New System.IO.DirectoryInfo(Path.FullName)
-                Dim [Variant] As System.IO.DirectoryInfo = Nothing
-                For Each [Variant] In Aircraft.GetDirectories
+            Dim SceneryFolder As System.IO.DirectoryInfo = Nothing
+            For Each SceneryFolder In Folder.GetDirectories
+                Dim SubFolder As System.IO.DirectoryInfo = Nothing
+                For Each SubFolder In SceneryFolder.GetDirectories
                     Try
-                        If (UCase([Variant].Name)).StartsWith("MODEL") Then
-                            If Dir([Variant].FullName & "\model.cfg") <> String.Empty Then
+                        If (UCase(SubFolder.Name)).StartsWith("MODEL") Then
+                            If Dir(SubFolder.FullName & "\model.cfg") <> String.Empty Then
                                 ' Scenery entries carry no folder suffix, so two matching folders
                                 ' under one scenery folder give two identical entries.
-                                Dim s As String = "[Scenery] " & Path.Name
+                                Dim s As String = "[Scenery] " & SceneryFolder.Name
                                 CheckedListBox1.Items.Add(s)
                             End If
 
@@ -56,7 +53,6 @@ Public Class SelectAircraft
                     Catch ex As Exception
                     End Try
                 Next
-                Aircraft = Nothing
             Next
             Folder = Nothing
         End If
