@@ -172,7 +172,7 @@ Public Class Fs9FlightPlanLoader
 
         If Not sa Is Nothing Then
             Dim y As Integer
-            Dim strLat As String
+            Dim strElev As String
 
             ' parse each element of the departure string
             For y = 0 To sa.Length - 1
@@ -190,19 +190,19 @@ Public Class Fs9FlightPlanLoader
                         strcDeptInfo.AirportDecimalLon = AvMath.LLFuncs.convertToDecimal(sa(y).Trim())
                     Case 3
                         ' elevation
-                        strLat = sa(y).Trim()
+                        strElev = sa(y).Trim()
                         ' When the elevation starts with one of the two marker strings, every
                         ' occurrence of that marker is removed and a single one is put back in
                         ' front, so the marker appears only once, at the start.
-                        If strLat.StartsWith(StringLookup.ao(-797036403)) Then
-                            strLat = strLat.Replace(StringLookup.ao(-797036403), String.Empty)
-                            strLat = StringLookup.ao(-797036403) & strLat
-                        ElseIf strLat.StartsWith(StringLookup.ao(-797036411)) Then
-                            strLat = strLat.Replace(StringLookup.ao(-797036411), String.Empty)
-                            strLat = StringLookup.ao(-797036411) & strLat
+                        If strElev.StartsWith(StringLookup.ao(-797036403)) Then
+                            strElev = strElev.Replace(StringLookup.ao(-797036403), String.Empty)
+                            strElev = StringLookup.ao(-797036403) & strElev
+                        ElseIf strElev.StartsWith(StringLookup.ao(-797036411)) Then
+                            strElev = strElev.Replace(StringLookup.ao(-797036411), String.Empty)
+                            strElev = StringLookup.ao(-797036411) & strElev
                         End If
 
-                        sa(y) = strLat
+                        sa(y) = strElev
                         ' An empty elevation gives 0; IIf evaluates both arguments, so the
                         ' regional decimal conversion still runs on the empty text.
                         strcDeptInfo.AirportElev = CSng(IIf(CBool(sa(y) = String.Empty), 0, CSng(AvMath.LLFuncs.FixRegionalDecimal(sa(y).Trim()))))
@@ -220,7 +220,7 @@ Public Class Fs9FlightPlanLoader
 
         If Not sa Is Nothing Then
             Dim y As Integer
-            Dim strLat As String
+            Dim strElev As String
 
 
             For y = 0 To sa.Length - 1
@@ -238,16 +238,16 @@ Public Class Fs9FlightPlanLoader
                         strcDestInfo.AirportDecimalLon = AvMath.LLFuncs.convertToDecimal(sa(y).Trim())
                     Case 3
                         ' elevation
-                        strLat = sa(y).Trim()
-                        If strLat.StartsWith(StringLookup.ao(-797036403)) Then
-                            strLat = strLat.Replace(StringLookup.ao(-797036403), String.Empty)
-                            strLat = StringLookup.ao(-797036403) & strLat
-                        ElseIf strLat.StartsWith(StringLookup.ao(-797036411)) Then
-                            strLat = strLat.Replace(StringLookup.ao(-797036411), String.Empty)
-                            strLat = StringLookup.ao(-797036411) & strLat
+                        strElev = sa(y).Trim()
+                        If strElev.StartsWith(StringLookup.ao(-797036403)) Then
+                            strElev = strElev.Replace(StringLookup.ao(-797036403), String.Empty)
+                            strElev = StringLookup.ao(-797036403) & strElev
+                        ElseIf strElev.StartsWith(StringLookup.ao(-797036411)) Then
+                            strElev = strElev.Replace(StringLookup.ao(-797036411), String.Empty)
+                            strElev = StringLookup.ao(-797036411) & strElev
                         End If
 
-                        sa(y) = strLat
+                        sa(y) = strElev
                         strcDestInfo.AirportElev = CSng(IIf(CBool(sa(y) = String.Empty), 0, CSng(AvMath.LLFuncs.FixRegionalDecimal(sa(y).Trim()))))
                 End Select
             Next
@@ -265,7 +265,7 @@ Public Class Fs9FlightPlanLoader
 
             If Not sa Is Nothing Then
                 Dim y As Integer
-                Dim strLat As String
+                Dim strElev As String
 
                 For y = 0 To sa.Length - 1
                     Select Case y
@@ -282,16 +282,16 @@ Public Class Fs9FlightPlanLoader
                             strcAltInfo.AirportDecimalLon = AvMath.LLFuncs.convertToDecimal(sa(y).Trim())
                         Case 3
                             ' elevation
-                            strLat = sa(y).Trim()
-                            If strLat.StartsWith(StringLookup.ao(-797036403)) Then
-                                strLat = strLat.Replace(StringLookup.ao(-797036403), String.Empty)
-                                strLat = StringLookup.ao(-797036403) & strLat
-                            ElseIf strLat.StartsWith(StringLookup.ao(-797036411)) Then
-                                strLat = strLat.Replace(StringLookup.ao(-797036411), String.Empty)
-                                strLat = StringLookup.ao(-797036411) & strLat
+                            strElev = sa(y).Trim()
+                            If strElev.StartsWith(StringLookup.ao(-797036403)) Then
+                                strElev = strElev.Replace(StringLookup.ao(-797036403), String.Empty)
+                                strElev = StringLookup.ao(-797036403) & strElev
+                            ElseIf strElev.StartsWith(StringLookup.ao(-797036411)) Then
+                                strElev = strElev.Replace(StringLookup.ao(-797036411), String.Empty)
+                                strElev = StringLookup.ao(-797036411) & strElev
                             End If
 
-                            sa(y) = strLat
+                            sa(y) = strElev
                             strcAltInfo.AirportElev = CSng(IIf(CBool(sa(y) = String.Empty), 0, CSng(AvMath.LLFuncs.FixRegionalDecimal(sa(y).Trim()))))
                     End Select
                 Next
@@ -303,7 +303,7 @@ Public Class Fs9FlightPlanLoader
     Private Shared Sub ParseRouteData(ByVal sSource As String())
         If Not sSource Is Nothing Then
             Dim n, x As Integer, s As String()
-            Dim strLat As String
+            Dim strElev As String
 
             For n = 0 To sSource.Length - 1
                 ' create new waypoint(s) in FP struct
@@ -353,16 +353,16 @@ Public Class Fs9FlightPlanLoader
                             strcWP.Lon = s(3).Trim()
                             strcWP.DecLon = AvMath.LLFuncs.convertToDecimal(s(3).Trim())
 
-                            strLat = s(4).Trim()
-                            If strLat.StartsWith(StringLookup.ao(-797036403)) Then
-                                strLat = strLat.Replace(StringLookup.ao(-797036403), String.Empty)
-                                strLat = StringLookup.ao(-797036403) & strLat
-                            ElseIf strLat.StartsWith(StringLookup.ao(-797036411)) Then
-                                strLat = strLat.Replace(StringLookup.ao(-797036411), String.Empty)
-                                strLat = StringLookup.ao(-797036411) & strLat
+                            strElev = s(4).Trim()
+                            If strElev.StartsWith(StringLookup.ao(-797036403)) Then
+                                strElev = strElev.Replace(StringLookup.ao(-797036403), String.Empty)
+                                strElev = StringLookup.ao(-797036403) & strElev
+                            ElseIf strElev.StartsWith(StringLookup.ao(-797036411)) Then
+                                strElev = strElev.Replace(StringLookup.ao(-797036411), String.Empty)
+                                strElev = StringLookup.ao(-797036411) & strElev
                             End If
 
-                            s(4) = strLat
+                            s(4) = strElev
                             strcWP.wpElev = CSng(IIf(CBool(s(4) = String.Empty), 0, CSng(AvMath.LLFuncs.FixRegionalDecimal(s(4).Trim()))))
                             strcWP.wpAirway = s(5).Trim()
 
@@ -390,16 +390,16 @@ Public Class Fs9FlightPlanLoader
                             strcWP.Lon = s(6).Trim()
                             strcWP.DecLon = AvMath.LLFuncs.convertToDecimal(s(6).Trim())
 
-                            strLat = s(7).Trim()
-                            If strLat.StartsWith(StringLookup.ao(-797036403)) Then
-                                strLat = strLat.Replace(StringLookup.ao(-797036403), String.Empty)
-                                strLat = StringLookup.ao(-797036403) & strLat
-                            ElseIf strLat.StartsWith(StringLookup.ao(-797036411)) Then
-                                strLat = strLat.Replace(StringLookup.ao(-797036411), String.Empty)
-                                strLat = StringLookup.ao(-797036411) & strLat
+                            strElev = s(7).Trim()
+                            If strElev.StartsWith(StringLookup.ao(-797036403)) Then
+                                strElev = strElev.Replace(StringLookup.ao(-797036403), String.Empty)
+                                strElev = StringLookup.ao(-797036403) & strElev
+                            ElseIf strElev.StartsWith(StringLookup.ao(-797036411)) Then
+                                strElev = strElev.Replace(StringLookup.ao(-797036411), String.Empty)
+                                strElev = StringLookup.ao(-797036411) & strElev
                             End If
 
-                            s(7) = strLat
+                            s(7) = strElev
                             strcWP.wpElev = CSng(IIf(CBool(s(7) = String.Empty), 0, CSng(AvMath.LLFuncs.FixRegionalDecimal(s(7).Trim()))))
                             strcWP.wpAirway = s(8).Trim()
                     End Select
