@@ -551,33 +551,32 @@ Skip_Metar:
             End If
 
             'TOC/TOD and Ground Speed (average TAS * 0.6) calcs
-            Dim TOC_GS As Integer
-            Dim TOC_MHTF_waypoint As Integer
+            Dim SegmentTAS As Integer
+            Dim SegmentMinutes As Integer
             Dim ClimbFPM As Integer, DescentFPM As Integer
             Dim TOCptr As Integer, TODptr As Integer
-            Dim TOC_GS_ClimbCurrentAlt As Single, CurrentDistance As Single, TOC_MHTF As Single
+            Dim CurrentDistance As Single, SegmentDistance As Single
 
             If gg.CalcTOCTOD Then
 
                 ClimbFPM = gg.FPClimbRate
                 ' Climb TAS is 60% of cruise: 300 kt gives 180.
-                TOC_GS = gg.FPSpd * 0.6
+                SegmentTAS = gg.FPSpd * 0.6
                 ' Climb time in whole minutes: the feet to climb divided by the climb rate, with
                 ' field elevation converted from meters. Example: FPAlt 10000, elevation 500 m
                 ' (about 1640 ft), 1500 fpm gives 8360 / 1500 = 5.57, stored as 6.
-                TOC_MHTF_waypoint = (gg.FPAlt - AvMath.Conversion.MetersToFeet(gg.Departure.AirportElev)) / ClimbFPM
+                SegmentMinutes = (gg.FPAlt - AvMath.Conversion.MetersToFeet(gg.Departure.AirportElev)) / ClimbFPM
 
-                ' Minutes times knots, then divided by 60, so TOC_MHTF ends as the climb distance
-                ' in nm. Example: 6 min at 180 kt gives 1080 / 60 = 18 nm.
-                TOC_GS_ClimbCurrentAlt = TOC_MHTF_waypoint * TOC_GS
-                TOC_MHTF = TOC_GS_ClimbCurrentAlt / 60
+                ' Minutes times knots, divided by 60, give the climb distance in nm. Example: 6 min
+                ' at 180 kt gives 1080 / 60 = 18 nm.
+                SegmentDistance = SegmentMinutes * SegmentTAS / 60
 
                 'Find start of climb segment (TOC)
                 TOCptr = 1
                 Dim CD As Single = 0
                 For CounterT = 1 To Counter3
                     CD += wp(CounterT).Dist
-                    If CD > TOC_MHTF Then
+                    If CD > SegmentDistance Then
                         TOCptr = CounterT
                         CD -= wp(CounterT).Dist
                         Exit For
@@ -594,7 +593,7 @@ Skip_Metar:
                     ' Node 0 has no inbound leg. Legs that lie fully inside the climb are reworked
                     ' at climb speed.
                     If CounterT > 0 Then
-                        wp2(CounterT).TAS = TOC_GS
+                        wp2(CounterT).TAS = SegmentTAS
                         wp2(CounterT).GS = Calculate_GroundSpeed(wp2(CounterT).TrueCourse, wp2(CounterT).TAS, wp2(CounterT - 1).WindDir, wp2(CounterT - 1).WindSpeed)
                         wp2(CounterT).MHTF = CInt(Calculate_HTF(wp2(CounterT).TrueCourse, wp2(CounterT).TAS, wp2(CounterT - 1).WindDir, wp2(CounterT - 1).WindSpeed) - wp2(CounterT).MagVar)
 
@@ -609,18 +608,18 @@ Skip_Metar:
 
                 'Add TOC
                 'Make its distance the remaining climb distance from the previous node
-                wp2(TOCptr).Dist = TOC_MHTF - CD
-                wp2(TOCptr).GS = Calculate_GroundSpeed(wp(TOCptr).TrueCourse, TOC_GS, wp(TOCptr - 1).WindDir, wp(TOCptr - 1).WindSpeed)
+                wp2(TOCptr).Dist = SegmentDistance - CD
+                wp2(TOCptr).GS = Calculate_GroundSpeed(wp(TOCptr).TrueCourse, SegmentTAS, wp(TOCptr - 1).WindDir, wp(TOCptr - 1).WindSpeed)
                 wp2(TOCptr).ETE = CInt(Int(wp2(TOCptr).Dist / wp2(TOCptr).GS * 60))
                 wp2(TOCptr).HW = wp(TOCptr).HW
                 wp2(TOCptr).ID = "TOC"
 
-                Dim TOCpoint As LLFuncs.LLCoords = Calculate_RNAVCoords(wp(TOCptr - 1).Lat, wp(TOCptr - 1).Lon, TOC_MHTF - CD, wp(TOCptr).TrueCourse)
+                Dim TOCpoint As LLFuncs.LLCoords = Calculate_RNAVCoords(wp(TOCptr - 1).Lat, wp(TOCptr - 1).Lon, SegmentDistance - CD, wp(TOCptr).TrueCourse)
                 wp2(TOCptr).Lat = TOCpoint.latitude
                 wp2(TOCptr).Lon = TOCpoint.longitude
                 wp2(TOCptr).MagCourse = wp(TOCptr).MagCourse
                 wp2(TOCptr).TrueCourse = wp(TOCptr).TrueCourse
-                wp2(TOCptr).TAS = TOC_GS
+                wp2(TOCptr).TAS = SegmentTAS
                 wp2(TOCptr).MagVar = wp(TOCptr).MagVar
                 wp2(TOCptr).WindDir = wp(TOCptr).WindDir
                 wp2(TOCptr).WindSpeed = wp(TOCptr).WindSpeed
@@ -661,15 +660,13 @@ Skip_Metar:
                 wp = wp2
 
                 'Calc TOD point
-                ClimbFPM = gg.FPDescentRate
-                ' Descent uses 66% of cruise speed, and ClimbFPM now holds the descent rate. The
-                ' same chain as the climb turns minutes to descend to destination elevation into
-                ' TOC_MHTF, the descent distance in nm.
-                TOC_GS = gg.FPSpd * 0.66
-                TOC_MHTF_waypoint = (gg.FPAlt - AvMath.Conversion.MetersToFeet(gg.Destination.AirportElev)) / ClimbFPM
+                DescentFPM = gg.FPDescentRate
+                ' Descent uses 66% of cruise speed. The same chain as the climb turns minutes to
+                ' descend to destination elevation into SegmentDistance, the descent distance in nm.
+                SegmentTAS = gg.FPSpd * 0.66
+                SegmentMinutes = (gg.FPAlt - AvMath.Conversion.MetersToFeet(gg.Destination.AirportElev)) / DescentFPM
 
-                TOC_GS_ClimbCurrentAlt = TOC_MHTF_waypoint * TOC_GS
-                TOC_MHTF = TOC_GS_ClimbCurrentAlt / 60
+                SegmentDistance = SegmentMinutes * SegmentTAS / 60
 
                 'Find start of descent segment (TOD)
                 TODptr = 1
@@ -679,7 +676,7 @@ Skip_Metar:
                 ' has Dist 0, so it never trips the test on its own.
                 For CounterT = Counter3 To 0 Step -1
                     CD2 += wp(CounterT).Dist
-                    If CD2 > TOC_MHTF Then
+                    If CD2 > SegmentDistance Then
                         TODptr = CounterT
                         CD2 -= wp(CounterT).Dist
                         Exit For
@@ -698,7 +695,7 @@ Skip_Metar:
                 CurrentDistance = wp(TODptr).Dist
                 ' Part of the split leg flown before TOD. Example: leg 40 nm, descent 30 nm, CD2
                 ' 20 nm gives 40 - (30 - 20) = 30 nm.
-                wp3(TODptr).Dist = CurrentDistance - (TOC_MHTF - CD2)
+                wp3(TODptr).Dist = CurrentDistance - (SegmentDistance - CD2)
                 ' The TOD leg is still flown at cruise, so FPSpd is used here instead of the
                 ' descent speed.
                 wp3(TODptr).GS = Calculate_GroundSpeed(wp(TODptr).TrueCourse, gg.FPSpd, wp(TODptr - 1).WindDir, wp(TODptr - 1).WindSpeed)
@@ -706,7 +703,7 @@ Skip_Metar:
                 wp3(TODptr).HW = wp(TODptr).HW
                 wp3(TODptr).ID = "TOD"
 
-                Dim TODpoint As LLFuncs.LLCoords = Calculate_RNAVCoords(wp(TODptr - 1).Lat, wp(TODptr - 1).Lon, CurrentDistance - (TOC_MHTF - CD2), wp(TODptr).TrueCourse)
+                Dim TODpoint As LLFuncs.LLCoords = Calculate_RNAVCoords(wp(TODptr - 1).Lat, wp(TODptr - 1).Lon, CurrentDistance - (SegmentDistance - CD2), wp(TODptr).TrueCourse)
                 wp3(TODptr).Lat = TODpoint.latitude
                 wp3(TODptr).Lon = TODpoint.longitude
                 wp3(TODptr).MagCourse = wp(TODptr).MagCourse
@@ -730,10 +727,10 @@ Skip_Metar:
                     ' example above). Every node from here to the destination is reworked at
                     ' descent speed with its own wind.
                     If CounterT = TODptr + 1 Then
-                        wp3(CounterT).Dist = TOC_MHTF - CD2
+                        wp3(CounterT).Dist = SegmentDistance - CD2
                     End If
 
-                    wp3(CounterT).TAS = TOC_GS
+                    wp3(CounterT).TAS = SegmentTAS
                     wp3(CounterT).GS = Calculate_GroundSpeed(wp3(CounterT).TrueCourse, wp3(CounterT).TAS, wp3(CounterT).WindDir, wp3(CounterT).WindSpeed)
                     wp3(CounterT).MHTF = CInt(Calculate_HTF(wp3(CounterT).TrueCourse, wp3(CounterT).TAS, wp3(CounterT).WindDir, wp3(CounterT).WindSpeed) - wp3(CounterT).MagVar)
 
