@@ -42,7 +42,7 @@ Partial Public Class Briefing_Control
     ''' the margin, the page index 31 units below. j is the number of rows printed on the page and
     ''' must be above zero on every page but the final one.
     ''' </summary>
-    Private Sub PrintImage(ByVal e As PrintPageEventArgs, ByVal j As Integer)
+    Private Sub PrintFooter(ByVal e As PrintPageEventArgs, ByVal j As Integer)
 
         Dim PageIndex As String
 
@@ -586,7 +586,7 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
             ' not fit starts the next page.
             If RowTop + CellHeight * 2 > e.MarginBounds.Height + e.MarginBounds.Top Then
 
-                PrintImage(e, RowsOnPage)
+                PrintFooter(e, RowsOnPage)
 
                 NewPage = True
 
@@ -732,13 +732,13 @@ ByVal e As System.Drawing.Printing.PrintPageEventArgs)
             AS_BriefingDataGrid_Print_Row += 1
 
             ' RowsOnPage is local, so it counts only rows on the current page and is what
-            ' PrintImage receives.
+            ' PrintFooter receives.
             RowsOnPage += 1
 
         Loop
 
         ' Footer of the final page. HasMorePages False ends the print job.
-        PrintImage(e, RowsOnPage)
+        PrintFooter(e, RowsOnPage)
 
         e.HasMorePages = False
 
