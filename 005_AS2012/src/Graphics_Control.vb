@@ -301,7 +301,7 @@ Public Class Graphics_Control
     ''' <summary>
     ''' This runs on AfterSelect, so clicks and programmatic selection both land here.
     ''' </summary>
-    Private Sub tv_capture_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tv_capture.AfterSelect
+    Private Sub tv_capture_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tv_capture.AfterSelect
         ' Level 0 is the simulator root, level 1 a visibility group and level 2 a capture, whose
         ' Tag holds its directory path.
         If tv_capture.SelectedNode.Level = 2 Then
@@ -368,7 +368,7 @@ Public Class Graphics_Control
     End Sub
 
     'Event handler for setting the capture autoselect checkbox
-    Private Sub rdo_autosel_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_autoselect.CheckedChanged
+    Private Sub chk_autoselect_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_autoselect.CheckedChanged
         If noEvents Then Exit Sub
         autoselectcapture = chk_autoselect.Checked
 
