@@ -70,7 +70,7 @@ Partial Public Class Briefing_Control
     ''' FormFeed. For example, "ab" + FormFeed gives "ab" plus 6 spaces, and 11 characters before it
     ''' give 5 spaces. An empty input returns Nothing.
     ''' </summary>
-    Private Function CenterString(ByVal s As String) As String
+    Private Function ExpandFormFeeds(ByVal s As String) As String
 
         Dim l As Integer = 0, r As String = Nothing
 
