@@ -174,7 +174,7 @@ Public Class ASA_Effects
       Exit Sub
     End If
 
-    Dim thisdirection As Integer
+    Dim slope As Integer
     Dim thistemp As Integer
     Dim upperbound As Long
     Dim isdowndraft As Boolean
@@ -206,7 +206,7 @@ Public Class ASA_Effects
     thisnewthermal.Decay = 1
     thisnewthermal.Range = 2
 
-    Dim directionchoice As Integer = 0
+    Dim windspeed As Integer = 0
     Dim windtrack As Integer = 0
     thisweather = NewGetInterpolatedWx(thisnewthermal.Lat, thisnewthermal.Lon, Nothing, False, False)
 
@@ -244,20 +244,20 @@ Public Class ASA_Effects
     End Select
 
     windtrack = thisweather.Layers(altindex).DirectionT
-    directionchoice = thisweather.Layers(altindex).SpeedKT
+    windspeed = thisweather.Layers(altindex).SpeedKT
     isdowndraft = False
-    thisspeed = directionchoice
+    thisspeed = windspeed
     thisstrength = thisspeed / 15
 
     Dim elevdifference As Long = 0
 
     ' MonitoredGroundAlt needs at least 11 samples. The differences telescope to sample 0 minus
-    ' sample 10. Example: 1000 and 1500 give -500, so thisdirection is 50.
+    ' sample 10. Example: 1000 and 1500 give -500, so slope is 50.
     For i As Integer = 0 To 9
       elevdifference += ASA_Data.MonitoredGroundAlt(i) - ASA_Data.MonitoredGroundAlt(i + 1)
     Next
 
-    thisdirection = Math.Abs(elevdifference / 10)
+    slope = Math.Abs(elevdifference / 10)
     If elevdifference < 0 Then 'upslope or downslope?
       ' The -180 terms cancel, leaving |heading - wind direction|. A value of 90 or less means the
       ' aircraft heads within 90° of the wind direction.
@@ -278,7 +278,7 @@ Public Class ASA_Effects
       End If
     End If
 
-    thisradius = thisdirection / 10
+    thisradius = slope / 10
 
     'strength from 0-1
     'radius from 0-X
@@ -354,7 +354,7 @@ Public Class ASA_Effects
       TempThermalData(0) = thisnewthermal
     End If
 
-    LogMessage(ASAAppData, "Draft generated! Draft FPM = " & thisnewthermal.FPM.ToString & "; Are the draft winds downdraft? " & isdowndraft.ToString & "; Wind direction = " & windtrack.ToString & "; Wind Speed = " & directionchoice.ToString & "; Airspeed modifier = " & airspeed.ToString, "Info", True, True)
+    LogMessage(ASAAppData, "Draft generated! Draft FPM = " & thisnewthermal.FPM.ToString & "; Are the draft winds downdraft? " & isdowndraft.ToString & "; Wind direction = " & windtrack.ToString & "; Wind Speed = " & windspeed.ToString & "; Airspeed modifier = " & airspeed.ToString, "Info", True, True)
 
     LastDraftGenTime = Now
 
