@@ -1398,7 +1398,7 @@ Public Class ASA_DataFilesWorker
             sPath = ASA_Data.ASAAppData & "FlightSim9\wxplatformmapping.gen_edit"
         End If
 
-        Dim wxMppingCounter As Integer
+        Dim wxMappingCounter As Integer
         Dim srin As System.IO.BinaryReader
         Dim logCounter As Integer
 
@@ -1445,15 +1445,15 @@ Public Class ASA_DataFilesWorker
 
                     Dim IsTaxiwayPoint As Byte = srin.ReadByte
                     Dim IsDisabled As Byte = srin.ReadByte
-                    ReDim Preserve wxMappingStructArray(wxMppingCounter)
-                    wxMappingStructArray(wxMppingCounter).ICAOID = Chr(DTRZ_3(0)) & Chr(DTRZ_3(1)) & Chr(DTRZ_3(2)) & Chr(DTRZ_3(3))
-                    wxMappingStructArray(wxMppingCounter).Latitude = fLatitude
-                    wxMappingStructArray(wxMppingCounter).Longitude = fLongitude
-                    wxMappingStructArray(wxMppingCounter).ElevationM = fElevationM
-                    wxMappingStructArray(wxMppingCounter).Name = name
-                    wxMappingStructArray(wxMppingCounter).bIsTaxiwayPoint = IsTaxiwayPoint
-                    wxMappingStructArray(wxMppingCounter).Disabled = IsDisabled
-                    wxMppingCounter = wxMppingCounter + 1
+                    ReDim Preserve wxMappingStructArray(wxMappingCounter)
+                    wxMappingStructArray(wxMappingCounter).ICAOID = Chr(DTRZ_3(0)) & Chr(DTRZ_3(1)) & Chr(DTRZ_3(2)) & Chr(DTRZ_3(3))
+                    wxMappingStructArray(wxMappingCounter).Latitude = fLatitude
+                    wxMappingStructArray(wxMappingCounter).Longitude = fLongitude
+                    wxMappingStructArray(wxMappingCounter).ElevationM = fElevationM
+                    wxMappingStructArray(wxMappingCounter).Name = name
+                    wxMappingStructArray(wxMappingCounter).bIsTaxiwayPoint = IsTaxiwayPoint
+                    wxMappingStructArray(wxMappingCounter).Disabled = IsDisabled
+                    wxMappingCounter = wxMappingCounter + 1
                 Catch ex As Exception
                     PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "warning: failure to read from DATA string during input of wxmapping.gen file." & ex.Message & " Log Count Position = " & logCounter.ToString, "ASA", True, True)
                 End Try
@@ -2003,7 +2003,7 @@ Public Class ASA_DataFilesWorker
                 Dim Fs9xBuffer(3) As Byte
 
                 Dim fs9LatitudeSingle As Single = 0
-                Dim fs9LongitudeitudeSingle As Single = 0
+                Dim fs9LongitudeSingle As Single = 0
                 Dim fs9ElevationSingle As Single = 0
                 Dim fs9Name As String = Nothing
                 Dim fs9Name_Length As Byte
@@ -2022,7 +2022,7 @@ Public Class ASA_DataFilesWorker
                         Fs9xBuffer(2) = srin.ReadByte
                         Fs9xBuffer(3) = srin.ReadByte
                         fs9LatitudeSingle = srin.ReadSingle
-                        fs9LongitudeitudeSingle = srin.ReadSingle
+                        fs9LongitudeSingle = srin.ReadSingle
                         fs9ElevationSingle = srin.ReadSingle
                         fs9Name_Length = srin.ReadByte
                         For n As Integer = 1 To fs9Name_Length
@@ -2031,8 +2031,8 @@ Public Class ASA_DataFilesWorker
                     Catch ex As Exception
                     End Try
 
-                    If fs9LongitudeitudeSingle > 179 Then
-                        fs9LongitudeitudeSingle = fs9LongitudeitudeSingle - 360
+                    If fs9LongitudeSingle > 179 Then
+                        fs9LongitudeSingle = fs9LongitudeSingle - 360
                     End If
 
 
