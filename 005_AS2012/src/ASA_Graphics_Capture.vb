@@ -57,7 +57,7 @@ Public Class ASA_Graphics_Capture
         Dim pic As PictureBox
         Dim clipImage As Image = Nothing
 
-        Dim scrImage As Image = Nothing
+        Dim smallImage As Image = Nothing
 
         Try
 
@@ -65,7 +65,7 @@ Public Class ASA_Graphics_Capture
             pic = New PictureBox
 
             srcImage = Nothing
-            scrImage = Nothing
+            smallImage = Nothing
 
             ' We don’t need to instantiate the image. Just assign it to it's proper image control.
             clipImage = Clipboard.GetImage()
@@ -77,17 +77,17 @@ Public Class ASA_Graphics_Capture
                 srcImage = New Bitmap(pic.Image)
 
                 ' lets make a new bitmap image
-                scrImage = New Bitmap(600, 400)
+                smallImage = New Bitmap(600, 400)
                 ' The 600 by 400 bitmap is filled by stretching the whole clipboard image, so the
                 ' aspect ratio is not kept.
-                g = Graphics.FromImage(scrImage)
+                g = Graphics.FromImage(smallImage)
 
                 ' we want to write the big image to our small bitmap
-                g.DrawImage(srcImage, 0, 0, scrImage.Width + 1, scrImage.Height + 1)
+                g.DrawImage(srcImage, 0, 0, smallImage.Width + 1, smallImage.Height + 1)
 
                 pic.Image = Nothing
                 ' assign the small image to the small item place holder
-                pic.Image = scrImage
+                pic.Image = smallImage
 
                 ' cleanup
                 If File.Exists(ASASnapshotPath & "\" & captureName & ".jpg") Then Kill(ASASnapshotPath & "\" & captureName & ".jpg")
@@ -105,8 +105,8 @@ Public Class ASA_Graphics_Capture
 
                 srcImage.Dispose()
                 srcImage = Nothing
-                scrImage.Dispose()
-                scrImage = Nothing
+                smallImage.Dispose()
+                smallImage = Nothing
 
             End If                                          ' screenshot  not nothing
 
@@ -118,7 +118,7 @@ Public Class ASA_Graphics_Capture
         Finally
             If g IsNot Nothing Then g.Dispose()
             If srcImage IsNot Nothing Then srcImage.Dispose()
-            If scrImage IsNot Nothing Then scrImage.Dispose()
+            If smallImage IsNot Nothing Then smallImage.Dispose()
             If clipImage IsNot Nothing Then clipImage.Dispose()
         End Try
 
