@@ -33,8 +33,8 @@ Public Class ASA_WakeSimulation
         If ASA_Data.FS_SimOnGround = True Then Exit Sub
 
         'Check for proximity alert
-        Dim distance_theshold_deviation_multiplier As Single = 0.025
-        Dim altitude_threshold_diveation_multiplier As Single = 50
+        Dim distance_threshold_deviation_multiplier As Single = 0.025
+        Dim altitude_threshold_deviation_multiplier As Single = 50
 
 
         'make a temp copy (minimize thread collision issues)
@@ -66,8 +66,8 @@ Public Class ASA_WakeSimulation
 
                     ' Older points get a wider zone. Distance goes from 0.025 at freshness 10 up
                     ' to 0.15 at freshness 0, and altitude goes from 50 up to about 217.
-                    Dim warningzonedistance As Single = distance_theshold_deviation_multiplier + (distance_theshold_deviation_multiplier * (10 - numminconst) / 2)
-                    Dim warningzonealtitude As Single = altitude_threshold_diveation_multiplier + (altitude_threshold_diveation_multiplier * (10 - numminconst) / 3)
+                    Dim warningzonedistance As Single = distance_threshold_deviation_multiplier + (distance_threshold_deviation_multiplier * (10 - numminconst) / 2)
+                    Dim warningzonealtitude As Single = altitude_threshold_deviation_multiplier + (altitude_threshold_deviation_multiplier * (10 - numminconst) / 3)
                     Dim IsFromSameAircraft As Boolean = False
 
                     ' The user's own points under 30 s old are ignored, so the aircraft does not
