@@ -153,8 +153,6 @@ Public Class ASA_SCAccess
         ' scan interval never triggers a scan here; ThreadCode's own counters cover the idle case.
         Dim QCounter As Integer = 0
         Dim QCounterB As Integer = 4
-        Dim S1Counter As Integer = 0
-        Dim S1_Counter_Max As Integer = 6
         Dim S0Counter As Integer = 0
         Dim S0Counter_Max As Integer = 1
         Dim DFWCounter As Integer = 0
@@ -164,8 +162,6 @@ Public Class ASA_SCAccess
         Dim DisableRepeatingWeather As Boolean
         Dim InsertBack As Boolean
         Dim LastPumpMessagetime As Date
-        Dim PumpMesssageInterval As Integer = 4
-        Dim LastWx As Weather.WeatherType
 
         DisableRepeatingWeather = True
         InsertBack = False
