@@ -254,7 +254,7 @@ Public Class ASA_Options
 
 
     Public Sub SaveActiveItems()
-        Dim IsFsX As Boolean
+        Dim hasSavedValues As Boolean
         Dim rKey As Microsoft.Win32.RegistryKey
         Dim lPosX As Integer = mMainUI.Location.X
         Dim lPosY As Integer = mMainUI.Location.Y
@@ -280,7 +280,7 @@ Public Class ASA_Options
         Dim realtimedelt As Integer = -CInt(mMainUI.opt_SyncReal.Checked)
         Dim spddelt As Integer = PlanSpeed
 
-        IsFsX = False
+        hasSavedValues = False
 
         Dim rKeyx As Microsoft.Win32.RegistryKey = Nothing
         Try
@@ -290,17 +290,17 @@ Public Class ASA_Options
             rKeyx = Registry.CurrentUser.OpenSubKey("Software\HiFiSim\ASA2012", True)
 
             If rKeyx.GetValue("X Position") > 0 Or rKeyx.GetValue("SeekGroundStation").ToString > 0 Then
-                IsFsX = True
+                hasSavedValues = True
             End If
             rKeyx.Close()
         Catch e As Exception
-            IsFsX = False
+            hasSavedValues = False
             If rKeyx IsNot Nothing Then rKeyx.Close()
         End Try
 
         rKey = Nothing
 
-        If IsFsX = True Then rKey = Registry.CurrentUser.OpenSubKey("Software\HiFiSim\ASA2012", True) Else rKey = Registry.CurrentUser.CreateSubKey("Software\HiFiSim\ASA2012")
+        If hasSavedValues = True Then rKey = Registry.CurrentUser.OpenSubKey("Software\HiFiSim\ASA2012", True) Else rKey = Registry.CurrentUser.CreateSubKey("Software\HiFiSim\ASA2012")
 
         ' An off-screen position is reset before saving so the next start places the window where
         ' it can be seen.
