@@ -54,7 +54,7 @@ Public Module ASA_Constants
     Public Const PARAM_DELIM As String = ","
     Public Const REMARK_CHAR As String = ";"
     Public Const VIS_X_UNITS As String = " SM"
-    ' station files edited on the Options panel (the names Options_Control.7 gives selectedEditFile)
+    ' station files edited on the Options panel (the names Options_Control.Events gives selectedEditFile)
     Public Const UGA_file As String = "airports.Weather.Txt"
     Public Const Download_Stations_file As String = "downloadedstations.Weather.txt"
     Public Const VOR_Stations_file As String = "vorstations.txt"

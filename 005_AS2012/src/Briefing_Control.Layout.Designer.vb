@@ -11,16 +11,16 @@ Partial Public Class Briefing_Control
     Friend WithEvents chkAverageTotalWindandTemp As System.Windows.Forms.CheckBox
     Friend WithEvents lb_calibri As System.Windows.Forms.Label
 
-    ' The working copy of the flight plan that Process_Route_Data (Briefing_Control.3) reads.
+    ' The working copy of the flight plan that Process_Route_Data (Briefing_Control.RouteData) reads.
     Private gg As User_FlightPlan.FlightPlan.FPStruct
-    ' Install question state (Briefing_Control.2 DoFPMessageBox).
+    ' Install question state (Briefing_Control.NewPlan DoFPMessageBox).
     Private ShowingInstallOption As Boolean
     Private AutoInstallThisPlan As Boolean
     ' Simulator process names are ASA_Constants' under other names; the log name of the nav data.
     Private Const fs9Process_Name As String = FS9_PROC
     Private Const fsxProcess_Name As String = FSX_PROC
     Private Const cNAVDATA As String = "NAVDATA"
-    ' Sections of the exported flight plan around the waypoints (Briefing_Control.6): each ends the
+    ' Sections of the exported flight plan around the waypoints (Briefing_Control.ExportPlan): each ends the
     ' section before it with a blank line.
     Private Const VFR_FP_Tmpl As String = vbCrLf
     Private Const VFR_window As String = vbCrLf
@@ -141,13 +141,13 @@ Partial Public Class Briefing_Control
 
     ' --- Members the briefing's code calls and no file defines ---------------------------------
 
-    ''' <summary>Refresh_AI_Code (Briefing_Control.6) refreshes the route like the Refresh button.</summary>
+    ''' <summary>Refresh_AI_Code (Briefing_Control.ExportPlan) refreshes the route like the Refresh button.</summary>
     Private Sub Refresh_AI_Code()
         btn_Refresh_Click(Me, EventArgs.Empty)
     End Sub
 
     ''' <summary>
-    ''' Prepares one line of the briefing text for the printer (Briefing_Control.5 PrintPage):
+    ''' Prepares one line of the briefing text for the printer (Briefing_Control.Waypoints PrintPage):
     ''' DrawString has no tab stops here, so tabs become spaces.
     ''' </summary>
     Private Function CheckAddFingers(ByVal line As String) As String

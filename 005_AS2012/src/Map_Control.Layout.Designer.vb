@@ -20,7 +20,7 @@ Partial Public Class Map_Control
     Friend WithEvents mTimer As System.Windows.Forms.Timer
     Friend WithEvents rtbairport, TreeView_ASAWxFiles As System.Windows.Forms.TreeView
 
-    ' Load state of the weather tree (Map_Control.2 LoadWeather).
+    ' Load state of the weather tree (Map_Control.LoadWeather).
     Private m_Loading As Boolean
     Private m_Dirty As Boolean
 
@@ -237,17 +237,17 @@ Partial Public Class Map_Control
 
     ' --- Members the map's code calls and no file defines -------------------------------------
 
-    ''' <summary>FillTreeView (Map_Control.2) is Load_WxFilesTree (Map_Control.3) under another name.</summary>
+    ''' <summary>FillTreeView (Map_Control.LoadWeather) is Load_WxFilesTree (Map_Control.WxFilesAndWaypoints) under another name.</summary>
     Private Sub FillTreeView()
         Load_WxFilesTree()
     End Sub
 
-    ''' <summary>ShowWindAlt (Map_Control.6) shows the winds level: Update_Winds_Level (Map_Control.4).</summary>
+    ''' <summary>ShowWindAlt (Map_Control.PanZoomLayers) shows the winds level: Update_Winds_Level (Map_Control.MouseEvents).</summary>
     Private Sub ShowWindAlt()
         Update_Winds_Level()
     End Sub
 
-    ''' <summary>UpdateMapLabels (Map_Control.6) is Update_MapInfoLabels (Map_Control.3).</summary>
+    ''' <summary>UpdateMapLabels (Map_Control.PanZoomLayers) is Update_MapInfoLabels (Map_Control.WxFilesAndWaypoints).</summary>
     Private Sub UpdateMapLabels()
         Update_MapInfoLabels()
     End Sub
@@ -261,9 +261,9 @@ Partial Public Class Map_Control
     End Sub
 
     ''' <summary>
-    ''' The weather range of Range_Increase/Range_Decrease (Map_Control.6, the Wx range buttons) is
+    ''' The weather range of Range_Increase/Range_Decrease (Map_Control.PanZoomLayers, the Wx range buttons) is
     ''' the range within which a weather file dropped on the map is applied (ok, read by
-    ''' ApplyWxDataToStations in Map_Control.3): it is kept there and shown.
+    ''' ApplyWxDataToStations in Map_Control.WxFilesAndWaypoints): it is kept there and shown.
     ''' </summary>
     Private Sub ApplyZoomLevel()
         ok = ms_curzoomlevel.ToString()

@@ -1,5 +1,5 @@
 ' Other names callers use for two of the Report panel's controls: Main_UI reads the report's
-' station ID as ReportsLocID, and Wx_Config_Control.3 switches off the sync-to-closest check as
+' station ID as ReportsLocID, and Wx_Config_Control.Metar switches off the sync-to-closest check as
 ' Auto_Gbv_CheckBox before it opens a report (as Trigger_Lookup does).
 Partial Public Class Report_Control
     Friend ReadOnly Property ReportsLocID As System.Windows.Forms.TextBox

@@ -40,7 +40,7 @@ Partial Public Class Wx_Config_Control
     Friend WithEvents cbo_VisUnits, cb_vis_switch, cbo_AltimeterUnits, txt_altswitch, ComboBox1, ComboBox2 As System.Windows.Forms.ComboBox
     Friend WithEvents cb_InCloudTurbulance, cb_ClearTurbulance, cb_dir, cb_closeststations As System.Windows.Forms.ComboBox
     Friend WithEvents SIDLabel As System.Windows.Forms.Label
-    ' The cloud edit (Wx_Config_Control.2 cmd_EditCloud_Click) seeds the cloud dialog's slots 1 to 6
+    ' The cloud edit (Wx_Config_Control.LayerEdits cmd_EditCloud_Click) seeds the cloud dialog's slots 1 to 6
     ' from these names: the slots are thickness, turbulence, coverage, type, shear and icing.
     Friend txt_CloudDir, txt_CloudSpeed, txt_CloudTemp, txt_CloudDP, cbo_CloudTurb, cbo_CloudShear As System.Windows.Forms.Control
 
@@ -179,7 +179,7 @@ Partial Public Class Wx_Config_Control
         Me.cb_visunits.SelectedIndex = 0 : Me.cb_pressunits.SelectedIndex = 0
         Me.Wind_DirectionBox.SelectedIndex = 0 : Me.Temp_UnitBox.SelectedIndex = 1 : Me.cbo_Desc.SelectedIndex = 0
 
-        ' The handlers the code files hold (Wx_Config_Control.4 uses Handles clauses). The layer
+        ' The handlers the code files hold (Wx_Config_Control.StationWx uses Handles clauses). The layer
         ' lists and choices answer the user's pick (Click, SelectionChangeCommitted), so the code's
         ' own changes of a selection do not re-enter them.
         AddHandler btn_AddCloudLayer.Click, AddressOf cmd_InsertCloud_Click
@@ -251,7 +251,7 @@ Partial Public Class Wx_Config_Control
     End Function
     ' --- Members the panel's code calls and no file defines ------------------------------------
     ' The panel's files name the same conversions several ways; these join them to the ones
-    ' Wx_Config_Control.3 writes out (Convert_Turbulence, Convert_Shear, Convert_Coverage, ...).
+    ' Wx_Config_Control.Metar writes out (Convert_Turbulence, Convert_Shear, Convert_Coverage, ...).
 
     Private Function ParseTurbulence(ByVal text As String) As Byte
         Return Convert_Turbulence(text)
@@ -366,7 +366,7 @@ Partial Public Class Wx_Config_Control
         Return CInt((Val(fahrenheit) - 32) * 5 / 9).ToString()
     End Function
 
-    ''' <summary>Shows wind layer index of the loaded weather; the layer edits (Wx_Config_Control.2) work on the same layers.</summary>
+    ''' <summary>Shows wind layer index of the loaded weather; the layer edits (Wx_Config_Control.LayerEdits) work on the same layers.</summary>
     Private Sub SelectWindLayer(ByVal index As Integer)
         changingWind = True
         myWorldWeather = WxConfiginterpwx
@@ -405,7 +405,7 @@ Partial Public Class Wx_Config_Control
         RefreshDisplay()
     End Sub
 
-    ' Cloud layer edits of Wx_Config_Control.2 under the names of Wx_Config_Control.vb.
+    ' Cloud layer edits of Wx_Config_Control.LayerEdits under the names of Wx_Config_Control.vb.
     Private Sub changeCloudLayer(ByVal layer() As String, ByVal index As Integer)
         UpdateCloudLayer(layer, index)
     End Sub
@@ -420,7 +420,7 @@ Partial Public Class Wx_Config_Control
         SelectCloudLayer(index)
     End Sub
 
-    ' The decoded-METAR tables of Wx_Config_Control.3 are the panel's layer lists.
+    ' The decoded-METAR tables of Wx_Config_Control.Metar are the panel's layer lists.
     Private Sub Clear_Cloud_BoxTable()
         ClearCloudLayers()
     End Sub

@@ -1,7 +1,7 @@
-' STAND-IN for the language string table `LangRes` (Map_Control.4), which the repository lacks.
+' STAND-IN for the language string table `LangRes` (Map_Control.MouseEvents), which the repository lacks.
 ' M056..M067 are the winds-level names; the program's own Briefing panel lists the same levels
-' (Briefing_Control.4, the winds-level combo text), so those are taken from there. M073 marks the
-' route's end row of the waypoint grid, which Briefing_Control.5 tests as "<end>". The texts of the
+' (Briefing_Control.PlanAndPrint, the winds-level combo text), so those are taken from there. M073 marks the
+' route's end row of the waypoint grid, which Briefing_Control.Waypoints tests as "<end>". The texts of the
 ' other entries appear nowhere in the program: they return their own key.
 Public NotInheritable Class LangRes
     Public Shared ReadOnly Property M056 As String = "None"
