@@ -462,7 +462,7 @@ Partial Public Class Wx_Config_Control
     End Sub
 
     ''' <summary>
-    ''' Builds the METAR of the weather on the panel into the METAR box (and the stored report yg):
+    ''' Builds the METAR of the weather on the panel into the METAR box (and the stored report storedMetar):
     ''' station, day and time (when numeric), surface wind (layer 0), visibility, cloud layers (coverage in eighths:
     ''' 1-2 FEW, 3-4 SCT, 5-7 BKN, 8 OVC; base in hundreds of feet), temperature/dewpoint, altimeter
     ''' and the remark.
@@ -499,8 +499,8 @@ Partial Public Class Wx_Config_Control
         If hasSurface Then parts.Add(MetarTemperature(surface.Temperature) & "/" & MetarTemperature(surface.Dewpoint))
         If tb_pressure.Text.Trim <> String.Empty Then parts.Add(WeatherPressureTranslate(tb_pressure.Text))
         If Not String.IsNullOrEmpty(myDescString) Then parts.Add(myDescString.Trim)
-        yg = String.Join(" ", parts)
-        Metar_TextBox.Text = yg
+        storedMetar = String.Join(" ", parts)
+        Metar_TextBox.Text = storedMetar
     End Sub
     Private Shared Function MetarTemperature(ByVal celsius As Single) As String
         Dim t As Integer = CInt(Math.Round(celsius))

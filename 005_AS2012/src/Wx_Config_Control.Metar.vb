@@ -3,17 +3,17 @@ Option Strict Off
 Partial Public Class Wx_Config_Control
     Inherits System.Windows.Forms.UserControl
 
-    Private yg As String
+    Private storedMetar As String
     Private yh As String
     Private surfaceWindGroup As String
-    Private yj As String
+    Private windSpeedText As String
     Private cloudTypeText As String
     Private cloudCoverageText As String
     Private conditionCode As String
-    Private yp As String
-    Private yq As String
-    Private yr As String
-    Private yt As WorldData.Weather.WeatherType
+    Private surfaceTemperature As String
+    Private surfaceDewpoint As String
+    Private temperatureText As String
+    Private existingWx As WorldData.Weather.WeatherType
     Private decodingLoadedMetar As Boolean
     Private metarEdited As Boolean
     Private decodingTypedMetar As Boolean
@@ -22,33 +22,33 @@ Partial Public Class Wx_Config_Control
     Private Sub Generate_MetarString()
 
         ' Order of the report: station in upper case, then yh, then surfaceWindGroup, then wind, then conditions
-        ' and visibility, clouds, yp and yq, then temperature.
-        yg = WxConfigCurrStation.ToUpper & " " & yh & " " & surfaceWindGroup & " "
+        ' and visibility, clouds, surfaceTemperature and surfaceDewpoint, then temperature.
+        storedMetar = WxConfigCurrStation.ToUpper & " " & yh & " " & surfaceWindGroup & " "
 
         If Wind_DirectionBox.SelectedIndex = 0 Then 'knots
-            yg = yg & yj & "KT" 'Wind KT
+            storedMetar = storedMetar & windSpeedText & "KT" 'Wind KT
         Else 'M/S
-            yg = yg & Convert_Speed_MetersSecs(yj) 'Wind M/S
+            storedMetar = storedMetar & Convert_Speed_MetersSecs(windSpeedText) 'Wind M/S
         End If
 
-        yg += " " & Convert_CloudsType() & Generate_VisibilityValue() & Generate_Clouds() & Convert_CloudsCoverage(yp) & " " & Convert_CloudsCoverage(yq)
+        storedMetar += " " & Convert_CloudsType() & Generate_VisibilityValue() & Generate_Clouds() & Convert_CloudsCoverage(surfaceTemperature) & " " & Convert_CloudsCoverage(surfaceDewpoint)
 
         If Temp_UnitBox.SelectedIndex = 0 Then 'Fahrenheit = 0
             Dim sTemp As String
             ' Val tolerates trailing text. "00" pads to two digits, so 5 gives "05".
-            sTemp = If(Val(Convert_Temperature_Text(yr)) < 0, " M", " ") & Math.Abs(Val(Convert_Temperature_Text(yr))).ToString("00")
+            sTemp = If(Val(Convert_Temperature_Text(temperatureText)) < 0, " M", " ") & Math.Abs(Val(Convert_Temperature_Text(temperatureText))).ToString("00")
             ' The letters "a" and "b" are stripped from the converted Fahrenheit text before it
             ' goes into the report.
             sTemp = Replace(sTemp, "a", String.Empty)
             sTemp = Replace(sTemp, "b", String.Empty)
-            yg = yg & sTemp
+            storedMetar = storedMetar & sTemp
         Else 'Celcius =1 
-            yg = yg & If(Val(yr) < 0, " M", " ") & Math.Abs(Val(yr)).ToString("00")
+            storedMetar = storedMetar & If(Val(temperatureText) < 0, " M", " ") & Math.Abs(Val(temperatureText)).ToString("00")
         End If
 
         ' While a decode triggered by the text box is running, the text box is only rewritten when
         ' recentRain is set, so ordinary typing is not overwritten.
-        If Not decodingTypedMetar Or recentRain Then Metar_TextBox.Text = yg
+        If Not decodingTypedMetar Or recentRain Then Metar_TextBox.Text = storedMetar
 
     End Sub
 
@@ -60,13 +60,13 @@ Partial Public Class Wx_Config_Control
 
         Dim sClouds As String = String.Empty
 
-        If yt.Clouds IsNot Nothing Then
+        If existingWx.Clouds IsNot Nothing Then
 
-            For i As Integer = 0 To UBound(yt.Clouds)
+            For i As Integer = 0 To UBound(existingWx.Clouds)
 
-                sClouds += UCase(Convert_CloudsCoverage(yt.Clouds(i).Coverage))
-                sClouds += Convert_CloudsAlt(yt.Clouds(i).BaseAltitudeFT.ToString)
-                If Convert_CloudsType(yt.Clouds(i).TypeCloud) = "CB" Then
+                sClouds += UCase(Convert_CloudsCoverage(existingWx.Clouds(i).Coverage))
+                sClouds += Convert_CloudsAlt(existingWx.Clouds(i).BaseAltitudeFT.ToString)
+                If Convert_CloudsType(existingWx.Clouds(i).TypeCloud) = "CB" Then
                     sClouds += (" CB")
                 End If
                 sClouds += " "
@@ -622,7 +622,7 @@ Partial Public Class Wx_Config_Control
             While Not EOF(File_Num)
                 sstr = LineInput(File_Num)
                 If Len(sstr) > 3 And Not sstr.StartsWith("!!") Then
-                    yg = sstr
+                    storedMetar = sstr
                     Exit While
                 End If
             End While
@@ -632,7 +632,7 @@ Partial Public Class Wx_Config_Control
         End If
 
         ' If the dialog is cancelled, the previously stored report is decoded again.
-        If yg <> String.Empty Then
+        If storedMetar <> String.Empty Then
 
             ' decodingLoadedMetar stays True only for the duration of this decode.
             decodingLoadedMetar = True
@@ -641,10 +641,10 @@ Partial Public Class Wx_Config_Control
                 ' A four-character station entry replaces the first four characters of the loaded
                 ' report.
                 If Station_box.Text.Length = 4 Then
-                    yg = Station_box.Text & yg.Substring(4)
+                    storedMetar = Station_box.Text & storedMetar.Substring(4)
                 End If
             End If
-            Metar_TextBox.Text = yg
+            Metar_TextBox.Text = storedMetar
 
             Metar_Decode()
 
@@ -669,7 +669,7 @@ Partial Public Class Wx_Config_Control
                 FileOpen(File_Num, fd.FileName, OpenMode.Output, OpenAccess.Default, OpenShare.Shared)
                 ' Writes the stored report text. Typed edits alone do not update it, so the file
                 ' holds the last loaded, decoded or generated report.
-                PrintLine(File_Num, yg)
+                PrintLine(File_Num, storedMetar)
                 FileClose(File_Num)
             End If
 
@@ -695,7 +695,7 @@ Partial Public Class Wx_Config_Control
 
     Private Sub Metar_Reset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Restores the stored report and clears the edit flag.
-        Metar_TextBox.Text = yg
+        Metar_TextBox.Text = storedMetar
         Metar_ResetBox.Enabled = False
         metarEdited = False
     End Sub
@@ -733,7 +733,7 @@ Partial Public Class Wx_Config_Control
 
         ' When the decode comes from typing or focus loss (decodingTypedMetar is True), the stored report text is
         ' left alone, so Reset and Save still use the last loaded or generated report.
-        If decodingTypedMetar = False Then yg = Metar_TextBox.Text.Trim
+        If decodingTypedMetar = False Then storedMetar = Metar_TextBox.Text.Trim
         Metar_ResetBox.Enabled = False
 
     End Sub
@@ -833,7 +833,7 @@ Partial Public Class Wx_Config_Control
     End Sub
 
     ''' <summary>
-    ''' Only layer 0 comes from the decoded report. Upper layers are copied from yt, so decoding a
+    ''' Only layer 0 comes from the decoded report. Upper layers are copied from existingWx, so decoding a
     ''' report keeps the existing upper-air layers.
     ''' </summary>
     Private Sub Decode_WindLayerBox(ByVal ws As WorldData.Weather.WeatherType)
@@ -862,20 +862,20 @@ Partial Public Class Wx_Config_Control
             newLayers(0).VariableTHigh = ws.Layers(0).VariableTHigh
             newLayers(0).VariableTLow = ws.Layers(0).VariableTLow
 
-            If yt.Layers IsNot Nothing Then
-                If yt.Layers.Length > 1 Then
-                    For i As Integer = 1 To yt.Layers.Length - 1
+            If existingWx.Layers IsNot Nothing Then
+                If existingWx.Layers.Length > 1 Then
+                    For i As Integer = 1 To existingWx.Layers.Length - 1
                         ReDim Preserve newLayers(i)
-                        newLayers(i).Dewpoint = yt.Layers(i).Dewpoint
-                        newLayers(i).SpeedKT = yt.Layers(i).SpeedKT
-                        newLayers(i).DirectionT = yt.Layers(i).DirectionT
-                        newLayers(i).GustingToKT = yt.Layers(i).GustingToKT
-                        newLayers(i).IsVariable = yt.Layers(i).IsVariable
-                        newLayers(i).Shear = yt.Layers(i).Shear
-                        newLayers(i).Temperature = yt.Layers(i).Temperature
-                        newLayers(i).Turbulence = yt.Layers(i).Turbulence
-                        newLayers(i).VariableTHigh = yt.Layers(i).VariableTHigh
-                        newLayers(i).VariableTLow = yt.Layers(i).VariableTLow
+                        newLayers(i).Dewpoint = existingWx.Layers(i).Dewpoint
+                        newLayers(i).SpeedKT = existingWx.Layers(i).SpeedKT
+                        newLayers(i).DirectionT = existingWx.Layers(i).DirectionT
+                        newLayers(i).GustingToKT = existingWx.Layers(i).GustingToKT
+                        newLayers(i).IsVariable = existingWx.Layers(i).IsVariable
+                        newLayers(i).Shear = existingWx.Layers(i).Shear
+                        newLayers(i).Temperature = existingWx.Layers(i).Temperature
+                        newLayers(i).Turbulence = existingWx.Layers(i).Turbulence
+                        newLayers(i).VariableTHigh = existingWx.Layers(i).VariableTHigh
+                        newLayers(i).VariableTLow = existingWx.Layers(i).VariableTLow
                     Next
                 End If
             End If
@@ -920,8 +920,8 @@ Partial Public Class Wx_Config_Control
             Update_WindLayer_BoxTable()
             ' Direction and speed are joined without a separator, e.g. 270 and 8 give "27008".
             surfaceWindGroup = (Convert_Direction(newLayers(0).DirectionT) + Convert_Speed(newLayers(0).SpeedKT))
-            yq = newLayers(0).Dewpoint
-            yp = newLayers(0).Temperature
+            surfaceDewpoint = newLayers(0).Dewpoint
+            surfaceTemperature = newLayers(0).Temperature
 
         End If
 
