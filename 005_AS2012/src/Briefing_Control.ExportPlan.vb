@@ -64,7 +64,7 @@ Partial Public Class Briefing_Control
             Dim tmpWtype As String = Nothing
             ' Route types 0 and 1 get the same type string; every other route type uses the
             ' waypoint's own wpType.
-            Select Case FP.Waypoints(i).wpRouteTye
+            Select Case FP.Waypoints(i).wpRouteType
                 Case 0                          ' Airport waypoint
                     tmpWtype = g.av(1018878764)
                 Case 1                          ' Navaid waypoint

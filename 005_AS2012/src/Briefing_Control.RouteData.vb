@@ -84,7 +84,7 @@ Partial Public Class Briefing_Control
                         ' The same filter appears in the wind and nav-log loops below. Keep all
                         ' three identical so the weather text, the wind average and the grid cover
                         ' the same points.
-                        If gg.Waypoints(Counter).ICAO IsNot Nothing And gg.Waypoints(Counter).wpRouteTye <> FlightPlan.WPRouteTypes.SUARTE_RNAV And gg.Waypoints(Counter).wpRouteTye <> FlightPlan.WPRouteTypes.AIRWAY Then
+                        If gg.Waypoints(Counter).ICAO IsNot Nothing And gg.Waypoints(Counter).wpRouteType <> FlightPlan.WPRouteTypes.SUARTE_RNAV And gg.Waypoints(Counter).wpRouteType <> FlightPlan.WPRouteTypes.AIRWAY Then
                             wps_With_WX += 1
                             FPEnRteMet = FPEnRteMet & gg.Waypoints(Counter).ICAO & " -------------------------------" & vbNewLine
 
@@ -236,7 +236,7 @@ Skip_Metar:
             If gg.Waypoints IsNot Nothing Then
                 If UBound(gg.Waypoints) > 1 Then
                     For Counter = 1 To UBound(gg.Waypoints) - 1
-                        If gg.Waypoints(Counter).ICAO IsNot Nothing And gg.Waypoints(Counter).wpRouteTye <> FlightPlan.WPRouteTypes.SUARTE_RNAV And gg.Waypoints(Counter).wpRouteTye <> FlightPlan.WPRouteTypes.AIRWAY Then
+                        If gg.Waypoints(Counter).ICAO IsNot Nothing And gg.Waypoints(Counter).wpRouteType <> FlightPlan.WPRouteTypes.SUARTE_RNAV And gg.Waypoints(Counter).wpRouteType <> FlightPlan.WPRouteTypes.AIRWAY Then
                             wx = GetInterpolatedWx(gg.Waypoints(Counter).DecLat, gg.Waypoints(Counter).DecLon, 0, False, Nothing, False, False, False)
                             Ucoord.Add(DirectionSpeed_to_UVector(wx.Layers(LayerNum).DirectionT, wx.Layers(LayerNum).SpeedKT))
                             Vcoord.Add(DirectionSpeed_to_VVector(wx.Layers(LayerNum).DirectionT, wx.Layers(LayerNum).SpeedKT))
@@ -401,7 +401,7 @@ Skip_Metar:
             If gg.Waypoints IsNot Nothing Then
                 If UBound(gg.Waypoints) > 1 Then
                     For Counter = 1 To UBound(gg.Waypoints) - 1
-                        If gg.Waypoints(Counter).ICAO IsNot Nothing And gg.Waypoints(Counter).wpRouteTye <> FlightPlan.WPRouteTypes.SUARTE_RNAV And gg.Waypoints(Counter).wpRouteTye <> FlightPlan.WPRouteTypes.AIRWAY Then
+                        If gg.Waypoints(Counter).ICAO IsNot Nothing And gg.Waypoints(Counter).wpRouteType <> FlightPlan.WPRouteTypes.SUARTE_RNAV And gg.Waypoints(Counter).wpRouteType <> FlightPlan.WPRouteTypes.AIRWAY Then
                             ReDim Preserve wp(UBound(wp) + 1)
                             wp(UBound(wp)).ID = gg.Waypoints(Counter).ICAO
                             wp(UBound(wp)).Lat = gg.Waypoints(Counter).DecLat

@@ -229,7 +229,7 @@ Partial Public Class Briefing_Control
                     Else
                         wpNewWaypoint.wpType = FlightPlan.WPTypes.NDB
                     End If
-                    wpNewWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.High_Airway
+                    wpNewWaypoint.wpRouteType = FlightPlan.WPRouteTypes.High_Airway
 
                 End If
 
@@ -238,7 +238,7 @@ Partial Public Class Briefing_Control
                 wpNewWaypoint.DecLon = newwp.Longitude
                 wpNewWaypoint.ICAO = newwp.ICAOID
                 wpNewWaypoint.wpType = FlightPlan.WPTypes.AIRPORT
-                wpNewWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.High_Airway
+                wpNewWaypoint.wpRouteType = FlightPlan.WPRouteTypes.High_Airway
             End If
 
             Insert_Waypoint(wpNewWaypoint, wIndex)

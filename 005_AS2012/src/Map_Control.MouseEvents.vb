@@ -418,7 +418,7 @@ Partial Public Class Map_Control
                     ' The counter advances for named waypoints too, so LOC numbers can skip.
                     FlightPlan.CustomWaypointCounter += 1
                     tWaypoint.wpElev = 0
-                    tWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Direct
+                    tWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Direct
                     tWaypoint.wpType = FlightPlan.WPTypes.IntCityROUTEWPT
                     plotinsertindex = waypointnumber
                     mBriefing.Insert_Waypoint(tWaypoint, waypointnumber, True)
@@ -430,7 +430,7 @@ Partial Public Class Map_Control
                     tWaypoint.ICAO = "LOC" & FlightPlan.CustomWaypointCounter.ToString("D03")
                     FlightPlan.CustomWaypointCounter += 1
                     tWaypoint.wpElev = 0
-                    tWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Direct
+                    tWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Direct
                     tWaypoint.wpType = FlightPlan.WPTypes.IntCityROUTEWPT
                     plotinsertindex = waypointnumber
                     mBriefing.Insert_Waypoint(tWaypoint, waypointnumber, True)
@@ -487,7 +487,7 @@ Partial Public Class Map_Control
                             tWaypoint.ICAO = lasthoveredid
                             FlightPlan.CustomWaypointCounter += 1
                             tWaypoint.wpElev = 0
-                            tWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Direct
+                            tWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Direct
                             tWaypoint.wpType = FlightPlan.WPTypes.IntCityROUTEWPT
                             plotinsertindex = insertndx
                             mBriefing.Insert_Waypoint(tWaypoint, insertndx, False)
@@ -497,7 +497,7 @@ Partial Public Class Map_Control
                             tWaypoint.ICAO = "LOC" & FlightPlan.CustomWaypointCounter.ToString("D03")
                             FlightPlan.CustomWaypointCounter += 1
                             tWaypoint.wpElev = 0
-                            tWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Direct
+                            tWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Direct
                             tWaypoint.wpType = FlightPlan.WPTypes.IntCityROUTEWPT
                             plotinsertindex = insertndx
                             mBriefing.Insert_Waypoint(tWaypoint, insertndx, False)

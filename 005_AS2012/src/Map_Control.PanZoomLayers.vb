@@ -76,7 +76,7 @@ Partial Public Class Map_Control
                     ' The counter advances even when the hovered airport ID is used as the name.
                     FlightPlan.CustomWaypointCounter += 1
                     wp.wpElev = 0.0!
-                    wp.wpRouteTye = FlightPlan.WPRouteTypes.Custom
+                    wp.wpRouteType = FlightPlan.WPRouteTypes.Custom
                     wp.wpType = FlightPlan.WPTypes.User
                     routemovedtoID = insloc
                     ASA_Data.mBriefing.Insert_Waypoint(wp, insloc, False) 'insert user wp here
@@ -88,7 +88,7 @@ Partial Public Class Map_Control
                     wp.ICAO = "!UW-" & FlightPlan.CustomWaypointCounter.ToString("000#")
                     FlightPlan.CustomWaypointCounter += 1
                     wp.wpElev = 0.0!
-                    wp.wpRouteTye = FlightPlan.WPRouteTypes.Custom
+                    wp.wpRouteType = FlightPlan.WPRouteTypes.Custom
                     wp.wpType = FlightPlan.WPTypes.User
                     routemovedtoID = insloc
                     ASA_Data.mBriefing.Insert_Waypoint(wp, insloc, False) 'insert user wp here

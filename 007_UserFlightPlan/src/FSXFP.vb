@@ -274,7 +274,7 @@ Public Class FSXFP
                 n += 1
                 ReDim Preserve pFlightPlan.Waypoints(n)
                 pWaypoint.wpType = FlightPlan.WPTypes.Airport
-                pWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Alternate
+                pWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Alternate
                 pWaypoint.ICAO = pAlt.AirportICAO
                 pWaypoint.Lat = pAlt.AirportDMSLat
                 pWaypoint.DecLat = pAlt.AirportDecimalLat
@@ -288,7 +288,7 @@ Public Class FSXFP
             ' the alternate.
             ReDim Preserve pFlightPlan.Waypoints(0)
             pWaypoint.wpType = FlightPlan.WPTypes.Airport
-            pWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Alternate
+            pWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Alternate
             pWaypoint.ICAO = pAlt.AirportICAO
             pWaypoint.Lat = pAlt.AirportDMSLat
             pWaypoint.DecLat = pAlt.AirportDecimalLat
@@ -323,12 +323,12 @@ Public Class FSXFP
             Select Case i
                 ' If this is the first record, set is as departure.
                 Case 0
-                    pWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Departure
+                    pWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Departure
                     ' If this is the last record, set as destination
                 Case WayptArray.Rows.Count - 1
-                    pWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Destination
+                    pWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Destination
                 Case Else
-                    pWaypoint.wpRouteTye = FlightPlan.WPRouteTypes.Enroute
+                    pWaypoint.wpRouteType = FlightPlan.WPRouteTypes.Enroute
             End Select
 
             Try

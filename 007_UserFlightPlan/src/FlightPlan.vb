@@ -62,7 +62,7 @@ Public Class FlightPlan
     Public Structure Waypoint
         Dim ICAO As String
         Dim wpType As WPTypes
-        Dim wpRouteTye As WPRouteTypes
+        Dim wpRouteType As WPRouteTypes
 
         Dim wpAirway As String
         Dim Lat As String

@@ -328,7 +328,7 @@ Public Class Fs9FlightPlanLoader
 
                         Case 6
                             ' Every waypoint read from the file is marked Enroute.
-                            strcWP.wpRouteTye = FlightPlan.WPRouteTypes.Enroute
+                            strcWP.wpRouteType = FlightPlan.WPRouteTypes.Enroute
                             strcWP.ICAO = s(0).Trim()
                             Select Case s(1).ToUpper().Trim()
                                 Case StringLookup.ao(-797036387)
@@ -367,7 +367,7 @@ Public Class Fs9FlightPlanLoader
                             strcWP.wpAirway = s(5).Trim()
 
                         Case Else
-                            strcWP.wpRouteTye = FlightPlan.WPRouteTypes.Enroute
+                            strcWP.wpRouteType = FlightPlan.WPRouteTypes.Enroute
                             strcWP.ICAO = s(3).Trim()
                             Select Case s(4).ToUpper().Trim()
                                 Case StringLookup.ao(-797036387)

@@ -227,7 +227,7 @@ Public Class Main_UI
             thisWPT.ICAO = currDepInfo.AirportICAO
             thisWPT.DecLat = currDepInfo.AirportDecimalLat
             thisWPT.DecLon = currDepInfo.AirportDecimalLon
-            thisWPT.wpRouteTye = FlightPlan.WPRouteTypes.Departure
+            thisWPT.wpRouteType = FlightPlan.WPRouteTypes.Departure
             thisWPT.wpType = depInfo.StationType
             ' Starts with a single slot for the departure; later waypoints are added by ReDim
             ' Preserve.
@@ -411,7 +411,7 @@ Public Class Main_UI
                                 thisWPT.ICAO = stnToAdd.Ident
                                 thisWPT.DecLat = stnToAdd.Lat
                                 thisWPT.DecLon = stnToAdd.Lon
-                                thisWPT.wpRouteTye = FlightPlan.WPRouteTypes.Enroute
+                                thisWPT.wpRouteType = FlightPlan.WPRouteTypes.Enroute
                                 'Resize the array and add the waypoint
                                 ReDim Preserve currFirstPlan.Waypoints(UBound(currFirstPlan.Waypoints) + 1)
                                 currFirstPlan.Waypoints(UBound(currFirstPlan.Waypoints)) = thisWPT
@@ -441,7 +441,7 @@ Public Class Main_UI
                                 thisWPT.ICAO = stnToAdd.Ident
                                 thisWPT.DecLat = stnToAdd.Lat
                                 thisWPT.DecLon = stnToAdd.Lon
-                                thisWPT.wpRouteTye = FlightPlan.WPRouteTypes.Enroute
+                                thisWPT.wpRouteType = FlightPlan.WPRouteTypes.Enroute
                                 'Resize the array and add the waypoint
                                 ReDim Preserve currFirstPlan.Waypoints(UBound(currFirstPlan.Waypoints) + 1)
                                 currFirstPlan.Waypoints(UBound(currFirstPlan.Waypoints)) = thisWPT
@@ -469,7 +469,7 @@ Public Class Main_UI
                 thisWPT.ICAO = currDestInfo.AirportICAO
                 thisWPT.DecLat = currDestInfo.AirportDecimalLat
                 thisWPT.DecLon = currDestInfo.AirportDecimalLon
-                thisWPT.wpRouteTye = FlightPlan.WPRouteTypes.Destination
+                thisWPT.wpRouteType = FlightPlan.WPRouteTypes.Destination
                 thisWPT.wpType = destInfo.StationType
                 ReDim Preserve currFirstPlan.Waypoints(UBound(currFirstPlan.Waypoints) + 1)
                 currFirstPlan.Waypoints(UBound(currFirstPlan.Waypoints)) = thisWPT
@@ -535,7 +535,7 @@ Public Class Main_UI
                 thisWPT.ICAO = currDepInfo.AirportICAO
                 thisWPT.DecLat = currDepInfo.AirportDecimalLat
                 thisWPT.DecLon = currDepInfo.AirportDecimalLon
-                thisWPT.wpRouteTye = FlightPlan.WPRouteTypes.Departure
+                thisWPT.wpRouteType = FlightPlan.WPRouteTypes.Departure
                 thisWPT.wpType = depInfo.StationType
                 ' Two slots: departure at index 0 and destination at index 1.
                 currFirstPlan.Waypoints = New FlightPlan.Waypoint(1) {}
@@ -553,7 +553,7 @@ Public Class Main_UI
                     thisWPT.ICAO = currDestInfo.AirportICAO
                     thisWPT.DecLat = currDestInfo.AirportDecimalLat
                     thisWPT.DecLon = currDestInfo.AirportDecimalLon
-                    thisWPT.wpRouteTye = FlightPlan.WPRouteTypes.Destination
+                    thisWPT.wpRouteType = FlightPlan.WPRouteTypes.Destination
                     thisWPT.wpType = destInfo.StationType
                     currFirstPlan.Waypoints(1) = thisWPT
                 End If

@@ -41,7 +41,7 @@ Public Class UserFlightPlanTests
         ' The route's waypoints in order, then the alternate appended after them.
         Assert.Equal({"KSEA", "OLM", "KPDX", "KSLE"}, plan.Waypoints.Select(Function(w) w.ICAO).ToArray())
         Assert.Equal({FlightPlan.WPRouteTypes.Departure, FlightPlan.WPRouteTypes.Enroute, FlightPlan.WPRouteTypes.Destination, FlightPlan.WPRouteTypes.Alternate},
-                     plan.Waypoints.Select(Function(w) w.wpRouteTye).ToArray())
+                     plan.Waypoints.Select(Function(w) w.wpRouteType).ToArray())
         Assert.Equal(FlightPlan.WPTypes.VOR, plan.Waypoints(1).wpType)
         Assert.Equal("V23", plan.Waypoints(1).wpAirway)
         Assert.Equal("W122° 54' 08.00""", plan.Waypoints(1).Lon)
