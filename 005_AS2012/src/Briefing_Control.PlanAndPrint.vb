@@ -425,7 +425,7 @@ Partial Public Class Briefing_Control
 
             ' Created after the grid job has printed, so the reader starts at the beginning of the
             ' current briefing text.
-            BriefingTextReader = New StringReader(Info_BriefingTextBox.Text)
+            streamToPrint = New StringReader(Info_BriefingTextBox.Text)
 
             PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Print Briefing Requested by user", "Briefing_Control", False, True)
 
@@ -443,7 +443,7 @@ Partial Public Class Briefing_Control
 
             PrintDataGridDocument.Print()
 
-            BriefingTextReader = New StringReader(Info_BriefingTextBox.Text)
+            streamToPrint = New StringReader(Info_BriefingTextBox.Text)
 
             ' Shares the grid document's settings so both documents go to the printer chosen once
             ' in the dialog.
