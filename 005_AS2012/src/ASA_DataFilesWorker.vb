@@ -1777,9 +1777,8 @@ Public Class ASA_DataFilesWorker
             sPath = sPathDir & "wxplatformmapping.gen_edit"
         End If
 
-        ' Dir returns an empty string when the folder does not exist. MkDir sits outside the Try,
-        ' so a failure here reaches the caller.
-        If Dir(sPathDir, vbDirectory) = String.Empty Then
+        ' MkDir sits outside the Try, so a failure here reaches the caller.
+        If Not Directory.Exists(sPathDir) Then
             MkDir(sPathDir)
         End If
 
@@ -1833,7 +1832,7 @@ Public Class ASA_DataFilesWorker
                 ASADirectory = ASARoot & "wxplatformmapping.gen_edit"
             End If
 
-            If Dir(ASARoot, vbDirectory) = String.Empty Then
+            If Not Directory.Exists(ASARoot) Then
                 MkDir(ASARoot)
             End If
 

@@ -124,10 +124,6 @@ Public Class DownloadJobsTests
     Public Sub ADisabledWeatherMappingEntryStaysDisabledThroughItsEditFile()
         Dim mapping = ASA_DataFilesWorker.wxMappingStructArray
         Try
-            ' the first save, before the program holds a mapping folder (the start makes it empty, and
-            ' the writer's Dir test takes an empty folder for a missing one)
-            Dim folder As String = ASA_Data.ASAAppData & "FlightSimX"
-            If Directory.Exists(folder) Then Directory.Delete(folder, True)
             ' as the Options panel's mapping editor saves it
             ASA_DataFilesWorker.wxMappingStructArray = {
                 New ASA_DataFilesWorker.wxMappingStruct With {.ICAOID = "KBOS", .Latitude = 42.3643F, .Longitude = -71.0052F, .ElevationM = 6, .Name = "BOSTON"},
