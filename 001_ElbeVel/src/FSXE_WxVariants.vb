@@ -96,7 +96,6 @@ Public Class FSXE_WxVariants
             End With
             'finally write to the xml file
             myWriter.Flush()
-            myWriter.Close()
         Catch exc As Exception
             ' Errors are only logged, not rethrown, so UpdateWxVariantsXml carries on, restores
             ' the previous catalogue from the copy and then deletes the copy. A missing Data
