@@ -142,8 +142,7 @@ Public Class ASA_FilesDB
                             Next lx
                         End If
                     Next i1
-                    ' Closing the writer flushes its buffered bytes to the file.
-                    fw.Close() : fs.Close()
+                    ' Leaving the Using blocks closes the writer, which flushes its buffered bytes to the file.
                     End Using
                     End Using
                     LogMessage(ASA_Data.ASAAppData, IIf(ASA_Data.fsVersion = "FS9", "FS9", "FSX") & " Has Been Updated With New ASA Mapping File", LogTypes.Critical, False, True)
@@ -280,7 +279,6 @@ Public Class ASA_FilesDB
                         Next lx
                     End If
                 Next i1
-                fw.Close() : fs.Close()
                 End Using
                 End Using
                 LogMessage(ASA_Data.ASAAppData, IIf(ASA_Data.fsVersion = "FS9", "FS9", "FSX") & " Database File Updated Successfully.", LogTypes.Critical, False, True)
