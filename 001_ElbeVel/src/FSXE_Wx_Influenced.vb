@@ -708,6 +708,10 @@ Imports System.Xml
         Dim i, mCount, weightedCount As Integer
         Dim percVal As Integer
 
+        ' Cleared first, so when no variant weighs more than 0 the array stays Nothing and the
+        ' pick is Default, not a name left from the previous texture.
+        mTextureVarWeightedArray = Nothing
+
         If mTextureVarArray IsNot Nothing Then
 
             For i = 0 To mTextureVarArray.Length - 1
@@ -747,7 +751,7 @@ Imports System.Xml
         'Now randomize the mTextureVarWeightedArray array
         'so the variations are no longer grouped in the order
         'they were added
-        shuffleWeightedArray()
+        If mTextureVarWeightedArray IsNot Nothing Then shuffleWeightedArray()
 
     End Sub
 

@@ -228,6 +228,39 @@ Public Class ThemeTests
     End Sub
 
     <Fact>
+    Public Sub Weather_Picks_Take_Default_Where_No_Variant_Is_Left_To_Weigh()
+        ' Calm, clear weather (every reading 0). Grey parking is rated 0 throughout, so it weighs
+        ' 100; every other variant keeps the starting rating of 5, which weighs 0.
+        FSXE_WxVariants.CreateWxVariantsXml()
+        FSXE_Wx_influenced_Props.TextureCategory = "Airports"
+        FSXE_Wx_influenced_Props.TextureType = "parking"
+        FSXE_Wx_influenced_Props.TextureVariant = "Grey"
+        FSXE_Wx_influenced_Props.CloudCover = 0
+        FSXE_Wx_influenced_Props.Visibility = 0
+        FSXE_Wx_influenced_Props.SurfaceWind = 0
+        FSXE_Wx_influenced_Props.AloftWind = 0
+        FSXE_Wx_influenced_Props.RainIntensity = 0
+        FSXE_Wx_influenced_Props.SnowIntensity = 0
+        FSXE_WxVariants.UpdateWxVariantsXml()
+        FSXE_Wx_influenced_Props.ASXCloudCover = 0
+        FSXE_Wx_influenced_Props.ASXVisibility = 0
+        FSXE_Wx_influenced_Props.ASXSurfaceWind = 0
+        FSXE_Wx_influenced_Props.ASXAloftWind = 0
+        FSXE_Wx_influenced_Props.ASXRainIntensity = 0
+        FSXE_Wx_influenced_Props.ASXSnowIntensity = 0
+        FSXE_Data_Class.bASXSkyScapeMode = False
+        RunClosingErrorBoxes(AddressOf FSXE_Wx_Influenced.InstallWxInfluenced)
+        Assert.Equal("Grey", FSXE_Texture_Set_Props.mParking)
+        ' Every other pick is Default, in its own texture's folder (Grey is a parking variant only).
+        For Each p In GetType(FSXE_Texture_Set_Props).GetProperties().Where(Function(n) n.PropertyType Is GetType(String) AndAlso Not n.Name.EndsWith("Path"))
+            Dim v = CStr(p.GetValue(Nothing, Nothing))
+            Dim folder = CStr(GetType(FSXE_Texture_Set_Props).GetProperty(p.Name & "Path").GetValue(Nothing, Nothing))
+            If p.Name <> "mParking" Then Assert.True(v = "Default", p.Name & " -> " & v)
+            Assert.True(Directory.Exists((folder & v).Replace("\", "/")), p.Name & " -> " & folder & v)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Rating_Boxes_Read_Text_That_Is_No_Number_As_Zero()
         Dim levels As Integer() = Nothing
         UiThread().Invoke(New Action(
