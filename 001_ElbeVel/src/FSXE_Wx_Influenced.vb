@@ -891,6 +891,10 @@ Imports System.Xml
     ''' </summary>
     Private Shared Sub popWxTextureArray(ByVal parentNode As String, ByVal textureName As String)
 
+        ' Cleared first, so a texture not found, or with every variant left out, has no variants
+        ' and its pick is Default, not one of the previous texture's variants.
+        mTextureVarArray = Nothing
+
         Dim XMLdoc As New XmlDocument
         ' With no resolver, DTDs and external entities in the XML are not fetched.
         XMLdoc.XmlResolver = Nothing

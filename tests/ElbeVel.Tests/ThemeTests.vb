@@ -249,6 +249,8 @@ Public Class ThemeTests
         FSXE_Wx_influenced_Props.ASXRainIntensity = 0
         FSXE_Wx_influenced_Props.ASXSnowIntensity = 0
         FSXE_Data_Class.bASXSkyScapeMode = False
+        ' The asphalt runway (picked next after parking) has its only variant prevented.
+        File.WriteAllText((FSXE_Data_Class.FSXEAppData & "\prevented.cfg").Replace("\", "/"), "Airports\runway12\Default" & vbCrLf)
         RunClosingErrorBoxes(AddressOf FSXE_Wx_Influenced.InstallWxInfluenced)
         Assert.Equal("Grey", FSXE_Texture_Set_Props.mParking)
         ' Every other pick is Default, in its own texture's folder (Grey is a parking variant only).
