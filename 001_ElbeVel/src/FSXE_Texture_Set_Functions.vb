@@ -205,10 +205,12 @@ Public Class FSXE_Texture_Set_Functions
     ''' result.
     ''' </summary>
     Public Shared Sub CopyTexturesToFSX_ThreadProc(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles InstallThread.DoWork
-        ' Shows the cumulus screenshot at progress 1 before any step reports; e is Nothing here.
+        ' Reports progress 1 before any step, so the progress handler shows the cumulus screenshot
+        ' on the UI thread, where a missing screenshot folder or unreadable image is passed over.
         ' The screenshot folders are named as the selector reads them (screenshots\small), which
         ' counts where names are case-sensitive.
-        UpdateMsgImage(FSXE_Texture_Set_Props.mCumulusPath & FSXE_Texture_Set_Props.mCumulus & "\screenshots\small", Nothing, "Initializing")
+        ssCurTexture = "Cumulus01.bmp"
+        InstallThread.ReportProgress(1)
         ' The screenshot schedule for the remaining steps counts from 0 in each run.
         othersscount = 0
         Threading.Thread.CurrentThread.Priority = Threading.ThreadPriority.Highest

@@ -108,6 +108,22 @@ Public Class ThemeTests
     End Sub
 
     <Fact>
+    Public Sub Install_Without_A_Cumulus_Screenshot_Still_Installs()
+        For Each p In GetType(FSXE_Install_Props).GetProperties()
+            p.SetValue(Nothing, False, Nothing)
+        Next
+        FSXE_Install_Props.InstallParking = True
+        FSXE_Texture_Set_Props.mParking = "Grey"
+        FSXE_Texture_Set_Functions.CreateNewSet("Mine", True)
+        FSXE_Data_Class.CurrSelName = "Mine"
+        Directory.Delete((FSXE_Data_Class.AppPath & "\Data\Clouds\cumulus\Default\screenshots").Replace("\", "/"), True)
+
+        Dim r = RunInstall()
+        Assert.True(r = "True", r)
+        Assert.Equal("Grey", File.ReadAllText(Sim("Texture\AirportParkingSpace.dds")))
+    End Sub
+
+    <Fact>
     Public Sub Install_Builds_Water_Waves_Through_ImageTool()
         ' The conversions use the host program's data folder for their temp files.
         Dim hostData As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DraroFen", "AS2012")
