@@ -354,7 +354,8 @@ Public Class FSXE_Texture_Set_Functions
         ' fResult receives the string "True" on success, or the error message text on failure.
         FSXE_Data_Class.fResult = tResult
         FSXE_Engine.InstallUnderway = False
-        ssimage.Dispose()
+        ' ssimage stays Nothing when no step drew a preview.
+        If Not ssimage Is Nothing Then ssimage.Dispose()
         ssimage = Nothing
     End Sub
     ''' <summary>

@@ -51,10 +51,17 @@ Public Class ThemeTests
         End SyncLock
     End Function
 
-    ''' <summary>Starts an install the way the Install button does and waits until it reports.</summary>
-    Private Shared Function RunInstall() As String
+    ''' <summary>
+    ''' Starts an install the way the Install button does and waits until it reports. A given
+    ''' afterStart runs on the message-loop thread right after the start, before the worker can report.
+    ''' </summary>
+    Private Shared Function RunInstall(Optional afterStart As Action = Nothing) As String
         FSXE_Data_Class.fResult = Nothing
-        UiThread().Invoke(New Action(AddressOf FSXE_Texture_Set_Functions.CopyTexturesToFSX))
+        UiThread().Invoke(New Action(
+            Sub()
+                FSXE_Texture_Set_Functions.CopyTexturesToFSX()
+                If afterStart IsNot Nothing Then afterStart()
+            End Sub))
         Dim until As Date = Now.AddSeconds(120)
         While FSXE_Data_Class.fResult Is Nothing And Now < until
             Threading.Thread.Sleep(20)
@@ -118,9 +125,15 @@ Public Class ThemeTests
         FSXE_Data_Class.CurrSelName = "Mine"
         Directory.Delete((FSXE_Data_Class.AppPath & "\Data\Clouds\cumulus\Default\screenshots").Replace("\", "/"), True)
 
-        Dim r = RunInstall()
+        ' A listener added after the library's own completed handler runs only if that one ends
+        ' without an error (Mono drops the error itself; Windows shows it as a crash).
+        Dim completed As Boolean = False
+        Dim r = RunInstall(Sub() AddHandler FSXE_Texture_Set_Functions.InstallThread.RunWorkerCompleted, Sub(s, a) completed = True)
         Assert.True(r = "True", r)
         Assert.Equal("Grey", File.ReadAllText(Sim("Texture\AirportParkingSpace.dds")))
+        ' no preview was drawn, and the completed handler still ends
+        UiThread().Invoke(New Action(Sub() Return))
+        Assert.True(completed)
     End Sub
 
     <Fact>
