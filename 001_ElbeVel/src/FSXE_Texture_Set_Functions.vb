@@ -352,6 +352,11 @@ Public Class FSXE_Texture_Set_Functions
             tMsgBox.Dispose()
         End If
         ' fResult receives the string "True" on success, or the error message text on failure.
+        ' A worker that threw outside its Try set neither tResult nor bInstallSet.
+        If Not e.Error Is Nothing Then
+            tResult = e.Error.Message
+            bInstallSet = False
+        End If
         FSXE_Data_Class.fResult = tResult
         FSXE_Engine.InstallUnderway = False
         ' ssimage stays Nothing when no step drew a preview.

@@ -137,6 +137,29 @@ Public Class ThemeTests
     End Sub
 
     <Fact>
+    Public Sub Install_That_Stops_Before_Its_Steps_Reports_The_Failure()
+        For Each p In GetType(FSXE_Install_Props).GetProperties()
+            p.SetValue(Nothing, False, Nothing)
+        Next
+        FSXE_Install_Props.InstallParking = True
+        FSXE_Texture_Set_Props.mParking = "Grey"
+        FSXE_Texture_Set_Functions.CreateNewSet("Mine", True)
+        FSXE_Data_Class.CurrSelName = "Mine"
+        Assert.Equal("True", RunInstall())
+        ' The install log cannot be written: a folder stands where the log file goes.
+        Dim log As String = (FSXE_Data_Class.FSXEAppData & "\InstallThemeLog.txt").Replace("\", "/")
+        File.Delete(log)
+        Directory.CreateDirectory(log)
+
+        Dim r = RunInstall()
+        Assert.False(r = "True", "the earlier install's result")
+        ' The set is loaded again, not queued for an install.
+        FSXE_Texture_Set_Props.mParking = "Default"
+        FSXE_Texture_Set_Functions.PopCurrSetDetails()
+        Assert.Equal("Grey", FSXE_Texture_Set_Props.mParking)
+    End Sub
+
+    <Fact>
     Public Sub Install_Builds_Water_Waves_Through_ImageTool()
         ' The conversions use the host program's data folder for their temp files.
         Dim hostData As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DraroFen", "AS2012")
