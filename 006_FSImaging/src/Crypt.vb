@@ -45,6 +45,11 @@ Public Class Crypt
                     bytes = decstream.Read(data, 0, buffer)
                     fs.Write(data, 0, CInt(bytes))
                 Loop While bytes >= 1
+            Catch
+                ' A corrupt or truncated packed file leaves no partial file under the plain name.
+                fs.Close()
+                IO.File.Delete(outfile)
+                Throw
             Finally
                 decstream.Close()
                 fs.Close()
@@ -54,6 +59,7 @@ Public Class Crypt
             If Crypt.logging = True Then LogMessage("FGX -> Native: " & file, "Crypt")
         Catch ex As Exception
             LogMessage("FGX -> Native: " & file & " Errors follow: " & ex.Message, "Crypt")
+            Throw
         End Try
     End Sub
 
@@ -103,8 +109,8 @@ Public Class Crypt
     End Sub
 
     ''' <summary>
-    ''' Unpacking returns the produced file's path, but packing returns the input path rather than
-    ''' the new "gfx" path.
+    ''' Unpacking returns the produced file's path, or the packed path when the unpacking fails, but
+    ''' packing returns the input path rather than the new "gfx" path.
     ''' </summary>
     Public Shared Function CryptFileProcess(ByVal procfile As String) As String
         Try

@@ -117,4 +117,24 @@ Public Class ImagingTests
         Assert.Equal(file, Crypt.CryptFileProcess(packed))
         Assert.Equal(data, System.IO.File.ReadAllBytes(file))
     End Sub
+
+    <Fact>
+    Public Sub Fsxgfx_Corrupt_Pack_Gives_No_Unpacked_File()
+        Dim file = Path.Combine(tempDir, "sky_day_1.bmp")
+        Dim data(50000) As Byte
+        Dim r As New Random(5)
+        r.NextBytes(data)
+        System.IO.File.WriteAllBytes(file, data)
+        Crypt.CryptFileProcess(file)
+        System.IO.File.Delete(file)
+        Dim packed = file & "gfx"
+        Dim bytes = System.IO.File.ReadAllBytes(packed)
+        For i = 30 To 199
+            bytes(i) = bytes(i) Xor CByte(&H5A)
+        Next
+        System.IO.File.WriteAllBytes(packed, bytes)
+        ' The failed unpack hands back the packed path and leaves no partial file under the plain name.
+        Assert.Equal(packed, Crypt.CryptFileProcess(packed))
+        Assert.False(System.IO.File.Exists(file))
+    End Sub
 End Class
