@@ -158,7 +158,8 @@ Public Class Fs9FlightPlanLoader
 
             ParseRouteData(saRoutes)
         Catch ex As System.Exception
-
+            ' A failed load leaves an empty record, not part of this plan.
+            strcFP = New FlightPlan.FPStruct()
             PeldaTo.HiFi_Logging.LogMessage(_appPath, ex.Message & StringLookup.ao(-797036247), StringLookup.ao(-797036195), False, True)
         End Try
     End Sub
@@ -323,7 +324,7 @@ Public Class Fs9FlightPlanLoader
                     ' Six fields are read as ICAO, type, latitude, longitude, elevation, airway.
                     ' Any other count uses the same fields shifted to indices 3 to 8, so a line
                     ' with fewer than nine fields throws, the error is logged by ExtractFP, and
-                    ' the waypoints already stored remain.
+                    ' the load gives an empty record.
                     Select Case x
 
                         Case 6
@@ -415,7 +416,7 @@ Public Class Fs9FlightPlanLoader
 
     ''' <summary>
     ''' Returns the record as Object, so callers must cast it back to FlightPlan.FPStruct; it
-    ''' reflects the most recent load, whether or not that load succeeded.
+    ''' reflects the most recent load, and is empty when that load failed.
     ''' </summary>
     Public Shared ReadOnly Property FlightPlanDataStruct() As Object
         Get

@@ -56,6 +56,21 @@ Public Class UserFlightPlanTests
     End Sub
 
     ''' <summary>
+    ''' An FS9 plan (marker line first; keys, separator and markers are the hidden-string tokens)
+    ''' whose cruise altitude is not a number: the failed load gives an empty plan, not part of one.
+    ''' </summary>
+    <Fact>
+    Public Sub Fs9PlanThatFailsToParseGivesAnEmptyPlan()
+        Dim plan As String = Path.Combine(tmp, "Fs9.pln")
+        Dim sep As String = StringLookup.ao(-797036165)
+        File.WriteAllLines(plan, {Crypto.Ver, StringLookup.ao(-797036094) & sep & "KBOS", StringLookup.ao(-797036539) & sep & "Boston",
+                                  StringLookup.ao(-797036034) & sep & "KJFK", StringLookup.ao(-797036102) & sep & "high"})
+        Dim got = FlightPlan.importFlightPlan(plan, tmp & Path.DirectorySeparatorChar)
+        Assert.Null(got.Departure.AirportICAO)
+        Assert.Null(got.Destination.AirportICAO)
+    End Sub
+
+    ''' <summary>
     ''' Two stations 360 nm apart on the equator with VORs at 120 and 240 nm: the VOR route runs
     ''' departure, both VORs, destination, in legs of 120 nm.
     ''' </summary>
