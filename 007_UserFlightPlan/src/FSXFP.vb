@@ -8,7 +8,7 @@ Public Class FSXFP
 #Region " Private Constants / Variables "
     ''' <summary>
     ''' This is one record shared by all callers. Each getFP call overwrites it, and a failed call
-    ''' can leave it partly filled.
+    ''' leaves it empty.
     ''' </summary>
     Private Shared pFlightPlan As FlightPlan.FPStruct  ' this is the structure that holds the flight plan data
     Private Shared pWaypoint As FlightPlan.Waypoint    ' this is the structure that holds the waypoint data
@@ -31,7 +31,7 @@ Public Class FSXFP
 
 #Region " Public Subs / Functions "
     ''' <summary>
-    ''' Errors are logged and not rethrown, so callers cannot tell a failed load from a good one.
+    ''' Errors are logged and not rethrown; a failed load leaves the record empty.
     ''' </summary>
     Public Shared Sub getFP(ByVal FlightPlanName As String, ByVal AppPath As String)
         Try
@@ -41,6 +41,8 @@ Public Class FSXFP
             'Once we get here, we have successfully loaded the flightplan.... 
         Catch ex As Exception
             'Handle the exception and log the error
+            ' A failed load leaves an empty record, not part of this plan or the previous one.
+            pFlightPlan = New FlightPlan.FPStruct()
             LogMessage(FSXFP.AppPath, ex.Message() & " -> getFP()", "FlightSimConnect", False, True)
         End Try
     End Sub

@@ -56,18 +56,26 @@ Public Class UserFlightPlanTests
     End Sub
 
     ''' <summary>
-    ''' An FS9 plan (marker line first; keys, separator and markers are the hidden-string tokens)
-    ''' whose cruise altitude is not a number: the failed load gives an empty plan, not part of one.
+    ''' A plan that fails to parse, after the sample plan was loaded, gives an empty plan, not part
+    ''' of it nor the sample's: an FS9 plan (marker line first; keys, separator and markers are the
+    ''' hidden-string tokens) whose cruise altitude is not a number, and the sample with a departure
+    ''' position that lacks its elevation.
     ''' </summary>
     <Fact>
-    Public Sub Fs9PlanThatFailsToParseGivesAnEmptyPlan()
+    Public Sub PlanThatFailsToParseGivesAnEmptyPlan()
+        Dim sample As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SamplePlan.pln")
         Dim plan As String = Path.Combine(tmp, "Fs9.pln")
         Dim sep As String = StringLookup.ao(-797036165)
         File.WriteAllLines(plan, {Crypto.Ver, StringLookup.ao(-797036094) & sep & "KBOS", StringLookup.ao(-797036539) & sep & "Boston",
                                   StringLookup.ao(-797036034) & sep & "KJFK", StringLookup.ao(-797036102) & sep & "high"})
-        Dim got = FlightPlan.importFlightPlan(plan, tmp & Path.DirectorySeparatorChar)
-        Assert.Null(got.Departure.AirportICAO)
-        Assert.Null(got.Destination.AirportICAO)
+        Dim broken As String = Path.Combine(tmp, "Broken.pln")
+        File.WriteAllText(broken, File.ReadAllText(sample).Replace("<DepartAirport_ID>KSEA", "<DepartAirport_ID>KBFI").Replace("W122° 18' 33.00"",+000433.00</DepartLLA>", "W122° 18' 33.00""</DepartLLA>"))
+        For Each failing In {plan, broken}
+            Assert.Equal("KSEA", FlightPlan.importFlightPlan(sample, tmp & Path.DirectorySeparatorChar).Departure.AirportICAO)
+            Dim got = FlightPlan.importFlightPlan(failing, tmp & Path.DirectorySeparatorChar)
+            Assert.Null(got.Departure.AirportICAO)
+            Assert.Null(got.Destination.AirportICAO)
+        Next
     End Sub
 
     ''' <summary>
