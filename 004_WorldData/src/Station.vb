@@ -81,9 +81,10 @@ Public Class Station
     Public Shared LastUpdate As New Date, airportdatafolder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Datafiles") & IO.Path.DirectorySeparatorChar
     ''' <summary>
     ''' Maps an ID to one of 147 buckets, numbered 0 to 146, by its leading characters. Nothing or a
-    ''' one-character ID goes to 0. A first letter A-M maps to 1-13, and O and Q-U map to 51 and
-    ''' 89-93. Lowercase b-p maps to 131-145, and any other first character maps to 146. For
-    ''' example, "KJFK" gives 11.
+    ''' one-character ID goes to 0. A first letter A-J, L and M maps to 1-10, 12 and 13 (lowercase a
+    ''' to 11), and O and Q-U map to 51 and 89-93; N, P and K are split by the second character into
+    ''' 14-50, 52-88 and 94-130. Lowercase b-p maps to 131-145, and any other first character maps
+    ''' to 146. For example, "KJFK" gives 102.
     ''' </summary>
     Public Shared Function GetIndexBasedonICAOID(ByVal stationID As String) As Integer
         If stationID Is Nothing Then
