@@ -9,7 +9,7 @@ Public Class ASA_Avionics
         InitializeComponent()
     End Sub
 
-    Private Sub ASA_Avionics_OffsetBroadcast(ByVal LSVar As Long, ByVal ASAPrms As OffsetBroadcastData, ByVal bBase2 As Boolean) Handles Me.OffsetBroadcast
+    Private Sub ASA_Avionics_OffsetBroadcast(ByVal LSVar As Long, ByVal ASAPrms As OffsetBroadcastData, ByVal bBase2 As Boolean) Handles MyBase.OffsetBroadcast
         RaiseEvent OffsetBroadcast(LSVar, ASAPrms, bBase2)
     End Sub
 End Class
