@@ -633,43 +633,42 @@ Public Class ASA_Engine
             End If
         Loop
         LogMessage(ASA_Data.ASAAppData, "Completed Shutting Down Threads..", , False)
-        ' After the timeout every listed thread is aborted. IsAlive is read before the Nothing
-        ' test, so each of these fields must be non-Nothing on this path.
+        ' After the timeout every listed thread that is set is aborted and its field cleared.
         If shutdownT = False Then
             LogMessage(ASA_Data.ASAAppData, "With Errors Terminating Threads", , False)
-            If wxt.IsAlive = True Then wxt.Abort()
+            If Not wxt Is Nothing AndAlso wxt.IsAlive = True Then wxt.Abort()
             If Not wxt Is Nothing Then wxt = Nothing
-            If syt.IsAlive = True Then syt.Abort()
+            If Not syt Is Nothing AndAlso syt.IsAlive = True Then syt.Abort()
             If Not syt Is Nothing Then syt = Nothing
 
-            If dlt.IsAlive = True Then dlt.Abort()
+            If Not dlt Is Nothing AndAlso dlt.IsAlive = True Then dlt.Abort()
             If Not dlt Is Nothing Then dlt = Nothing
 
-            If dlw.IsAlive = True Then dlw.Abort()
+            If Not dlw Is Nothing AndAlso dlw.IsAlive = True Then dlw.Abort()
             If Not dlw Is Nothing Then dlw = Nothing
 
-            If syn.IsAlive = True Then syn.Abort()
+            If Not syn Is Nothing AndAlso syn.IsAlive = True Then syn.Abort()
             If Not syn Is Nothing Then syn = Nothing
 
-            If voc.IsAlive = True Then voc.Abort()
+            If Not voc Is Nothing AndAlso voc.IsAlive = True Then voc.Abort()
             If Not voc Is Nothing Then voc = Nothing
 
-            If gst.IsAlive = True Then gst.Abort()
+            If Not gst Is Nothing AndAlso gst.IsAlive = True Then gst.Abort()
             If Not gst Is Nothing Then gst = Nothing
 
-            If tft.IsAlive = True Then tft.Abort()
+            If Not tft Is Nothing AndAlso tft.IsAlive = True Then tft.Abort()
             If Not tft Is Nothing Then tft = Nothing
 
-            If wts.IsAlive = True Then wts.Abort()
+            If Not wts Is Nothing AndAlso wts.IsAlive = True Then wts.Abort()
             If Not wts Is Nothing Then wts = Nothing
 
-            If imt.IsAlive = True Then imt.Abort()
+            If Not imt Is Nothing AndAlso imt.IsAlive = True Then imt.Abort()
             If Not imt Is Nothing Then imt = Nothing
 
-            If omt.IsAlive = True Then omt.Abort()
+            If Not omt Is Nothing AndAlso omt.IsAlive = True Then omt.Abort()
             If Not omt Is Nothing Then omt = Nothing
 
-            If scq.IsAlive = True Then scq.Abort()
+            If Not scq Is Nothing AndAlso scq.IsAlive = True Then scq.Abort()
             If Not scq Is Nothing Then scq = Nothing
         End If
         LogMessage(ASA_Data.ASAAppData, "Closing simulator application", , False)

@@ -423,6 +423,27 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Shutdown_AWorkerStillRunningAfterTheWait_IsStopped_AndTheConfigurationIsSaved()
+        ' The weather engine thread clears the other workers' fields as it stops (syt here), but
+        ' has not ended within the shutdown's wait of about 30 s.
+        Dim stuck As New Threading.Thread(Sub() Threading.Thread.Sleep(120000)) With {.IsBackground = True}
+        stuck.Start()
+        ASA_Threading.wxt = stuck
+        ASA_Threading.syt = Nothing
+        Dim config = Path.Combine(tmp, "ASA.xmlcfg")
+        If File.Exists(config) Then File.Delete(config)
+        ASA_Data.ASA_ShuttingDown = True
+        Try
+            ASA_Engine.CleanUp()
+        Finally
+            ASA_Data.ASA_ShuttingDown = False
+            ASA_Data.ForceShutDown = False
+        End Try
+        Assert.True(stuck.Join(10000), "the worker still runs")
+        Assert.Contains("Last_OptionsFileChoice = PanelTests", File.ReadAllText(config))
+    End Sub
+
+    <Fact>
     Public Sub Options_SaveKeepsThePageValues_CancelDropsAnUnsavedChange()
         ASA_Data.mMainUI = New Main_UI()
         Using opt As New Options_Control()
