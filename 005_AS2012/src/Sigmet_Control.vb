@@ -48,12 +48,15 @@ Public Class Sigmet_Control
             For Each mMetSig In ASA_Air_and_Sigmets.MetsList
                 Dim TimeIS As String = mMetSig.IssuedTime.ToString & "Z"
                 Dim ValidUntilS As String = mMetSig.ValidUntilTime.ToString & "Z"
-                Dim boundaryString As String = Nothing
-                For Each mBound In mMetSig.Boundaries
-                    ' Each vertex is written with two decimals, so 47.5 shows as "47.50".
-                    boundaryString &= ",(" & mBound.RefString & " " & mBound.Latitude.ToString("###0.00") & " " & mBound.Longitude.ToString("###0.00") & ")"
-                Next
-                boundaryString = boundaryString.Substring(1)
+                ' A SIGMET whose area the download could not read has no vertices and an empty position.
+                Dim boundaryString As String = String.Empty
+                If Not mMetSig.Boundaries Is Nothing Then
+                    For Each mBound In mMetSig.Boundaries
+                        ' Each vertex is written with two decimals, so 47.5 shows as "47.50".
+                        boundaryString &= ",(" & mBound.RefString & " " & mBound.Latitude.ToString("###0.00") & " " & mBound.Longitude.ToString("###0.00") & ")"
+                    Next
+                    boundaryString = boundaryString.Substring(1)
+                End If
                 DataGridView1.Rows.Add(mMetSig.MetName, mMetSig.MetText, boundaryString, TimeIS, ValidUntilS)
             Next
         End If
@@ -88,7 +91,8 @@ Public Class Sigmet_Control
     End Sub
 
     ''' <summary>
-    ''' Averages the stored vertices. For example, (10,20) and (12,24) give the centre (11,22).
+    ''' Averages the stored vertices. For example, (10,20) and (12,24) give the centre (11,22). With
+    ''' none stored, refLat and refLong are left as they are.
     ''' </summary>
     Private Sub GetIndicaterCoords(ByRef refLat As Single, ByRef refLong As Single)
         Dim refLatF As Single
@@ -98,9 +102,9 @@ Public Class Sigmet_Control
                 refLatF += Distarray(X).Latitude
                 refLonF += Distarray(X).Longitude
             Next
+            refLat = refLatF / Distarray.Length
+            refLong = refLonF / Distarray.Length
         End If
-        refLat = refLatF / Distarray.Length
-        refLong = refLonF / Distarray.Length
     End Sub
 
     ''' <summary>

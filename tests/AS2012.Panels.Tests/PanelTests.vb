@@ -389,6 +389,35 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub Sigmet_ASigmetWhoseAreaTheDownloadCouldNotRead_IsListed_AndItsRowOpensTheMap()
+        ' The download leaves Boundaries unset when no reference point of the area can be read (an empty polygon).
+        Dim met As New ASA_Air_and_Sigmets.MetsStruct With {.MetName = "SIGMET KILO 2", .MetText = "EMBD TS OBS",
+            .IssuedTime = #4/13/2026 8:45:00 AM#, .ValidUntilTime = #4/13/2026 3:00:00 PM#}
+        ASA_Air_and_Sigmets.MetsList = {met}
+        Try
+            Using panel As New Sigmet_Control()
+                panel.PopulateDataGrid()
+                Dim sig = Ctl(Of DataGridView)(panel, "DataGridView1")
+                Assert.Equal(1, sig.Rows.Count)
+                Assert.Equal("SIGMET KILO 2", sig.Rows(0).Cells("Name").Value)
+                Assert.Equal("", sig.Rows(0).Cells("Position").Value)
+                ASA_Data.mMainUI = New Main_UI()
+                ASA_Data.ASAMapImage = New ASA_Imagery()
+                ASA_Data.mMap = New Map_Control()
+                ElbeVel.FSXE_Engine.mainForm = New ElbeVel.frmMain()
+                sig.CurrentCell = sig.Rows(0).Cells("Name")
+                Run(panel, "DataGridView1_CellContentDoubleClick", sig, New DataGridViewCellEventArgs(0, 0))
+                Assert.True(ASA_Data.mMap.btn_Load_Map.Checked)
+            End Using
+        Finally
+            If ASA_Data.mMap IsNot Nothing Then ASA_Data.mMap.Dispose() : ASA_Data.mMap = Nothing
+            If ElbeVel.FSXE_Engine.mainForm IsNot Nothing Then ElbeVel.FSXE_Engine.mainForm.Dispose() : ElbeVel.FSXE_Engine.mainForm = Nothing
+            If ASA_Data.mMainUI IsNot Nothing Then ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
+            ASA_Air_and_Sigmets.MetsList = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Capture_TreeGroupsTheCapturesByWeatherInfluence_AndASelectedCaptureCanBeInstalled()
         ' The weather-influence groups and a snapshot library of two captures, both linked to the rain group.
         File.WriteAllLines(Path.Combine(tmp, "myWxInflList.txt"), {"Sunny", "Rainy Season"})
