@@ -23,12 +23,12 @@ Public Class ASA_Hurricanes
     Public Shared hurricanecounter As Integer = 0
 
     ''' <summary>
-    ''' Only codes that are exactly four characters and begin with WEHR or WWHR are examined; every
-    ''' other code returns False.
+    ''' Only codes that begin with WEHR or WWHR are examined; every other code returns False. A
+    ''' storm's centre (WEHR and its index) is the eye.
     ''' </summary>
     Public Shared Function isclosetoeye(ByVal icaoid As String) As Boolean
         'Only supports E and W hurricanes..not tracking a hurricane in Indian Ocean or South Pacific
-        If icaoid.Length = 4 And (icaoid.StartsWith("WEHR") Or icaoid.StartsWith("WWHR")) Then
+        If icaoid.Length >= 4 And (icaoid.StartsWith("WEHR") Or icaoid.StartsWith("WWHR")) Then
             ' Substring(2, 2) below reads the third and fourth characters of the code.
             If icaoid.StartsWith("WEHR") Then
                 Return True

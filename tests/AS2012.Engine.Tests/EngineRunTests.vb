@@ -79,6 +79,13 @@ Public Class EngineRunTests
         Assert.All(ring.lon, Sub(lon) Assert.False(Single.IsNaN(lon)))
     End Sub
 
+    <Fact>
+    Public Sub AHurricanesCentreStationIsTheEye()
+        ' the centre Generate_Hurricane registers ("WEHR" and the storm's index): the simulator gets its eye clear
+        Assert.True(ASA_Hurricanes.isclosetoeye("WEHR" & 0.ToString("X")))
+        Assert.True(ASA_Hurricanes.isclosetoeye("WEHR" & 12.ToString("X")))
+    End Sub
+
     Private Shared Function SyncLockedKeys() As String()
         SyncLock DraroFenSimConnect1.FlightSimulator.Lock
             Return DraroFenSimConnect1.FlightSimulator.Weather.Keys.Where(Function(k) k <> "GLOB").ToArray()
