@@ -688,7 +688,7 @@ Public Class Main_UI
                                 dt = DateTime.Parse(yr.ToString(SHORT_YR_FMT) & FWD_SLASH_DELIM & mnt.ToString("00") & FWD_SLASH_DELIM & dy.ToString("00") & SPACE_DELIM & sec.ToString("00") & COLON_DELIM & hrctr.ToString("00") & COLON_DELIM & min.ToString)
                                 '   FSX intial value set to 5:2006, set to same as now
                                 If dt < #1/1/2006# Then
-                                    dt = DateTime.Parse("00" & COLON_DELIM & sec.ToString("00") & COLON_DELIM & hrctr.ToString("00") & COLON_DELIM & min.ToString)
+                                    dt = DateTime.Parse(sec.ToString("00") & COLON_DELIM & hrctr.ToString("00") & COLON_DELIM & min.ToString)
                                     If opt_SyncSimTime.Checked Then
                                         ' ShowDialog pumps messages, so Timer1 keeps ticking while
                                         ' the dialog is open. Stopping it prevents a second tick
