@@ -766,22 +766,22 @@ Public Class ASA_Imagery
                     If OutT.Items(UBound(OutT.Items)).StretchDist Is Nothing Then ReDim OutT.Items(UBound(OutT.Items)).StretchDist(0) Else ReDim Preserve OutT.Items(UBound(OutT.Items)).StretchDist(UBound(OutT.Items(UBound(OutT.Items)).StretchDist) + 1)
                     OutT.Items(UBound(OutT.Items)).cplace = UBound(OutT.Items(UBound(OutT.Items)).Stretch)
                     ' Thunderstorms take precedence. Otherwise a base at or above 20000 ft gives
-                    ' index 0 whatever the coverage. Coverage 0 or above 8 matches no case and
+                    ' index 3 whatever the coverage. Coverage 0 or above 8 matches no case and
                     ' leaves the new slot at 0.
                     If tempWx.ThunderStorms Then 'add thunderstorms
-                        OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 4
-                    ElseIf MaxBase >= 20000 Then
                         OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 0
+                    ElseIf MaxBase >= 20000 Then
+                        OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 3
                     Else
                         Select Case MaxCoverage
                             Case 1, 2
-                                OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 0
-                            Case 3, 4
-                                OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 1
-                            Case 5, 6, 7
-                                OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 2
-                            Case 8
                                 OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 3
+                            Case 3, 4
+                                OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 4
+                            Case 5, 6, 7
+                                OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 5
+                            Case 8
+                                OutT.Items(UBound(OutT.Items)).MultiImageIndex(UBound(OutT.Items(UBound(OutT.Items)).MultiImageIndex)) = 6
                         End Select
                     End If
                 End If
