@@ -54,7 +54,7 @@ Partial Public Class Wx_Config_Control
 
     ''' <summary>
     ''' Builds one group per layer: coverage, height in hundreds of feet, then " CB" when the type
-    ''' converts to "CB". Each group ends with a space.
+    ''' is cumulonimbus. Each group ends with a space.
     ''' </summary>
     Private Function Generate_Clouds() As String
 
@@ -66,7 +66,7 @@ Partial Public Class Wx_Config_Control
 
                 sClouds += UCase(Convert_CloudsCoverage(existingWx.Clouds(i).Coverage))
                 sClouds += Convert_CloudsAlt(existingWx.Clouds(i).BaseAltitudeFT.ToString)
-                If Convert_CloudsType(existingWx.Clouds(i).TypeCloud) = "CB" Then
+                If existingWx.Clouds(i).TypeCloud = WorldData.Weather.CloudTypes.ctCumulonimbus Then
                     sClouds += (" CB")
                 End If
                 sClouds += " "
