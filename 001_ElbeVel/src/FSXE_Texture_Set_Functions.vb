@@ -205,12 +205,6 @@ Public Class FSXE_Texture_Set_Functions
     ''' result.
     ''' </summary>
     Public Shared Sub CopyTexturesToFSX_ThreadProc(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles InstallThread.DoWork
-        ' Reports progress 1 before any step, so the progress handler shows the cumulus screenshot
-        ' on the UI thread, where a missing screenshot folder or unreadable image is passed over.
-        ' The screenshot folders are named as the selector reads them (screenshots\small), which
-        ' counts where names are case-sensitive.
-        ssCurTexture = "Cumulus01.bmp"
-        InstallThread.ReportProgress(1)
         ' The screenshot schedule for the remaining steps counts from 0 in each run.
         othersscount = 0
         Threading.Thread.CurrentThread.Priority = Threading.ThreadPriority.Highest
@@ -221,6 +215,9 @@ Public Class FSXE_Texture_Set_Functions
         ' appears in the "Install Failed at" log line. The names below must match the cases in
         ' ShowShotDuringInstall.
         ssCurTexture = "Cumulus01.bmp"
+        ' Progress 1 before any step: the progress handler shows the cumulus screenshot on the UI
+        ' thread, where a missing screenshot folder or unreadable image is passed over.
+        InstallThread.ReportProgress(1)
         If FSXE_Install_Props.InstallClouds3D = True Then
             CreateCumulus_01_From_Tiles(InstallThread)
         End If
