@@ -114,8 +114,8 @@ Public Class ThemeTests
         Assert.Contains("Theme Mine installed successfully", File.ReadAllText((FSXE_Data_Class.FSXEAppData & "\InstallThemeLog.txt").Replace("\", "/")))
     End Sub
 
-    <Fact>
-    Public Sub Install_Without_A_Cumulus_Screenshot_Still_Installs()
+    ''' <summary>Creates and selects the theme "Mine", which installs only its Grey parking.</summary>
+    Private Shared Sub SelectNewParkingOnlySet()
         For Each p In GetType(FSXE_Install_Props).GetProperties()
             p.SetValue(Nothing, False, Nothing)
         Next
@@ -123,6 +123,11 @@ Public Class ThemeTests
         FSXE_Texture_Set_Props.mParking = "Grey"
         FSXE_Texture_Set_Functions.CreateNewSet("Mine", True)
         FSXE_Data_Class.CurrSelName = "Mine"
+    End Sub
+
+    <Fact>
+    Public Sub Install_Without_A_Cumulus_Screenshot_Still_Installs()
+        SelectNewParkingOnlySet()
         Directory.Delete((FSXE_Data_Class.AppPath & "\Data\Clouds\cumulus\Default\screenshots").Replace("\", "/"), True)
 
         ' A listener added after the library's own completed handler runs only if that one ends
@@ -138,13 +143,7 @@ Public Class ThemeTests
 
     <Fact>
     Public Sub Install_That_Stops_Before_Its_Steps_Reports_The_Failure()
-        For Each p In GetType(FSXE_Install_Props).GetProperties()
-            p.SetValue(Nothing, False, Nothing)
-        Next
-        FSXE_Install_Props.InstallParking = True
-        FSXE_Texture_Set_Props.mParking = "Grey"
-        FSXE_Texture_Set_Functions.CreateNewSet("Mine", True)
-        FSXE_Data_Class.CurrSelName = "Mine"
+        SelectNewParkingOnlySet()
         Assert.Equal("True", RunInstall())
         ' The install log cannot be written: a folder stands where the log file goes.
         Dim log As String = (FSXE_Data_Class.FSXEAppData & "\InstallThemeLog.txt").Replace("\", "/")
