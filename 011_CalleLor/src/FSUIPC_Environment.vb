@@ -452,9 +452,8 @@ Public Class FSUIPC_Environment
             If Not mFSUIPCFunctions Is Nothing Then
                 dwResult = mFSUIPCFunctions.FSUIPC_Get(offsetValues(3), mGroundAltitude)
                 ' Ground height in metres is converted to feet and subtracted from this cycle's
-                ' altitude. CShort throws outside -32768 to 32767, which lands in the Catch.
-                ' Example: altitude 3280.84 and 100 give 2952.756, stored as 2953.
-                If dwResult = True Then mStruct5.altitudeAboveGround = CShort(mStruct5.altitude - mGroundAltitude * 3.28084)
+                ' altitude. Example: altitude 3280.84 and 100 give 2952.756, stored as 2953.
+                If dwResult = True Then mStruct5.altitudeAboveGround = CInt(mStruct5.altitude - mGroundAltitude * 3.28084)
                 mStatus = lpNdx
             End If
         Catch ex As System.Exception

@@ -221,7 +221,7 @@ Public Class FSUIPC_Structs
         Dim latitude As Double
         Dim longitude As Double
         Dim altitude As Double
-        Dim altitudeAboveGround As Short
+        Dim altitudeAboveGround As Integer
         Dim heading As Single
         Dim pitch As Single
         Dim bank As Single

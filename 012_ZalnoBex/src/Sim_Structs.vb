@@ -10,7 +10,7 @@ Public Class Sim_Structs
         Dim latitude As Double
         Dim longitude As Double
         Dim altitude As Double
-        Dim altitudeAboveGround As Short
+        Dim altitudeAboveGround As Integer
         Dim heading As Single
         Dim pitch As Single
         Dim bank As Single

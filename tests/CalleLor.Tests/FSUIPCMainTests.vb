@@ -140,6 +140,17 @@ Public Class FSUIPCMainTests
     End Sub
 
     <Fact>
+    Public Sub Receive_HeightAboveGroundOver32767Feet_IsReported()
+        Poke(&H570, BitConverter.GetBytes(CLng(12000.0 * 65536.0 * 65536.0)))
+        Poke(&HB4C, BitConverter.GetBytes(CShort(100)))
+        Dim env As New FSUIPC_Structs.Struct5
+        AddHandler main.sendEnvironmentData, Sub(v) env = v
+        Assert.True(Connected())
+        main.Receive()
+        Assert.Equal(39042, env.altitudeAboveGround) ' (12000 - 100) m in feet
+    End Sub
+
+    <Fact>
     Public Sub NoSimulator_OpenFailsWithCode2_AndConnectReportsDown()
         Environment.SetEnvironmentVariable("FSUIPC_STANDIN_NOSIM", "1")
         Dim code As Integer = -1
