@@ -143,7 +143,14 @@ Public Class Input
             Return returnbitmap
         End If
         If sourcefile.ToUpper.Contains(".TGA") Then
-            Dim tempbitmap As New Bitmap(FilePath.Local(sourcefile))
+            ' GDI+ has no Targa decoder, so Pfim decodes the file into rows top first, 4-byte aligned
+            ' like a bitmap's, of BGR or BGRA bytes, copied here into a bitmap of that format.
+            ' Only 24- and 32-bit results are read.
+            Dim tga As Pfim.IImage = Pfim.Pfim.FromFile(FilePath.Local(sourcefile))
+            Dim tempbitmap As New Bitmap(tga.Width, tga.Height, If(tga.Format = Pfim.ImageFormat.Rgba32, Imaging.PixelFormat.Format32bppArgb, If(tga.Format = Pfim.ImageFormat.Rgb24, Imaging.PixelFormat.Format24bppRgb, Imaging.PixelFormat.Undefined)))
+            Dim bits As Imaging.BitmapData = tempbitmap.LockBits(New Rectangle(0, 0, tga.Width, tga.Height), Imaging.ImageLockMode.WriteOnly, tempbitmap.PixelFormat)
+            Runtime.InteropServices.Marshal.Copy(tga.Data, 0, bits.Scan0, tga.DataLen)
+            tempbitmap.UnlockBits(bits) : tga.Dispose()
             ' The result is 16-bit 5-6-5 with no alpha channel.
             Dim returnbitmap As New Bitmap(tempbitmap.Width, tempbitmap.Height, Imaging.PixelFormat.Format16bppRgb565)
             Dim color_graphics As Drawing.Graphics = Drawing.Graphics.FromImage(returnbitmap)
