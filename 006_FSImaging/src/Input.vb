@@ -151,8 +151,7 @@ Public Class Input
             Dim bits As Imaging.BitmapData = tempbitmap.LockBits(New Rectangle(0, 0, tga.Width, tga.Height), Imaging.ImageLockMode.WriteOnly, tempbitmap.PixelFormat)
             Runtime.InteropServices.Marshal.Copy(tga.Data, 0, bits.Scan0, tga.DataLen)
             tempbitmap.UnlockBits(bits) : tga.Dispose()
-            ' The result is 16-bit 5-6-5 with no alpha channel.
-            Dim returnbitmap As New Bitmap(tempbitmap.Width, tempbitmap.Height, Imaging.PixelFormat.Format16bppRgb565)
+            Dim returnbitmap As New Bitmap(tempbitmap.Width, tempbitmap.Height, Imaging.PixelFormat.Format32bppArgb)
             Dim color_graphics As Drawing.Graphics = Drawing.Graphics.FromImage(returnbitmap)
             color_graphics.DrawImage(tempbitmap, 0, 0, tempbitmap.Width, tempbitmap.Height)
             color_graphics.Dispose() : color_graphics = Nothing

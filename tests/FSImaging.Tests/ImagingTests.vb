@@ -137,4 +137,16 @@ Public Class ImagingTests
         Assert.Equal(packed, Crypt.CryptFileProcess(packed))
         Assert.False(System.IO.File.Exists(file))
     End Sub
+
+    <Fact>
+    Public Sub Targa_Rle_Source_Is_Read()
+        ' 2x2 run-length 24-bit, bottom row first: a run of two blue, then two raw pixels (red, green).
+        Dim file = Path.Combine(tempDir, "water.tga")
+        System.IO.File.WriteAllBytes(file, New Byte() {0, 0, 10, 0, 0, 0, 0, 0, 0, 0, 0, 0, 2, 0, 2, 0, 24, 0,
+            &H81, 255, 0, 0, &H1, 0, 0, 255, 0, 255, 0})
+        Dim bmp = Input.ImageTool_Read_DXT1_or_32(file, "")
+        Assert.Equal(Color.FromArgb(0, 0, 255).ToArgb(), bmp.GetPixel(1, 1).ToArgb())
+        Assert.Equal(Color.FromArgb(255, 0, 0).ToArgb(), bmp.GetPixel(0, 0).ToArgb())
+        Assert.Equal(Color.FromArgb(0, 255, 0).ToArgb(), bmp.GetPixel(1, 0).ToArgb())
+    End Sub
 End Class
