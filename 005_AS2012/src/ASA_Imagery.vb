@@ -392,6 +392,7 @@ Public Class ASA_Imagery
                                             End If
                                         End If
                                         thisG.DrawImage(thisImage2, New RectangleF(newX - srcTargTS.Width / 2, newY - srcTargTS.Height / 2, srcTargTS.Width, srcTargTS.Height))
+                                        thisImage2.Dispose()
                                     End If
                                 End If
                             End If
@@ -426,7 +427,9 @@ Public Class ASA_Imagery
                     Else
                         If Not inDT.Image Is Nothing Then
                             If inDT.TypeTag = TagTypeList.WindTarget And Toggle_Winds Then
-                                thisG.DrawImage(Free_Rotate(inDT.Image, inDT.Items(i).ForceRotate), New RectangleF(newX - inDT.Image.Width / 2, newY - inDT.Image.Height / 2, inDT.Image.Width, inDT.Image.Height))
+                                Dim windRot As Bitmap = Free_Rotate(inDT.Image, inDT.Items(i).ForceRotate)
+                                thisG.DrawImage(windRot, New RectangleF(newX - inDT.Image.Width / 2, newY - inDT.Image.Height / 2, inDT.Image.Width, inDT.Image.Height))
+                                windRot.Dispose()
                             ElseIf (Toggle_Stations And inDT.TypeTag = TagTypeList.WxStation) Or (Toggle_Airports And inDT.TypeTag = TagTypeList.Airport) Or (Toggle_VORNDBs And inDT.TypeTag = TagTypeList.VOR) Or (Toggle_VORNDBs And inDT.TypeTag = TagTypeList.NDB) Or (Toggle_METREPs And inDT.TypeTag = TagTypeList.Pireps) Then
                                 If inDT.Items(i).NoDataStation Then
                                     thisG.DrawImage(inDT.BackupImage, New RectangleF(newX - inDT.BackupImage.Width / 2, newY - inDT.BackupImage.Height / 2, inDT.BackupImage.Width, inDT.BackupImage.Height))
