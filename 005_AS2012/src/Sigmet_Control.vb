@@ -166,10 +166,9 @@ Public Class Sigmet_Control
         ASA_Data.mMainUI.EnableButtons(2)
     End Sub
     Private Sub DataGridView2_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellContentDoubleClick
-        ' Columns are looked up by these literal names. The language headers used as column names
-        ' in PopulatePirepGrid must match them.
-        Dim ToVanLatF As Single = DataGridView2.Item("Latitude", DataGridView2.CurrentRow.Index).Value
-        Dim ToVanLonF As Single = DataGridView2.Item("Longitude", DataGridView2.CurrentRow.Index).Value
+        ' Columns are looked up by the language headers that PopulatePirepGrid names them with.
+        Dim ToVanLatF As Single = DataGridView2.Item(ASA_Language.Language.Header_Latitiude, DataGridView2.CurrentRow.Index).Value
+        Dim ToVanLonF As Single = DataGridView2.Item(ASA_Language.Language.Header_Longitude, DataGridView2.CurrentRow.Index).Value
         ASA_Data.ASAMapImage.DrawAirplane = False
         ASA_Data.ASAMapImage.RefLat = ToVanLatF
         ASA_Data.ASAMapImage.RefLon = ToVanLonF
