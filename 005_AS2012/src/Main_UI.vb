@@ -941,8 +941,7 @@ Public Class Main_UI
 
     Private Sub CloseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CloseToolStripMenuItem.Click
         '   Close ASA "peer-OOP-erly"...
-        ASA_ShuttingDown = True
-        Close()
+        ShutDownASX()
     End Sub
 
     Private Sub ResetScreenLocationToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResetScreenLocationToolStripMenuItem.Click

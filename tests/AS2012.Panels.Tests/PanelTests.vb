@@ -473,6 +473,21 @@ Public Class PanelTests
     End Sub
 
     <Fact>
+    Public Sub TrayMenuClose_TellsTheThreadsToStop()
+        ASA_Data.mMainUI = New Main_UI()
+        ASA_Data.ASAMapImage = New ASA_Imagery()
+        ASA_Data.mMainUI.IPC_Instance = New ASE_WMIPC()
+        Try
+            Run(ASA_Data.mMainUI, "CloseToolStripMenuItem_Click", Me, EventArgs.Empty)
+            Assert.True(ASA_Data.ForceShutDown, "the threads' loops are not told to stop")
+        Finally
+            ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
+            ASA_Data.ASA_ShuttingDown = False
+            ASA_Data.ForceShutDown = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Options_SaveKeepsThePageValues_CancelDropsAnUnsavedChange()
         ASA_Data.mMainUI = New Main_UI()
         Using opt As New Options_Control()
