@@ -82,6 +82,24 @@ Public Class PanelTests
         Weather.SetPointData(wx)
     End Sub
 
+    ''' <summary>A double-click on the first SIGMET row, with the main window, map and theme manager that opening the map needs.</summary>
+    Private Shared Sub DoubleClickSigmetRow(panel As Sigmet_Control, sig As DataGridView, column As String)
+        ASA_Data.mMainUI = New Main_UI()
+        ASA_Data.ASAMapImage = New ASA_Imagery()
+        ASA_Data.mMap = New Map_Control()
+        ElbeVel.FSXE_Engine.mainForm = New ElbeVel.frmMain()
+        sig.CurrentCell = sig.Rows(0).Cells(column)
+        Run(panel, "DataGridView1_CellContentDoubleClick", sig, New DataGridViewCellEventArgs(sig.Columns(column).Index, 0))
+    End Sub
+
+    Private Shared Sub CloseSigmetMap()
+        If ASA_Data.mMap IsNot Nothing Then ASA_Data.mMap.Dispose() : ASA_Data.mMap = Nothing
+        If ElbeVel.FSXE_Engine.mainForm IsNot Nothing Then ElbeVel.FSXE_Engine.mainForm.Dispose() : ElbeVel.FSXE_Engine.mainForm = Nothing
+        If ASA_Data.mMainUI IsNot Nothing Then ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
+        ASA_Air_and_Sigmets.MetsList = Nothing
+        ASA_Air_and_Sigmets.PirepsList = Nothing
+    End Sub
+
     ''' <summary>
     ''' The program counts weather as loaded once bucket 104 of the point data (IDs starting "KL")
     ''' holds a record; interpolation takes its layer heights from that record. A station far
@@ -370,21 +388,12 @@ Public Class PanelTests
                 Assert.Equal("40.6330", pir.Rows(0).Cells("Latitude").Value)
                 Assert.Equal("-73.5520", pir.Rows(0).Cells("Longitude").Value)
                 ' A double-click on the SIGMET row opens the map on the middle of its area.
-                ASA_Data.mMainUI = New Main_UI()
-                ASA_Data.ASAMapImage = New ASA_Imagery()
-                ASA_Data.mMap = New Map_Control()
-                ElbeVel.FSXE_Engine.mainForm = New ElbeVel.frmMain()
-                sig.CurrentCell = sig.Rows(0).Cells("Position")
-                Run(panel, "DataGridView1_CellContentDoubleClick", sig, New DataGridViewCellEventArgs(2, 0))
+                DoubleClickSigmetRow(panel, sig, "Position")
                 Assert.Equal((42.36 + 40.63) / 2, ASA_Data.ASAMapImage.RefLat, 2)
                 Assert.Equal((-70.99 - 73.77) / 2, ASA_Data.ASAMapImage.RefLon, 2)
             End Using
         Finally
-            If ASA_Data.mMap IsNot Nothing Then ASA_Data.mMap.Dispose() : ASA_Data.mMap = Nothing
-            If ElbeVel.FSXE_Engine.mainForm IsNot Nothing Then ElbeVel.FSXE_Engine.mainForm.Dispose() : ElbeVel.FSXE_Engine.mainForm = Nothing
-            If ASA_Data.mMainUI IsNot Nothing Then ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
-            ASA_Air_and_Sigmets.MetsList = Nothing
-            ASA_Air_and_Sigmets.PirepsList = Nothing
+            CloseSigmetMap()
         End Try
     End Sub
 
@@ -401,19 +410,11 @@ Public Class PanelTests
                 Assert.Equal(1, sig.Rows.Count)
                 Assert.Equal("SIGMET KILO 2", sig.Rows(0).Cells("Name").Value)
                 Assert.Equal("", sig.Rows(0).Cells("Position").Value)
-                ASA_Data.mMainUI = New Main_UI()
-                ASA_Data.ASAMapImage = New ASA_Imagery()
-                ASA_Data.mMap = New Map_Control()
-                ElbeVel.FSXE_Engine.mainForm = New ElbeVel.frmMain()
-                sig.CurrentCell = sig.Rows(0).Cells("Name")
-                Run(panel, "DataGridView1_CellContentDoubleClick", sig, New DataGridViewCellEventArgs(0, 0))
+                DoubleClickSigmetRow(panel, sig, "Name")
                 Assert.True(ASA_Data.mMap.btn_Load_Map.Checked)
             End Using
         Finally
-            If ASA_Data.mMap IsNot Nothing Then ASA_Data.mMap.Dispose() : ASA_Data.mMap = Nothing
-            If ElbeVel.FSXE_Engine.mainForm IsNot Nothing Then ElbeVel.FSXE_Engine.mainForm.Dispose() : ElbeVel.FSXE_Engine.mainForm = Nothing
-            If ASA_Data.mMainUI IsNot Nothing Then ASA_Data.mMainUI.Dispose() : ASA_Data.mMainUI = Nothing
-            ASA_Air_and_Sigmets.MetsList = Nothing
+            CloseSigmetMap()
         End Try
     End Sub
 
