@@ -103,14 +103,20 @@ Public Class ImagingTests
         Assert.Equal(40, CInt(bytes(74 + 3)))
     End Sub
 
-    <Fact>
-    Public Sub Fsxgfx_Pack_Then_Unpack_Returns_File()
-        Dim file = Path.Combine(tempDir, "sky_day_0.bmp")
-        Dim data(5000) As Byte
-        Dim r As New Random(3)
+    ''' <summary>Writes random bytes (from the given seed) to the file and packs it beside it; returns the bytes.</summary>
+    Private Shared Function WriteAndPack(file As String, lastIndex As Integer, seed As Integer) As Byte()
+        Dim data(lastIndex) As Byte
+        Dim r As New Random(seed)
         r.NextBytes(data)
         System.IO.File.WriteAllBytes(file, data)
         Crypt.CryptFileProcess(file)
+        Return data
+    End Function
+
+    <Fact>
+    Public Sub Fsxgfx_Pack_Then_Unpack_Returns_File()
+        Dim file = Path.Combine(tempDir, "sky_day_0.bmp")
+        Dim data = WriteAndPack(file, 5000, 3)
         Dim packed = file & "gfx"
         Assert.True(System.IO.File.Exists(packed))
         System.IO.File.Delete(file)
@@ -121,11 +127,7 @@ Public Class ImagingTests
     <Fact>
     Public Sub Fsxgfx_Corrupt_Pack_Gives_No_Unpacked_File()
         Dim file = Path.Combine(tempDir, "sky_day_1.bmp")
-        Dim data(50000) As Byte
-        Dim r As New Random(5)
-        r.NextBytes(data)
-        System.IO.File.WriteAllBytes(file, data)
-        Crypt.CryptFileProcess(file)
+        WriteAndPack(file, 50000, 5)
         System.IO.File.Delete(file)
         Dim packed = file & "gfx"
         Dim bytes = System.IO.File.ReadAllBytes(packed)
